@@ -1,0 +1,10 @@
+Option Explicit On
+Option Strict On
+
+Friend Enum EntryFormat
+    Unknown
+    HexLittleEndian
+    HexBigEndian
+    Numeric
+    Text
+End Enum

@@ -1,0 +1,508 @@
+Imports System.Globalization
+Imports System.Text
+Imports RENLAVO.Utilities
+Imports RENLAVO.Utilities.Extensions
+Imports RENLAVO.Utilities.Patterns
+Imports DevExpress.Utils
+Imports DevExpress.XtraEditors
+Imports DevExpress.XtraGrid.Views.Grid
+
+Partial Friend NotInheritable Class MainForm
+	Inherits XtraForm
+
+#Region "Private Variables"
+#End Region
+
+#Region "Private Subs"
+	''' <summary>
+	''' The search button stays disabled while the input is empty, so a conversion never starts
+	''' without text.
+	''' </summary>
+	Private Sub OnInputTextChanged(sender As Object, e As EventArgs)
+		GetDateTextEdit().ErrorText = String.Empty
+
+		If String.IsNullOrEmpty(GetDateTextEdit().Text) Then
+			GetSearchButton().Enabled = False
+			Return
+		End If
+
+		GetSearchButton().Enabled = True
+	End Sub
+	''' <summary>
+	''' Filters keystrokes by the selected input format. Control characters such as backspace always
+	''' pass, and setting Handled drops the character.
+	''' </summary>
+	Private Sub OnInputKeyPress(sender As Object, e As KeyPressEventArgs)
+		Dim edit = CType(sender, TextEdit)
+
+		If Not Char.IsControl(e.KeyChar) Then
+			' The format is read again on every key, so switching the type combo takes effect at
+			' once.
+			Controller = CType(GetTypeCombo().SelectedItem, NameTargetPair)
+
+			Select Case Controller.GetTarget()
+				Case EntryFormat.Text
+					' alles möglich bei Text
+				Case EntryFormat.Numeric
+					' Signs, the current UI decimal separator and E or e let exponent notation
+					' through.
+					If Char.IsNumber(e.KeyChar) OrElse e.KeyChar = "-"c OrElse e.KeyChar = "+"c OrElse e.KeyChar = CultureInfo.CurrentUICulture.NumberFormat.NumberDecimalSeparator OrElse e.KeyChar = "E"c OrElse e.KeyChar = "e"c Then
+					Else
+						e.Handled = True
+					End If
+				Case EntryFormat.HexLittleEndian, EntryFormat.HexBigEndian
+					If e.KeyChar.IsHexDigit Then
+					Else
+						e.Handled = True
+					End If
+				' An unknown format accepts no characters.
+				Case Else
+					e.Handled = True
+			End Select
+		End If
+	End Sub
+	Private Sub OnHexInputTextChanged(sender As Object, e As EventArgs)
+		GetSearchEdit().ErrorText = String.Empty
+
+		If String.IsNullOrEmpty(GetSearchEdit().Text) Then
+			GetFirstButton().Enabled = False
+			Return
+		End If
+
+		GetFirstButton().Enabled = True
+	End Sub
+	Private Sub CopyDecoderEntries()
+		Dim ee As ComponentModel.BindingList(Of IDecoderEntry) = CType(GetGridControl().DataSource, ComponentModel.BindingList(Of IDecoderEntry))
+
+		Dim sb As New StringBuilder()
+
+		' With no result list or an empty one, the clipboard is left unchanged.
+		If ee Is Nothing Then Return
+		If ee.Count <= 0 Then Return
+
+		' The header row holds the header text, the selected format and the input, separated by
+		' tabs (character 9), so a paste fills spreadsheet columns.
+		sb.Append(My.Resources.EncoderAspects_Header).Append(Convert.ToChar(9)).Append(GetTypeCombo().EditValue.ToString()).Append(Convert.ToChar(9)).AppendLine(GetDateTextEdit().Text)
+
+
+		For Each e In ee
+			sb.Append(e.DisplayName).Append(Convert.ToChar(9)).AppendLine(e.FormattedValue)
+		Next
+
+		Clipboard.SetText(sb.ToString())
+	End Sub
+
+	Private Sub CopyEncoderEntries()
+		Dim ee As ComponentModel.BindingList(Of IEncoderEntry) = CType(GetDetailGrid().DataSource, ComponentModel.BindingList(Of IEncoderEntry))
+
+		Dim sb As New StringBuilder()
+
+		If ee Is Nothing Then Return
+		If ee.Count <= 0 Then Return
+
+		' The header row holds the header text and the entered date, separated by a tab.
+		sb.Append(My.Resources.EncoderDecoded_Header).Append(Convert.ToChar(9)).AppendLine(GetSearchEdit().Text)
+
+
+		For Each e In ee
+			sb.Append(e.DisplayName).Append(Convert.ToChar(9)).AppendLine(e.Value)
+		Next
+
+		Clipboard.SetText(sb.ToString())
+	End Sub
+#End Region
+
+#Region "Events Decode"
+	Private Sub CopyFocusedDecoderValue()
+		' Clipboard.SetText rejects an empty string, which is why empty cells are skipped.
+		' Conversion and clipboard errors end silently.
+		If GetGridView().GetFocusedValue() Is Nothing Then Exit Sub
+
+		Try
+			Dim cell As String = GetGridView().GetFocusedValue()
+
+			Dim value As String = cell
+
+			If String.IsNullOrEmpty(value) Then
+			Else
+				Clipboard.Clear()
+				Clipboard.SetText(value)
+			End If
+		Catch
+		End Try
+	End Sub
+#End Region
+
+#Region "Events Encode"
+	Private Sub CopyFocusedEncoderValue()
+		' Clipboard.SetText rejects an empty string, which is why empty cells are skipped.
+		' Conversion and clipboard errors end silently.
+		If GetDetailGridView().GetFocusedValue() Is Nothing Then Exit Sub
+
+		Try
+			Dim cell As String = GetDetailGridView().GetFocusedValue()
+
+			Dim value As String = cell
+
+			If String.IsNullOrEmpty(value) Then
+			Else
+				Clipboard.Clear()
+				Clipboard.SetText(value)
+			End If
+		Catch
+		End Try
+	End Sub
+#End Region
+
+#Region "Events General"
+	Private Sub CopyActiveGrid()
+		Try
+			' The page name is matched against the layout item names. If neither matches, nothing
+			' is copied.
+			Dim focusedTab As String = GetTabPane().SelectedPage.Name
+
+			Select Case focusedTab
+				Case LayoutControlItemAspects.Name
+					GetGridView().CopyToClipboard()
+				Case LayoutControlItemTimestamp.Name
+					GetDetailGridView().CopyToClipboard()
+			End Select
+
+		Catch ex As Exception
+
+			Exit Sub
+		End Try
+	End Sub
+#End Region
+
+#Region "Public Subs"
+	Private Sub OnConvertClicked()
+		' Options are saved first, so the current selections persist even when validation fails.
+		SaveOptions()
+
+		Controller = CType(GetTypeCombo().SelectedItem, NameTargetPair)
+
+		Dim test = New InputValidator(Controller.GetTarget())
+
+		If Not test.ValidateEntry(GetDateTextEdit().Text) Then
+			' On failure the input is replaced by the validator's message and selected for
+			' retyping.
+			GetDateTextEdit().Text = test.GetMessage()
+			GetDateTextEdit().SelectAll()
+			GetDateTextEdit().ErrorText = test.GetErrorMessage()
+			Return
+		End If
+
+		GetDateTextEdit().Text = test.GetMessage()
+
+		Dim decoded As New RawValueSource(test)
+		' There is no return here, so the grid is still refilled after the error is flagged.
+		If decoded.ParseEntryValue() Is Nothing Then
+			GetDateTextEdit().SelectAll()
+			GetDateTextEdit().ErrorText = My.Resources.ValueWithError
+		End If
+
+		' GetUserName returns the pattern combo text that SaveOptions just stored.
+		Dim linker = New TimestampDecoder(_session, SingletonBase(Of AppSettings).Instance.GetUserName())
+
+		linker.AddValue(decoded)
+
+		GetGridControl().DataSource = linker.GetEntries()
+
+	End Sub
+	Private Sub OnParseDateClicked()
+		SaveOptions()
+
+		GetSearchEdit().Text = GetSearchEdit().Text.Trim()
+		Dim d As DateTime
+
+		' Parsing uses the current culture. On failure the previous encoder results stay in the
+		' grid.
+		If Not DateTime.TryParse(GetSearchEdit().Text, d) Then
+			GetSearchEdit().SelectAll()
+			GetSearchEdit().ErrorText = My.Resources.ValueWithError
+			Return
+		End If
+
+		Dim test As NameTargetPair = CType(GetSortCombo().SelectedItem, NameTargetPair)
+
+		Dim encoder As New EntryBuilder(_session, test)
+
+		encoder.AddTimestamp(d)
+
+		GetDetailGrid().DataSource = encoder.GetEntries()
+	End Sub
+	Private Sub LoadOptions()
+		' _session must exist before any convert or parse click, because both pass it on.
+		_session = New TimeZoneWrapper(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
+
+		GetNameTextEdit().Text = _session.GetDisplayName()
+		GetNameEdit().Text = _session.GetDisplayName()
+
+		'Datentyp
+		GetTypeCombo().Properties.Items.Clear()
+
+		' Indices are stored in place of items, so this order must match the sort combo and stay
+		' stable, or a saved index selects another format.
+		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Numeric, EntryFormat.Numeric))
+		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Little_Endian, EntryFormat.HexLittleEndian))
+		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Big_Endian, EntryFormat.HexBigEndian))
+		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Text, EntryFormat.Text))
+
+		GetTypeCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetPageSize()
+
+
+		GetSortCombo().Properties.Items.Clear()
+
+		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Numeric, EntryFormat.Numeric))
+		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Little_Endian, EntryFormat.HexLittleEndian))
+		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Big_Endian, EntryFormat.HexBigEndian))
+		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Text, EntryFormat.Text))
+		GetSortCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetRetryLimit()
+
+		'ComboBox Datetime Pattern
+		GetPeriodComboBox().Properties.Items.Clear()
+
+		Dim allPatterns As String() = DateTimePatterns.GetAllDateTimePatterns()
+
+		For Each pattern In allPatterns
+			GetPeriodComboBox().Properties.Items.Add(pattern)
+		Next
+
+		' The pattern is restored as free text and need not be one of the listed patterns.
+		GetPeriodComboBox().Text = SingletonBase(Of AppSettings).Instance.GetUserName()
+
+		'Locale
+		GetFilterCombo().Properties.Items.Clear()
+
+		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Arabic_Libyan)
+		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Portuguese_Portugal)
+		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Spanish_Spain)
+		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_French_France)
+		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_English_UnitedKingdom)
+		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_English_UnitedStates)
+		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_German_Italy)
+		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_German_Germany)
+		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Czech_CzechRepublic)
+
+		' The locale is restored by display text, so a changed resource string leaves stored text
+		' that matches no item.
+		GetFilterCombo().Text = SingletonBase(Of AppSettings).Instance.GetServerUrl()
+		GetDeleteItem().Enabled = False
+		GetNavBar().OptionsBar.AllowQuickCustomization = False
+	End Sub
+
+	''' <summary>
+	''' This mirrors LoadOptions: UserName holds the pattern, PageSize the type index, ServerUrl the
+	''' locale text and RetryLimit the sort index.
+	''' </summary>
+	Private Sub SaveOptions()
+		SingletonBase(Of AppSettings).Instance.SetUserName(GetPeriodComboBox().Text)
+		SingletonBase(Of AppSettings).Instance.SetPageSize(GetTypeCombo().SelectedIndex)
+		SingletonBase(Of AppSettings).Instance.SetServerUrl(GetFilterCombo().Text)
+		SingletonBase(Of AppSettings).Instance.SetRetryLimit(GetSortCombo().SelectedIndex)
+	End Sub
+
+	Private Sub ConfigureDecoderGrid()
+		' BeginUpdate and EndUpdate batch the changes into a single redraw.
+		GetGridControl().BeginUpdate()
+		GetGridView().RowHeight = 22
+		GetGridView().ColumnPanelRowHeight = 25
+		GetGridView().FocusRectStyle = DrawFocusRectStyle.CellFocus
+
+		GetGridView().OptionsBehavior.Editable = False
+
+		GetGridView().OptionsFilter.DefaultFilterEditorView = FilterEditorViewMode.VisualAndText
+
+		' A column named Category must exist. It is sorted, grouped and filtered by the
+		' Description field.
+		GetGridView().Columns.ColumnByName("Category").FieldNameSortGroup = "Description"
+		GetGridView().Columns.ColumnByName("Category").OptionsFilter.FilterBySortField = DefaultBoolean.True
+
+		GetGridView().OptionsView.FilterCriteriaDisplayStyle = DevExpress.XtraEditors.FilterCriteriaDisplayStyle.Text
+
+		' Headers are left out, so CopyActiveGrid copies values only.
+		GetGridView().OptionsClipboard.CopyColumnHeaders = DefaultBoolean.False
+
+		GetGridView().SelectRow(0)
+		GetGridControl().EndUpdate()
+	End Sub
+
+	Private Sub ConfigureEncoderGrid()
+		GetDetailGrid().BeginUpdate()
+		GetDetailGridView().RowHeight = 22
+		GetDetailGridView().ColumnPanelRowHeight = 25
+		GetDetailGridView().FocusRectStyle = DrawFocusRectStyle.CellFocus
+
+		GetDetailGridView().OptionsBehavior.Editable = False
+
+		GetDetailGridView().OptionsFilter.DefaultFilterEditorView = FilterEditorViewMode.VisualAndText
+		GetDetailGridView().OptionsClipboard.CopyColumnHeaders = DefaultBoolean.False
+
+		GetDetailGridView().OptionsView.FilterCriteriaDisplayStyle = DevExpress.XtraEditors.FilterCriteriaDisplayStyle.Text
+
+		GetDetailGridView().SelectRow(0)
+		GetDetailGrid().EndUpdate()
+	End Sub
+#End Region
+
+End Class
+
+''' <summary>
+''' Every field is nullable, and Nothing means the field has not appeared in any merged message.
+''' </summary>
+Public NotInheritable Class TimestampRecord
+	Implements ITimeSource
+
+	Private _seconds As Long?
+	Private _descriptor As TimeDescriptor
+	Private _offset As Long?
+	Private _length As Long?
+	Private _padding As Long?
+	Private _timestamp As Long?
+	Private _sequence As Long?
+	Private _sampleSequence As UInteger?
+	Private _flags As UInteger?
+	Private _start As Long?
+	Private _end As Long?
+
+	Public Function GetSeconds() As Long? Implements ITimeSource.GetSeconds
+		Return _seconds
+	End Function
+
+	Public Sub SetSeconds(value As Long?) Implements ITimeSource.SetSeconds
+		_seconds = value
+	End Sub
+
+	Public Function GetDescriptor() As TimeDescriptor Implements ITimeSource.GetDescriptor
+		Return _descriptor
+	End Function
+
+	Public Sub SetDescriptor(value As TimeDescriptor) Implements ITimeSource.SetDescriptor
+		_descriptor = value
+	End Sub
+
+	Public Function GetOffset() As Long? Implements ITimeSource.GetOffset
+		Return _offset
+	End Function
+
+	Public Sub SetOffset(value As Long?) Implements ITimeSource.SetOffset
+		_offset = value
+	End Sub
+
+	Public Function GetLength() As Long? Implements ITimeSource.GetLength
+		Return _length
+	End Function
+
+	Public Sub SetLength(value As Long?) Implements ITimeSource.SetLength
+		_length = value
+	End Sub
+
+	Public Function GetPadding() As Long? Implements ITimeSource.GetPadding
+		Return _padding
+	End Function
+
+	Public Sub SetPadding(value As Long?) Implements ITimeSource.SetPadding
+		_padding = value
+	End Sub
+
+	Public Function GetTimestamp() As Long?
+		Return _timestamp
+	End Function
+
+	Public Sub SetTimestamp(value As Long?)
+		_timestamp = value
+	End Sub
+
+	Public Function GetSequence() As Long?
+		Return _sequence
+	End Function
+
+	Public Sub SetSequence(value As Long?)
+		_sequence = value
+	End Sub
+
+	Public Function GetSampleSequence() As UInteger?
+		Return _sampleSequence
+	End Function
+
+	Public Sub SetSampleSequence(value As UInteger?)
+		_sampleSequence = value
+	End Sub
+
+	Public Function GetFlags() As UInteger?
+		Return _flags
+	End Function
+
+	Public Sub SetFlags(value As UInteger?)
+		_flags = value
+	End Sub
+
+	Public Function GetStart() As Long?
+		Return _start
+	End Function
+
+	Public Sub SetStart(value As Long?)
+		_start = value
+	End Sub
+
+	Public Function GetEnd() As Long?
+		Return _end
+	End Function
+
+	Public Sub SetEnd(value As Long?)
+		_end = value
+	End Sub
+
+	Public Function TryMerge(bytes As Byte()) As Boolean
+		Try
+			' Parsing finishes before any field is set, so a malformed buffer returns False and
+			' leaves the record unchanged.
+			Dim parsedMessage As MetricsMessage = MetricsMessage.GetParser().ParseFrom(bytes)
+			ApplyMessage(parsedMessage)
+			Return True
+		Catch
+			Return False
+		End Try
+	End Function
+
+	Private Sub ApplyMessage(message As MetricsMessage)
+		' Only fields present in the message are overwritten, so later merges keep the earlier
+		' values of absent fields.
+		If message.GetFirstNumber().HasValue Then SetSeconds(message.GetFirstNumber())
+
+		' The cast to the enum does not check that the number is a defined member.
+		If message.GetSecondNumber().HasValue Then SetDescriptor(CType(CInt(message.GetSecondNumber().Value), TimeDescriptor))
+
+		If message.GetThirdNumber().HasValue Then SetOffset(message.GetThirdNumber())
+
+		If message.GetFourthNumber().HasValue Then SetLength(message.GetFourthNumber())
+
+		If message.GetFifthNumber().HasValue Then SetPadding(message.GetFifthNumber())
+
+		If message.GetFirstMessage() IsNot Nothing Then ApplyPayload(message.GetFirstMessage())
+
+		If message.GetSecondMessage() IsNot Nothing Then ApplyRange(message.GetSecondMessage())
+	End Sub
+
+	Private Sub ApplyRange(range As RangeMessage)
+		If range.GetStart().HasValue Then SetStart(range.GetStart())
+
+		If range.GetEnd().HasValue Then SetEnd(range.GetEnd())
+	End Sub
+
+	Private Sub ApplyPayload(payload As PayloadMessage)
+		If payload.GetPayload() IsNot Nothing Then ApplySample(payload.GetPayload())
+
+		If payload.GetSequence().HasValue Then SetSequence(payload.GetSequence())
+	End Sub
+
+	Private Sub ApplySample(sample As SampleMessage)
+		If sample.Timestamp.HasValue Then SetTimestamp(sample.Timestamp)
+
+		' The sample sequence is kept apart from the payload sequence.
+		If sample.Sequence.HasValue Then SetSampleSequence(sample.Sequence)
+
+		If sample.Flags.HasValue Then SetFlags(sample.Flags)
+	End Sub
+End Class

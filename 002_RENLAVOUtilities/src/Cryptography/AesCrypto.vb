@@ -1,0 +1,93 @@
+#Region " Imports "
+
+Option Explicit On
+Option Strict On
+Option Infer Off
+
+Imports System.IO
+Imports System.Runtime.CompilerServices
+Imports System.Security.Cryptography
+
+#End Region
+
+
+Namespace Cryptography
+
+  Public Class AesCrypto : Implements IDisposable
+
+#Region "Constants"
+
+#End Region
+
+#Region "Members"
+
+    Private ReadOnly aesProvider As AesCryptoServiceProvider
+    Private ReadOnly keyGenerator As Rfc2898DeriveBytes
+    Private ReadOnly saltBytes As Byte()
+    Private disposedValue As Boolean
+
+#End Region
+
+#Region "Methods"
+
+    ''' <summary>
+    ''' FlushFinalBlock must run before ToArray. Without it the last padded block is never written
+    ''' and the output is short.
+    ''' </summary>
+    Public Function EncryptBytes(ByVal buffer As Byte()) As Byte()
+      Dim memSt As New MemoryStream()
+      Dim aesSt As New CryptoStream(memSt, Me.aesProvider.CreateEncryptor(), CryptoStreamMode.Write)
+      Try
+        aesSt.Write(buffer, 0, buffer.Length)
+        aesSt.FlushFinalBlock()
+      Catch ex As CryptographicException
+        ' The exception is rethrown as it is, so a wrong key or corrupt input reaches the caller
+        ' as CryptographicException.
+        Throw
+      End Try
+
+      Return memSt.ToArray()
+    End Function
+
+    Public Function DecryptBytes(ByVal buffer As Byte()) As Byte()
+      Using memSt As New MemoryStream(buffer)
+        Using aesSt As New CryptoStream(memSt, aesProvider.CreateDecryptor(), CryptoStreamMode.Read)
+          ' The buffer is sized to the ciphertext length, which is never shorter than the
+          ' plaintext because padding only adds bytes.
+          Dim decrypt As Byte() = New Byte(CInt((memSt.Length - 1)) + 1 - 1) {}
+          Try
+            aesSt.Read(decrypt, 0, CInt(memSt.Length))
+            Return decrypt
+          Catch ex As CryptographicException
+            Throw
+          End Try
+        End Using
+      End Using
+    End Function
+
+    Protected Overridable Sub Dispose(ByVal disposing As Boolean)
+      If (Not Me.disposedValue) Then
+        If disposing Then
+          If (Not Me.aesProvider Is Nothing) Then
+            Me.aesProvider.Dispose()
+          End If     ' End If (Not Me.aesProvider Is Nothing)
+          If (Not Me.keyGenerator Is Nothing) Then
+            Me.keyGenerator.Dispose()
+          End If     ' End If (Not Me.keyGenerator Is Nothing)
+        End If     ' End If disposing
+      End If     ' End If (Not Me.disposedValue)
+      ' The flag is set even when disposing is False, so a second Dispose call releases nothing
+      ' again.
+      Me.disposedValue = True
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      Me.Dispose(True)
+      GC.SuppressFinalize(Me)
+    End Sub
+
+#End Region
+
+  End Class     ' End Class AesCrypto
+
+End Namespace

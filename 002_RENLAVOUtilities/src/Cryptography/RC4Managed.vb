@@ -1,0 +1,144 @@
+#Region " Imports "
+
+Option Explicit On
+Option Strict On
+Option Infer Off
+
+Imports System.Runtime.CompilerServices
+
+#End Region
+
+
+Namespace Cryptography
+
+  Public Class RC4Managed : Implements IDisposable
+
+#Region "Constants"
+
+#End Region
+
+#Region "Members"
+
+    ''' <summary>
+    ''' The key is stored as a copy, so changes the caller makes to its own array later don't affect
+    ''' this instance.
+    ''' </summary>
+    Private ReadOnly keyLength As Integer
+    Private keyBytes As Byte()
+    Private disposedValue As Boolean
+
+#End Region
+
+#Region "Construction & Destruction"
+
+    Public Sub New(ByVal key As Byte())
+      If (key Is Nothing) Then
+        Throw New ArgumentNullException("key")
+      End If
+
+      Me.keyBytes = CType(key.Clone(), Byte())
+      Me.keyLength = key.Length
+    End Sub
+
+#End Region
+
+#Region "Methods"
+
+#Region "Functions"
+
+    ''' <summary>
+    ''' Encrypt and Decrypt are the same operation, because XOR with the same keystream undoes
+    ''' itself.
+    ''' </summary>
+    Public Function Decrypt(ByVal inputBuffer As Byte()) As Byte()
+      ' The permutation is rebuilt from the key on every call. Each call therefore starts the
+      ' keystream over and doesn't depend on earlier calls.
+      Dim permutation As Byte() = New Byte(256 - 1) {}
+      Me.InitializePermutation(permutation)
+      Return Me.Transform(permutation, inputBuffer)
+    End Function
+
+    Public Function Encrypt(ByVal inputBuffer As Byte()) As Byte()
+      Dim permutation As Byte() = New Byte(256 - 1) {}
+      Me.InitializePermutation(permutation)
+      Return Me.Transform(permutation, inputBuffer)
+    End Function
+
+#End Region
+
+#Region "Subroutines"
+
+    Private Sub InitializePermutation(ByRef state As Byte())
+      Dim num As Integer
+      Dim num2 As Integer = 0
+      Do
+        state(num2) = CByte(num2)
+        num2 += 1
+      Loop While (num2 <= &HFF)
+
+      num = 0
+
+      num2 = 0
+      Do
+        ' An empty key makes keyLength zero, so this Mod throws DivideByZeroException. After
+        ' Dispose, keyBytes is Nothing and this line throws NullReferenceException.
+        num = CInt(((num + state(num2) + Me.keyBytes(num2 Mod Me.keyLength)) Mod 256))
+        Me.Swap(state, num2, num)
+        num2 += 1
+      Loop While (num2 <= &HFF)
+    End Sub
+
+    Private Sub Swap(ByRef state As Byte(), ByVal first As Integer, ByVal second As Integer)
+      Dim num As Byte = state(first)
+      state(first) = state(second)
+      state(second) = num
+    End Sub
+
+    Private Function Transform(ByRef state As Byte(), ByVal input As Byte()) As Byte()
+      Dim num As Integer
+      Dim num2 As Integer
+      Dim num3 As Integer
+      ' The output has the same length as the input, and empty input gives an empty array.
+      Dim numArray As Byte() = New Byte((input.Length - 1) + 1 - 1) {}
+      num = 0
+      num3 = 0
+
+      For num2 = 0 To input.Length - 1
+        num = (num + 1) Mod 256
+        num3 = CInt(((num3 + state(num)) Mod 256))
+        Me.Swap(state, num, num3)
+        Dim num4 As Integer = CInt(((state(num) + state(num3)) Mod 256))
+        numArray(num2) = CByte((CInt(input(num2)) Xor CInt(state(num4))))
+      Next num2
+
+      Return numArray
+    End Function
+
+#End Region
+
+#Region "IDisposable"
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      Me.Dispose(True)
+      GC.SuppressFinalize(Me)
+    End Sub     ' End Sub Dispose
+
+    Protected Overridable Sub Dispose(ByVal disposing As Boolean)
+      If (Not Me.disposedValue) Then
+        If (disposing) Then
+          ' The key copy is zeroed before the reference is dropped, so the bytes don't stay in
+          ' memory until collection.
+          System.Array.Clear(Me.keyBytes, 0, Me.keyBytes.Length)
+          Me.keyBytes = Nothing
+        End If     ' End If (disposing)
+      End If     ' End If (Not Me.disposedValue)
+      Me.disposedValue = True
+    End Sub     ' End Sub Dispose
+
+#End Region
+
+#End Region
+
+  End Class     ' End Class RC4Managed
+
+End Namespace

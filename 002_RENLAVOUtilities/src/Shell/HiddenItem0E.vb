@@ -1,0 +1,32 @@
+Imports Newtonsoft.Json
+
+Namespace Shell
+
+    Partial Public Class HiddenItem0E : Inherits HiddenItem
+
+        Private _data As Byte()
+
+        ''' <summary>
+        ''' Null is dropped from JSON, so Data appears only after a successful TryRead.
+        ''' </summary>
+        <JsonProperty(NullValueHandling:=NullValueHandling.Ignore)>
+        Public ReadOnly Property Data As Byte()
+            Get
+                Return _data
+            End Get
+        End Property
+
+        Public Overrides Function TryRead() As Boolean
+            Try
+                ' No layout is decoded for this kind, so the whole block, with its 8-byte header,
+                ' is kept as raw bytes.
+                _data = _hiddenItemId.Data
+                Return True
+            Catch
+                Return False
+            End Try
+        End Function
+
+    End Class
+
+End Namespace
