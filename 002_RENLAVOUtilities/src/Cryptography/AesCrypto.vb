@@ -28,6 +28,22 @@ Namespace Cryptography
 
 #End Region
 
+#Region "Construction & Destruction"
+
+    ''' <summary>
+    ''' Derives the AES-256 key and the IV from the password and salt (PBKDF2, salt of 8 bytes or
+    ''' more), so the same password and salt decrypt what they encrypted.
+    ''' </summary>
+    Public Sub New(ByVal password As String, ByVal salt As Byte())
+      Me.saltBytes = salt
+      Me.keyGenerator = New Rfc2898DeriveBytes(password, Me.saltBytes)
+      Me.aesProvider = New AesCryptoServiceProvider()
+      Me.aesProvider.Key = Me.keyGenerator.GetBytes(32)
+      Me.aesProvider.IV = Me.keyGenerator.GetBytes(16)
+    End Sub
+
+#End Region
+
 #Region "Methods"
 
     ''' <summary>
