@@ -107,7 +107,7 @@ Namespace Cryptography
         num = (num + 1) Mod 256
         num3 = CInt(((num3 + state(num)) Mod 256))
         Me.Swap(state, num, num3)
-        Dim num4 As Integer = CInt(((state(num) + state(num3)) Mod 256))
+        Dim num4 As Integer = CInt(((CInt(state(num)) + state(num3)) Mod 256))
         numArray(num2) = CByte((CInt(input(num2)) Xor CInt(state(num4))))
       Next num2
 

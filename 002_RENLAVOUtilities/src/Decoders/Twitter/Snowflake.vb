@@ -128,7 +128,7 @@ Public Class Snowflake
 			' negative. For example, id 4194304 (1 << 22) gives 1 millisecond.
 			Me._milliseconds = (snowflakeId And 9223372036850581504L) >> 22
 			Me._datacenterId = CInt((snowflakeId And 4063232L) >> 17)
-			Me._workerId = CInt((snowflakeId And 4190208L) >> 12)
+			Me._workerId = CInt((snowflakeId And 126976L) >> 12)
 			' The low 12 bits hold the sequence number, from 0 to 4095.
 			Me.seqId = CInt(snowflakeId And 4095L)
 			' Fields set before this line keep their values if the conversion throws.
