@@ -302,8 +302,8 @@ Namespace DevExpress.XtraEditors
     End Class
 
     ''' <summary>
-    ''' A combo box that also takes free text. EditValue is the selected item, or the text when no
-    ''' item is selected. HideTextEditor stops typing; Text and EditValue stay settable from code.
+    ''' A combo box that also takes free text. EditValue is the selected item, or the text when it
+    ''' names no selected item. HideTextEditor stops typing; Text and EditValue stay settable from code.
     ''' </summary>
     Public Class ComboBoxEdit
         Inherits ComboBox
@@ -328,7 +328,7 @@ Namespace DevExpress.XtraEditors
 
         Public Property EditValue As Object
             Get
-                If SelectedIndex >= 0 Then Return SelectedItem
+                If SelectedIndex >= 0 AndAlso GetItemText(SelectedItem) = Text Then Return SelectedItem
                 Return Text
             End Get
             Set(value As Object)
