@@ -71,7 +71,7 @@ Friend NotInheritable Class BcdDateTimeField
     ''' Converts a BCD 7 byte array to Date
     ''' </summary>
     ''' <param name="text"></param>
-    Public Sub ToValue(text As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub ToValue(text As Object) Implements IRecordEntry.SetValue
         ToDateTime(CType(text, Byte()))
     End Sub
 

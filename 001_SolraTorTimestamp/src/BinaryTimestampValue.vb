@@ -46,7 +46,7 @@ Friend NotInheritable Class BinaryTimestampValue
 		mMoment = value
 	End Sub
 
-	Public Sub Load(ByVal value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+	Public Sub Load(ByVal value As Object) Implements IRecordEntry.SetValue
 		' The cast sits outside LoadBytes' Try, so a payload that is not a Byte() throws to the
 		' caller instead of setting KO.
 		LoadBytes(CType(value, Byte()))

@@ -69,7 +69,7 @@ Friend NotInheritable Class BcdTimestamp
     Me.m_enabled = value
   End Sub
 
-  Public Sub SetValue(ByVal value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+  Public Sub SetValue(ByVal value As Object) Implements IRecordEntry.SetValue
     Select Case Me.GetInfo()
       Case ValueKind.Date_Diskbased
         Me.SetDateFromBinaryCodedDecimal(CType(value, Byte()), False)
@@ -267,7 +267,7 @@ Friend NotInheritable Class GpsTimestamp
     Me.m_moment = value
   End Sub
 
-  Public Sub SetValue(ByVal value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+  Public Sub SetValue(ByVal value As Object) Implements IRecordEntry.SetValue
     ' The value must convert to Double seconds since the GPS epoch.
     SetGPSTime(CDbl(value))
   End Sub

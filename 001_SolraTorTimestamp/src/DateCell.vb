@@ -61,7 +61,7 @@ Friend NotInheritable Class DateCell
         _moment = value
     End Sub
 
-    Public Sub SetUnixTime(unixTime As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub SetUnixTime(unixTime As Object) Implements IRecordEntry.SetValue
         ' CDbl runs before the private overload's Try, so a non-numeric argument throws here
         ' instead of setting Failed.
         SetUnixTime(CDbl(unixTime))

@@ -46,7 +46,7 @@ Friend NotInheritable Class DosPackedField
         Me.m_moment = value
     End Sub
 
-    Public Sub SetTo(ByVal value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub SetTo(ByVal value As Object) Implements IRecordEntry.SetValue
         Me.SetMoment(Me.FromInternal(CType(value, Byte())))
     End Sub
 

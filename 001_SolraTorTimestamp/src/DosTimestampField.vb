@@ -47,7 +47,7 @@ Friend NotInheritable Class DosTimestampField
         _moment = value
     End Sub
 
-    Public Sub Decode(raw As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub Decode(raw As Object) Implements IRecordEntry.SetValue
         FromBytes(DirectCast(raw, Byte()))
     End Sub
 

@@ -53,7 +53,7 @@ Friend NotInheritable Class EncodedEntry
         Get
             Select Case _encoder.GetInfo()
                 ' These kinds never show the bracketed suffix.
-                Case ValueKind.BigEndian, ValueKind.LittleEndian, ValueKind.MaskedByte, ValueKind.DalPackDateTime, ValueKind.BcdDateTime, ValueKind.None
+                Case ValueKind.minutes, ValueKind.minutes_dot10, ValueKind.Hours, ValueKind.milliseconds_4, ValueKind.milliseconds_40, ValueKind.milliseconds_50
                     Return String.Format("{0}", _displayName)
                 Case Else
             End Select
@@ -172,9 +172,9 @@ Friend NotInheritable Class EncodedEntry
                 ' When TryBoxSmallInteger supplies a boxed value, that value is formatted instead
                 ' of the raw payload.
                 If ValueConverter.TryBoxSmallInteger(newVal, val) Then
-                    bts = RENLAVO.Utilities.BitConverter.ToByteArray(String.Format("0x{0}", val))
+                    bts = RENLAVO.Utilities.BitConverter.ToByteArray(String.Format("{0:X}", val))
                 Else
-                    bts = RENLAVO.Utilities.BitConverter.ToByteArray(String.Format("0x{0}", _encoder.GetPayload()))
+                    bts = RENLAVO.Utilities.BitConverter.ToByteArray(String.Format("{0:X}", _encoder.GetPayload()))
                 End If
                 ' Little-endian output is the big-endian byte array reversed.
                 Array.Reverse(bts)
@@ -184,9 +184,9 @@ Friend NotInheritable Class EncodedEntry
                 Dim newVal As Int64 = CType(_encoder.GetPayload(), Int64)
                 Dim val As Object = Nothing
                 If ValueConverter.TryBoxSmallInteger(newVal, val) Then
-                    bts = RENLAVO.Utilities.BitConverter.ToByteArray(String.Format("0x{0}", val))
+                    bts = RENLAVO.Utilities.BitConverter.ToByteArray(String.Format("{0:X}", val))
                 Else
-                    bts = RENLAVO.Utilities.BitConverter.ToByteArray(String.Format("0x{0}", _encoder.GetPayload()))
+                    bts = RENLAVO.Utilities.BitConverter.ToByteArray(String.Format("{0:X}", _encoder.GetPayload()))
                 End If
 
                 epoch = RENLAVO.Utilities.BitConverter.ToString(bts)

@@ -46,7 +46,7 @@ Friend NotInheritable Class EncodedTimestamp
         m_moment = value
     End Sub
 
-    Public Sub Decode(ByVal value As Object) Implements IRecordEntry.Decode
+    Public Sub Decode(ByVal value As Object) Implements IRecordEntry.SetValue
         DecodeSeconds(CDbl(value))
     End Sub
 

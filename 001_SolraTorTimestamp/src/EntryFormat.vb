@@ -7,4 +7,5 @@ Friend Enum EntryFormat
     HexBigEndian
     Numeric
     Text
+    [Error]
 End Enum

@@ -45,7 +45,7 @@ Friend NotInheritable Class EpochSecondsRecord
 		_dt = value
 	End Sub
 
-	Public Sub Load(value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+	Public Sub Load(value As Object) Implements IRecordEntry.SetValue
 		FetchUnixDate(CDbl(value))
 	End Sub
 

@@ -55,7 +55,7 @@ Friend NotInheritable Class FileTimeField
     ''' Converts the microsecond count to Date
     ''' </summary>
     ''' <param name="text"></param>
-    Public Sub ToValue(text As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub ToValue(text As Object) Implements IRecordEntry.SetValue
         ToUnixEpoch(CLng(text))
     End Sub
 

@@ -72,7 +72,7 @@ Friend Interface IRecordEntry
 
     Sub SetMoment([value] As Date)
 
-    Sub Assign(value As Object)
+    Sub SetValue(value As Object)
 
     Sub Record(time As Date, last_status As TimeZoneWrapper)
 End Interface

@@ -32,8 +32,8 @@ Friend NotInheritable Class ItemRegistry
     ''' ValueKind, so each format decodes on its own.
     ''' </summary>
     Private Shared Sub InitializerPackets()
-        packets.Add(New bp())
-        packets.Add(New cz())
+        packets.Add(New TimedValue())
+        packets.Add(New TimestampCell())
         packets.Add(New MacDateField())
         packets.Add(New DateCell())
         packets.Add(New BcdTimestamp(ValueKind.BcdFormat1))
@@ -58,7 +58,7 @@ Friend NotInheritable Class ItemRegistry
         packets.Add(New SecondsSince2050Value())
         packets.Add(New BinaryDateField())
         packets.Add(New OleDateField())
-        packets.Add(New aj())
+        packets.Add(New LogRecord())
         packets.Add(New PackedTimestampField())
         packets.Add(New BinaryTimestampValue())
         packets.Add(New MicrosecondsTimestampValue())

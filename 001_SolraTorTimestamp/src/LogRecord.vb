@@ -67,7 +67,7 @@ Friend NotInheritable Class LogRecord
 #End Region
 
 #Region " Public Methods "
-    Public Sub AddData(ByVal data As Object)
+    Public Sub AddData(ByVal data As Object) Implements IRecordEntry.SetValue
         ' The CStr conversion runs outside the Try in ParseId, so a value it cannot convert throws
         ' to the caller and leaves the status unchanged.
         Me.ParseId(CStr(data))

@@ -46,7 +46,7 @@ Friend NotInheritable Class MicrosecondsTimestampValue
 		_moment = value
 	End Sub
 
-	Public Sub Decode(ByVal value As Object) Implements IRecordEntry.Decode
+	Public Sub Decode(ByVal value As Object) Implements IRecordEntry.SetValue
 		' The Long cast sits outside the Try in OnDecode, so an unconvertible payload throws to
 		' the caller instead of setting Invalid.
 		OnDecode(CLng(value))

@@ -46,7 +46,7 @@ Friend NotInheritable Class MillisecondsSince1601Value
 		mMoment = value
 	End Sub
 
-	Public Sub Load(ByVal value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+	Public Sub Load(ByVal value As Object) Implements IRecordEntry.SetValue
 		' CDbl sits outside LoadValue's Try, so a value that is not numeric throws to the caller
 		' instead of setting KO.
 		LoadValue(CDbl(value))

@@ -50,7 +50,7 @@ Friend NotInheritable Class OleDateField
 #End Region
 
 #Region "Encoder/Decoder"
-    Public Sub ToValue(text As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub ToValue(text As Object) Implements IRecordEntry.SetValue
         OADateToValue(CType(text, Double))
     End Sub
 

@@ -51,7 +51,7 @@ Friend NotInheritable Class PackedDateItem
 #End Region
 
 #Region "Methods"
-    Public Sub Decode(value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub Decode(value As Object) Implements IRecordEntry.SetValue
         ' The moment is always overwritten. A failed decode sets it to DateTime.MinValue.
         SetMoment(DecodeBytes(DirectCast(value, Byte())))
     End Sub

@@ -20,35 +20,38 @@ Partial Friend NotInheritable Class SampleMessage
 	''' <summary>
 	''' Field 1
 	''' </summary>
-	Public Function get_Timestamp() As Long?
-		Return _timestamp
-	End Function
-
-	Public Sub set_Timestamp(ByVal value As Long?)
-		_timestamp = value
-	End Sub
+	Public Property Timestamp As Long?
+		Get
+			Return _timestamp
+		End Get
+		Set(ByVal value As Long?)
+			_timestamp = value
+		End Set
+	End Property
 
 	''' <summary>
 	''' Field 2
 	''' </summary>
-	Public Function get_Sequence() As UInteger?
-		Return _sequence
-	End Function
-
-	Public Sub set_Sequence(ByVal value As UInteger?)
-		_sequence = value
-	End Sub
+	Public Property Sequence As UInteger?
+		Get
+			Return _sequence
+		End Get
+		Set(ByVal value As UInteger?)
+			_sequence = value
+		End Set
+	End Property
 
 	''' <summary>
 	''' Field 3
 	''' </summary>
-	Public Function get_Flags() As UInteger?
-		Return _flags
-	End Function
-
-	Public Sub set_Flags(ByVal value As UInteger?)
-		_flags = value
-	End Sub
+	Public Property Flags As UInteger?
+		Get
+			Return _flags
+		End Get
+		Set(ByVal value As UInteger?)
+			_flags = value
+		End Set
+	End Property
 
 	Public ReadOnly Property Descriptor As MessageDescriptor Implements IMessage.Descriptor
 		Get
@@ -78,11 +81,11 @@ Partial Friend NotInheritable Class SampleMessage
 			Select Case WireFormat.GetTagFieldNumber(tag)
 				Case 1
 					' A field that appears again overwrites the earlier value.
-					set_Timestamp(input.ReadInt64())
+					Timestamp = input.ReadInt64()
 				Case 2
-					set_Sequence(input.ReadFixed32())
+					Sequence = input.ReadFixed32()
 				Case 3
-					set_Flags(input.ReadFixed32())
+					Flags = input.ReadFixed32()
 				Case Else
 					' Any other field number aborts the merge, and fields read before it stay set.
 					Throw New InvalidDataException(StringTable.GetString(1150578995))

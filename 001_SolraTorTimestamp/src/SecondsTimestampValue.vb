@@ -48,7 +48,7 @@ Friend NotInheritable Class SecondsTimestampValue
 		_moment = value
 	End Sub
 
-	Public Sub Decode(ByVal value As Object) Implements IRecordEntry.Decode
+	Public Sub Decode(ByVal value As Object) Implements IRecordEntry.SetValue
 		' The text cast sits outside the Try in OnDecode, so a payload that is not a string throws
 		' to the caller instead of setting Invalid.
 		OnDecode(CStr(value))

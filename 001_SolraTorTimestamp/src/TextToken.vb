@@ -36,7 +36,7 @@ Friend NotInheritable Class TextToken
         Me._Offset = value
     End Sub
 
-    Public Function GetLength() As Long?
+    Public Function GetLength() As Long? Implements ITimeSource.GetLength
         Return Me._Length
     End Function
 

@@ -50,7 +50,7 @@ Friend NotInheritable Class TicksTimestampField
     ''' The value must convert to Long; that conversion runs outside the try, so a failure reaches
     ''' the caller.
     ''' </summary>
-    Public Sub SetTo(ByVal value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub SetTo(ByVal value As Object) Implements IRecordEntry.SetValue
         Me.SetTo(CLng(value))
     End Sub
 

@@ -50,7 +50,7 @@ Friend NotInheritable Class TimedValue
     ''' CDbl runs before the private overload, so a conversion error propagates and the status is
     ''' left unchanged.
     ''' </summary>
-    Public Sub [Set](value As Object)
+    Public Sub [Set](value As Object) Implements IRecordEntry.SetValue
         Me.[Set](CDbl(value))
     End Sub
 

@@ -43,7 +43,7 @@ Friend NotInheritable Class TimestampCell : Implements IRecordEntry
 	End Sub
 
 	''' <summary>Carry out the dirty work.</summary>
-	Public Sub Decode(ByVal value As Object) Implements IRecordEntry.Decode
+	Public Sub Decode(ByVal value As Object) Implements IRecordEntry.SetValue
 		' The Object-to-Long conversion runs outside the Try below, so its failure reaches the
 		' caller instead of setting Failed.
 		Me.fromNanoseconds(CLng(value))

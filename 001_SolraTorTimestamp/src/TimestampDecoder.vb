@@ -94,14 +94,14 @@ Friend NotInheritable Class TimestampDecoder
             ' the chosen time zone. Invalid readings get only the single row, which carries their
             ' status.
             If sourceProperty.GetStatus() = ParseStatus.Valid Then
-                _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, _sourceName))
+                _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, Nothing, _sourceName))
                 ' The time zone whose id is "STAM" gets no adjusted copy. Only one row is listed
                 ' for it.
                 If _timeZone.GetId() <> "STAM" Then
                     _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, _timeZone, _sourceName))
                 End If
             Else
-                _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, _sourceName))
+                _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, Nothing, _sourceName))
             End If
         End If
         ' A reading with no Kind is still listed so the investigator sees it. It never gets a
@@ -109,7 +109,7 @@ Friend NotInheritable Class TimestampDecoder
         If sourceProperty.GetMoment().Kind = DateTimeKind.Unspecified Then
             Console.WriteLine("Invalid DateTime detected: {0}", displayName)
             sourceProperty.GetInfo()
-            _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, _sourceName))
+            _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, Nothing, _sourceName))
         End If
     End Sub
 

@@ -50,7 +50,7 @@ Friend NotInheritable Class TimestampDecoderEntry : Implements IDecoderEntry
 		End Get
 	End Property
 	''' <summary>Raw field value.</summary>
-	Public ReadOnly Property Value() As DateTime
+	Public ReadOnly Property Value() As DateTime Implements IDecoderEntry.Value
 		Get
 			Return Me.m_val
 		End Get

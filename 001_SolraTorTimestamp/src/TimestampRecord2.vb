@@ -9,7 +9,7 @@ Friend NotInheritable Class TimestampRecord2
   Private enabled As Boolean
 
   Public Sub New()
-    SetInfo(ValueKind.Timestamp)
+    SetInfo(ValueKind.milliseconds_50)
   End Sub
 
   Public Function GetPayload() As Object Implements IRecordEntry.GetPayload
@@ -60,7 +60,7 @@ Friend NotInheritable Class TimestampRecord2
     enabled = value
   End Sub
 
-  Public Sub Parse(ByVal value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+  Public Sub Parse(ByVal value As Object) Implements IRecordEntry.SetValue
     ' A value that is not Byte() throws here, outside the Try in ParseBytes, so status is left
     ' unchanged.
     Call ParseBytes(DirectCast(value, Byte()))

@@ -50,7 +50,7 @@ Friend NotInheritable Class TimestampStringItem
 #End Region
 
 #Region "Methods"
-    Public Sub Decode(value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub Decode(value As Object) Implements IRecordEntry.SetValue
         ParseText(CStr(value))
     End Sub
 
@@ -82,12 +82,12 @@ Friend NotInheritable Class TimestampStringItem
                     If record IsNot Nothing Then
                         ' The value is treated as microseconds since 1970-01-01 UTC. A missing
                         ' value is Invalid.
-                        micro = record.aqb()
+                        micro = record.GetTimestamp()
                         If micro.HasValue Then
                             Try
                                 Dim ticks As Long
                                 Dim epoch As New DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
-                                micro = record.aqb()
+                                micro = record.GetTimestamp()
                                 ' One microsecond is 10 ticks, so 1,000,000 becomes 10,000,000
                                 ' ticks, which is 1970-01-01 00:00:01 UTC. A product past Long
                                 ' range throws OverflowException and the entry becomes Invalid.

@@ -42,7 +42,7 @@ Public NotInheritable Class TokenParser
                     Dim textToken = New TextToken()
 
                     ' For example, "1ABCDEFGH" passes "ABCDEFGH" as the text.
-                    If textToken.ty(value.Substring(1)) Then
+                    If textToken.TryParseSettings(value.Substring(1)) Then
                         _token = textToken
                     End If
                 Case Else

@@ -51,7 +51,7 @@ Friend NotInheritable Class UnixSecondsItem
 #End Region
 
 #Region "Methods"
-    Public Sub Decode(value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub Decode(value As Object) Implements IRecordEntry.SetValue
         DecodeSeconds(CDbl(value))
     End Sub
 

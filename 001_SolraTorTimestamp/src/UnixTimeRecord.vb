@@ -46,7 +46,7 @@ Friend NotInheritable Class UnixTimeRecord
 		_dt = value
 	End Sub
 
-	Public Sub Load(value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+	Public Sub Load(value As Object) Implements IRecordEntry.SetValue
 		ReadBytes(DirectCast(value, Byte()))
 	End Sub
 

@@ -45,7 +45,7 @@ Friend NotInheritable Class UnixTimestampField
         _moment = value
     End Sub
 
-    Public Sub Decode(raw As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+    Public Sub Decode(raw As Object) Implements IRecordEntry.SetValue
         FromUnixMilliseconds(CDbl(raw))
     End Sub
 

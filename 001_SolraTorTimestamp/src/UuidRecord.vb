@@ -48,7 +48,7 @@ Friend NotInheritable Class UuidRecord
 		_dt = value
 	End Sub
 
-	Public Sub Load(value As Object) Implements IRecordEntry.__n6592751ea1a96edee03fb1aa
+	Public Sub Load(value As Object) Implements IRecordEntry.SetValue
 		Select Case GetInfo()
 			Case ValueKind.GuidBytes
 				ReadGuid(DirectCast(value, Byte()))

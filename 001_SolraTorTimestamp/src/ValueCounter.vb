@@ -1,9 +1,11 @@
 Friend NotInheritable Class ValueCounter
 
+	' The leap seconds since 1980 (1981-07-01 ... 2017-01-01), each as the GPS second at which it is
+	' inserted, in order.
 	''' <summary>
 	''' This must be assigned before either method is called.
 	''' </summary>
-	Public Shared _values As Double()
+	Public Shared _values As Double() = {46828800, 78364801, 109900802, 173059203, 252028804, 315187205, 346723206, 393984007, 425520008, 457056009, 504489610, 551750411, 599184012, 820108813, 914803214, 1025136015, 1119744016, 1167264017}
 
 	''' <summary>
 	''' In Shifted mode, for values 10, 20, 30 the thresholds become 10, 19, 28, so 19 counts 2,
