@@ -1,5 +1,5 @@
-Imports Coding
-Imports Coding.Utilities
+Imports RENLAVO
+Imports RENLAVO.Utilities
 Imports DevExpress.XtraBars
 Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraTreeList.Nodes
@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class AboutForm
 
         nodeTemp = Me.InfoTreeList.AppendNode(Nothing, nodeBasic)
         nodeTemp.SetValue(Me.NameColumn, LocalizedMessages.GetMessage45())
-        nodeTemp.SetValue(Me.ValueColumn, HelpLinks.GetHomePage())
+        nodeTemp.SetValue(Me.ValueColumn, AppInfo.GetTitle())
 
         nodeTemp = Me.InfoTreeList.AppendNode(Nothing, nodeBasic)
         nodeTemp.SetValue(Me.NameColumn, LocalizedMessages.GetMessage02())

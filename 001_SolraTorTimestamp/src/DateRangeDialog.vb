@@ -72,14 +72,14 @@ Friend NotInheritable Class DateRangeDialog
         If Me.StartDateEdit.EditValue Is Nothing Then
 
             Me.StartDateEdit.SelectAll()
-            Me.StartDateEdit.ErrorText = "Lütfen geçerli bir bitiş tarihi giriniz"
+            Me.StartDateEdit.ErrorText = "Lütfen geçerli bir başlangıç tarihi giriniz"
 
             Return False
 
         ElseIf Me.EndDateEdit.EditValue Is Nothing Then
 
             Me.EndDateEdit.SelectAll()
-            Me.EndDateEdit.ErrorText = "Lütfen geçerli bir başlangıç tarihi giriniz"
+            Me.EndDateEdit.ErrorText = "Lütfen geçerli bir bitiş tarihi giriniz"
 
             Return False
 

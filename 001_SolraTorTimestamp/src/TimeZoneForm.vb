@@ -15,8 +15,8 @@ Partial Friend Class TimeZoneForm
 
         AddHandler Load, Sub()
                              InitFormProperties()
-                             ' A null or empty id leaves the tree empty. The literal "Null" builds
-                             ' a placeholder with a zero offset. Any other id must be a system
+                             ' A null or empty id leaves the tree empty. The picker's built-in UTC
+                             ' id builds a placeholder with a zero offset. Any other id must be a system
                              ' time zone id. Otherwise FindSystemTimeZoneById throws, and nothing
                              ' here catches it.
                              ConstruirInfo(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
@@ -70,25 +70,25 @@ Partial Friend Class TimeZoneForm
             Dim nodoPrinicpal As DevExpress.XtraTreeList.Nodes.TreeListNode = Nothing
             Dim nodoHijo1 As DevExpress.XtraTreeList.Nodes.TreeListNode = Nothing
 
-            If String.Equals(horaServidor, "Null") Then
+            If String.Equals(horaServidor, StringDecoder.GetString(705279213)) Then
 
                 ' nodoPrinicpal is still Nothing here, so this node is added at the root and all
                 ' other rows hang under it.
                 nodoPrinicpal = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoPrinicpal.SetValue(colHdItem, ak.sy())
+                nodoPrinicpal.SetValue(colHdItem, ResourceStrings2.ResourceText12())
                 nodoPrinicpal.StateImageIndex = 4
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ak.sn())
+                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText01())
                 nodoHijo1.SetValue(colHdColumn, TimeSpan.Zero)
                 nodoHijo1.StateImageIndex = 1
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ak.st())
-                nodoHijo1.SetValue(colHdColumn, ak.sy())
+                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText07())
+                nodoHijo1.SetValue(colHdColumn, ResourceStrings2.ResourceText12())
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ak.sw())
+                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText10())
                 nodoHijo1.SetValue(colHdColumn, CStr(False))
                 nodoHijo1.StateImageIndex = 3
 
@@ -103,26 +103,26 @@ Partial Friend Class TimeZoneForm
                 nodoPrinicpal.StateImageIndex = 0
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ak.sn())
+                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText01())
                 ' BaseUtcOffset excludes daylight saving, so a zone at -06:00 shows -06:00 all
                 ' year.
                 nodoHijo1.SetValue(colHdColumn, tz.BaseUtcOffset)
                 nodoHijo1.StateImageIndex = 1
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ak.st())
+                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText07())
                 nodoHijo1.SetValue(colHdColumn, tz.DisplayName)
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ak.sz())
+                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText13())
                 nodoHijo1.SetValue(colHdColumn, tz.StandardName)
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ak.sq())
+                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText04())
                 nodoHijo1.SetValue(colHdColumn, tz.DaylightName)
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ak.sw())
+                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText10())
                 ' Every adjustment rule below is appended under this row, because nodoHijo1 still
                 ' holds it when the loop runs. A zone without rules leaves it as a leaf.
                 nodoHijo1.SetValue(colHdColumn, tz.SupportsDaylightSavingTime)
@@ -143,7 +143,7 @@ Partial Friend Class TimeZoneForm
                     Else
 
                         nodoHijo = lstCarga.AppendNode(Nothing, nodoHijo1)
-                        nodoHijo.SetValue(colHdItem, String.Format(ak.ta(), adjustmentRule.DateStart.ToString("yyyy"), adjustmentRule.DateEnd.ToString("yyyy")))
+                        nodoHijo.SetValue(colHdItem, String.Format(ResourceStrings2.ResourceText14(), adjustmentRule.DateStart.ToString("yyyy"), adjustmentRule.DateEnd.ToString("yyyy")))
                         nodoHijo.StateImageIndex = 2
                     End If
 
@@ -151,7 +151,7 @@ Partial Friend Class TimeZoneForm
                     Dim ending As TimeZoneInfo.TransitionTime = adjustmentRule.DaylightTransitionEnd
 
                     Dim nodoRegla As DevExpress.XtraTreeList.Nodes.TreeListNode = lstCarga.AppendNode(Nothing, nodoHijo)
-                    nodoRegla.SetValue(colHdItem, ak.sp())
+                    nodoRegla.SetValue(colHdItem, ResourceStrings2.ResourceText03())
                     ' DaylightDelta is the shift added while the rule is in effect, typically
                     ' 01:00.
                     nodoRegla.SetValue(colHdColumn, adjustmentRule.DaylightDelta)
@@ -162,22 +162,22 @@ Partial Friend Class TimeZoneForm
                     If Not starting.IsFixedDateRule Then
 
                         Dim nodoRuleInicio As DevExpress.XtraTreeList.Nodes.TreeListNode = lstCarga.AppendNode(Nothing, nodoHijo)
-                        nodoRuleInicio.SetValue(colHdItem, ak.sv())
-                        nodoRuleInicio.SetValue(colHdColumn, String.Format(ak.ss(), starting.TimeOfDay, starting.DayOfWeek, starting.Week, MonthName(starting.Month, False)))
+                        nodoRuleInicio.SetValue(colHdItem, ResourceStrings2.ResourceText09())
+                        nodoRuleInicio.SetValue(colHdColumn, String.Format(ResourceStrings2.ResourceText06(), starting.TimeOfDay, starting.DayOfWeek, starting.Week, MonthName(starting.Month, False)))
 
                         Dim nodoRuleFin As DevExpress.XtraTreeList.Nodes.TreeListNode = lstCarga.AppendNode(Nothing, nodoHijo)
-                        nodoRuleFin.SetValue(colHdItem, ak.su())
-                        nodoRuleFin.SetValue(colHdColumn, String.Format(ak.ss(), ending.TimeOfDay, ending.DayOfWeek, ending.Week, MonthName(ending.Month, False)))
+                        nodoRuleFin.SetValue(colHdItem, ResourceStrings2.ResourceText08())
+                        nodoRuleFin.SetValue(colHdColumn, String.Format(ResourceStrings2.ResourceText06(), ending.TimeOfDay, ending.DayOfWeek, ending.Week, MonthName(ending.Month, False)))
 
                     Else
 
                         Dim nodoRuleInicio As DevExpress.XtraTreeList.Nodes.TreeListNode = lstCarga.AppendNode(Nothing, nodoHijo)
-                        nodoRuleInicio.SetValue(colHdItem, ak.sv())
-                        nodoRuleInicio.SetValue(colHdColumn, String.Format(ak.sr(), starting.TimeOfDay, starting.Day, MonthName(starting.Month, False)))
+                        nodoRuleInicio.SetValue(colHdItem, ResourceStrings2.ResourceText09())
+                        nodoRuleInicio.SetValue(colHdColumn, String.Format(ResourceStrings2.ResourceText05(), starting.TimeOfDay, starting.Day, MonthName(starting.Month, False)))
 
                         Dim nodoRuleFin As DevExpress.XtraTreeList.Nodes.TreeListNode = lstCarga.AppendNode(Nothing, nodoHijo)
-                        nodoRuleFin.SetValue(colHdItem, ak.su())
-                        nodoRuleFin.SetValue(colHdColumn, String.Format(ak.sr(), ending.TimeOfDay, ending.Day, MonthName(ending.Month, False)))
+                        nodoRuleFin.SetValue(colHdItem, ResourceStrings2.ResourceText08())
+                        nodoRuleFin.SetValue(colHdColumn, String.Format(ResourceStrings2.ResourceText05(), ending.TimeOfDay, ending.Day, MonthName(ending.Month, False)))
                     End If
                 Next
 
