@@ -17,6 +17,11 @@ Namespace DevExpress.XtraLayout
         Public Property AllowCustomization As Boolean = True
         Public ReadOnly Property OptionsCustomizationForm As New OptionsCustomizationForm()
 
+        ' Fixed positions can fall outside a smaller window: scrolling keeps every control reachable.
+        Public Sub New()
+            AutoScroll = True
+        End Sub
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
