@@ -3,7 +3,7 @@ Friend NotInheritable Class AppInfo
     ''' <summary>
     ''' Joins only the major and minor version parts; build and revision are left out.
     ''' </summary>
-    Private Shared s_versionText As String = String.Join(StringTable.aia(1150579027), New Object() {ProductInfo.Info.Version.Major, ProductInfo.Info.Version.Minor})
+    Private Shared s_versionText As String = String.Join(StringTable.aia(1150579027), New Object() {My.Application.Info.Version.Major, My.Application.Info.Version.Minor})
     ''' <summary>
     ''' Initializers run in declaration order; s_versionText must stay above this field or the
     ''' version is left out.

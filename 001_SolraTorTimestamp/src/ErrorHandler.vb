@@ -17,7 +17,7 @@ Friend NotInheritable Class ErrorHandler
         End If
     End Sub
 
-    Friend Shared Sub RegisterGlobalHandlers(app As ApplicationHost)
+    Friend Shared Sub RegisterGlobalHandlers(app As ApplicationServices.WindowsFormsApplicationBase)
         AddHandler Application.ThreadException,
             New ThreadExceptionEventHandler(
                 Sub(s, e)
@@ -87,3 +87,21 @@ Friend NotInheritable Class ErrorHandler
         End Try
     End Sub
 End Class
+
+''' <summary>
+''' A parameterless callback, marshalled onto the UI thread by ShowMessageDialog.
+''' </summary>
+Friend Delegate Sub VoidHandler()
+
+''' <summary>
+''' Where an error was caught; ExceptionLogger writes the value as the event id.
+''' </summary>
+Friend Enum ErrorCode
+    StartupFailed = 1
+    ShutdownFailed = 2
+    ApplicationThreadException = 3
+    AppDomainUnhandledException = 4
+    UnhandledException = 5
+    UnobservedTaskException = 6
+    SecurityException = 7
+End Enum

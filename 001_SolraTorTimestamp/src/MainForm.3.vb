@@ -38,12 +38,12 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub EditSessionDialog(sender As Object, e As EventArgs)
-        Using dialog As New EditDialog()
+        Using dialog As New TimeZonePickerForm()
             ' The dialog opens with the currently stored id preselected.
             dialog.SetSelectedId(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
             If dialog.ShowDialog(Me) = DialogResult.OK Then
-                GetNameTextEdit().Text = dialog.GetSelectedName()
-                GetNameEdit().Text = dialog.GetSelectedName()
+                GetNameTextEdit().Text = dialog.GetSelectedDisplayName()
+                GetNameEdit().Text = dialog.GetSelectedDisplayName()
                 ' The setting and the new TimeZoneWrapper take the same selected id, so the stored
                 ' id and _session stay in step.
                 SingletonBase(Of AppSettings).Instance.SetTimeZoneId(dialog.GetSelectedId())
@@ -85,7 +85,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The title format receives the product name as argument 0 and "Major<separator>Minor" as
         ' argument 1.
-        Me.Text = String.Format(StringTable.GetString(1150577760), Application.ProductName, String.Join(StringTable.GetString(1150579027), New Object() {ProductInfo.Info.Version.Major, ProductInfo.Info.Version.Minor}))
+        Me.Text = String.Format(StringTable.GetString(1150577760), Application.ProductName, String.Join(StringTable.GetString(1150579027), New Object() {My.Application.Info.Version.Major, My.Application.Info.Version.Minor}))
 
         ' Customization is turned off so users cannot rearrange bars or layout items at run time.
         GetBarManager().AllowCustomization = False
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub ShowAboutForm(sender As Object, e As ItemClickEventArgs)
-        Using updateDialog As New UpdateForm()
+        Using updateDialog As New AboutForm()
             updateDialog.ShowDialog()
         End Using
     End Sub

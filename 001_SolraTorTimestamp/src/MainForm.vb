@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub AddItem_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles AddItem.ItemClick
         ' A form shown with ShowDialog is not disposed when it closes, so Using disposes it once
         ' the modal dialog returns.
-        Using dialog As New n()
+        Using dialog As New AboutForm()
             dialog.ShowDialog(Me)
         End Using
     End Sub

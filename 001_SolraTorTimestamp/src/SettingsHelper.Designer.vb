@@ -5,7 +5,7 @@ Friend Module SettingsHelper
     <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")> _
     Friend ReadOnly Property Settings() As My.MySettings
         Get
-            Return My.MySettings.GetInstance()
+            Return My.MySettings.Default
         End Get
     End Property
 End Module

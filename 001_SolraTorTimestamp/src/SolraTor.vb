@@ -162,9 +162,9 @@ Partial Friend NotInheritable Class MainForm
 			Dim focusedTab As String = GetTabPane().SelectedPage.Name
 
 			Select Case focusedTab
-				Case LayoutControlItemAspects.Name
+				Case ListPage.Name
 					GetGridView().CopyToClipboard()
-				Case LayoutControlItemTimestamp.Name
+				Case DetailPage.Name
 					GetDetailGridView().CopyToClipboard()
 			End Select
 

@@ -1,0 +1,114 @@
+Partial Friend NotInheritable Class MainForm
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    ' The controls the handlers reach: each accessor returns the designer field of its name; the
+    ' type combo is the decoder's input-type combo, CategoryComboBox.
+
+    Private Function GetGridControl() As DevExpress.XtraGrid.GridControl
+        Return GridControl
+    End Function
+
+    Private Function GetGridView() As DevExpress.XtraGrid.Views.Grid.GridView
+        Return GridView
+    End Function
+
+    Private Function GetDetailGrid() As DevExpress.XtraGrid.GridControl
+        Return DetailGrid
+    End Function
+
+    Private Function GetDetailGridView() As DevExpress.XtraGrid.Views.Grid.GridView
+        Return DetailGridView
+    End Function
+
+    Private Function GetTabPane() As DevExpress.XtraBars.Navigation.TabPane
+        Return TabPane
+    End Function
+
+    Private Function GetDateTextEdit() As DevExpress.XtraEditors.TextEdit
+        Return DateTextEdit
+    End Function
+
+    Private Function GetSearchEdit() As DevExpress.XtraEditors.TextEdit
+        Return SearchEdit
+    End Function
+
+    Private Function GetNameTextEdit() As DevExpress.XtraEditors.TextEdit
+        Return NameTextEdit
+    End Function
+
+    Private Function GetNameEdit() As DevExpress.XtraEditors.TextEdit
+        Return NameEdit
+    End Function
+
+    Private Function GetSortCombo() As DevExpress.XtraEditors.ComboBoxEdit
+        Return SortCombo
+    End Function
+
+    Private Function GetPeriodComboBox() As DevExpress.XtraEditors.ComboBoxEdit
+        Return PeriodComboBox
+    End Function
+
+    Private Function GetFilterCombo() As DevExpress.XtraEditors.ComboBoxEdit
+        Return FilterCombo
+    End Function
+
+    Private Function GetSearchButton() As DevExpress.XtraEditors.SimpleButton
+        Return SearchButton
+    End Function
+
+    Private Function GetFirstButton() As DevExpress.XtraEditors.SimpleButton
+        Return FirstButton
+    End Function
+
+    Private Function GetBarManager() As DevExpress.XtraBars.BarManager
+        Return BarManager
+    End Function
+
+    Private Function GetNavBar() As DevExpress.XtraBars.Bar
+        Return NavBar
+    End Function
+
+    Private Function GetMainLayout() As DevExpress.XtraLayout.LayoutControl
+        Return MainLayout
+    End Function
+
+    Private Function GetFilterLayout() As DevExpress.XtraLayout.LayoutControl
+        Return FilterLayout
+    End Function
+
+    Private Function GetContextMenu() As DevExpress.XtraBars.PopupMenu
+        Return ContextMenu
+    End Function
+
+    Private Function GetExportSubItem() As DevExpress.XtraBars.BarSubItem
+        Return ExportSubItem
+    End Function
+
+    Private Function GetExportItem() As DevExpress.XtraBars.BarButtonItem
+        Return ExportItem
+    End Function
+
+    Private Function GetExportButtonItem() As DevExpress.XtraBars.BarButtonItem
+        Return ExportButtonItem
+    End Function
+
+    Private Function GetPrintButtonItem() As DevExpress.XtraBars.BarButtonItem
+        Return PrintButtonItem
+    End Function
+
+    Private Function GetApplyFilterItem() As DevExpress.XtraBars.BarButtonItem
+        Return ApplyFilterItem
+    End Function
+
+    Private Function GetCloseItem() As DevExpress.XtraBars.BarButtonItem
+        Return CloseItem
+    End Function
+
+    Private Function GetDeleteItem() As DevExpress.XtraBars.BarButtonItem
+        Return DeleteItem
+    End Function
+
+    Private Function GetTypeCombo() As DevExpress.XtraEditors.ComboBoxEdit
+        Return CategoryComboBox
+    End Function
+End Class
