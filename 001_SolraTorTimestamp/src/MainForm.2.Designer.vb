@@ -1381,6 +1381,6 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents SpacerThirteen As DevExpress.XtraLayout.EmptySpaceItem
     Friend WithEvents SummaryPage As DevExpress.XtraBars.Navigation.TabNavigationPage
     Friend WithEvents ToolBar As DevExpress.XtraBars.Bar
-    Friend WithEvents ContextMenu As DevExpress.XtraBars.PopupMenu
+    Friend Shadows WithEvents ContextMenu As DevExpress.XtraBars.PopupMenu
 
 End Class

@@ -59,7 +59,7 @@ Private Sub DetailGridView_Layout(sender As Object, e As EventArgs) Handles Deta
     Next
 End Sub
 
-Private Sub DetailExportItem_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles DetailExportItem.ItemClick
+Private Sub DetailExportItem_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles CloseItem.ItemClick
     ' Assigning ActiveFilterString replaces the whole active filter, so any filter the user built
     ' in the grid is discarded.
     DetailGridView.ActiveFilterString = StringTable.aia(1150577709)

@@ -20,15 +20,15 @@ Partial Friend NotInheritable Class MainForm
         End Get
     End Property
 
-    Private Sub SetInitialText(sender As Object, e As EventArgs)
+    Private Sub SetInitialText(sender As Object, e As EventArgs) Handles RunButton.Click
         GetPeriodComboBox().Text = StringTable.GetString(1150578101)
     End Sub
 
-    Private Sub HandleRefreshClick(sender As Object, e As EventArgs)
+    Private Sub HandleRefreshClick(sender As Object, e As EventArgs) Handles FirstButton.Click
         OnParseDateClicked()
     End Sub
 
-    Private Sub LoadSessionIntoEditors(sender As Object, e As EventArgs)
+    Private Sub LoadSessionIntoEditors(sender As Object, e As EventArgs) Handles AddButton2.Click, RemoveButton.Click
         ' The stored time zone id is taken from the new wrapper, so settings match _session from
         ' the first load.
         _session = New TimeZoneWrapper(AppInfo.GetFooter())
@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class MainForm
         GetNameEdit().Text = _session.GetDisplayName()
     End Sub
 
-    Private Sub EditSessionDialog(sender As Object, e As EventArgs)
+    Private Sub EditSessionDialog(sender As Object, e As EventArgs) Handles AddButton.Click, SecondButton.Click
         Using dialog As New TimeZonePickerForm()
             ' The dialog opens with the currently stored id preselected.
             dialog.SetSelectedId(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
@@ -52,7 +52,7 @@ Partial Friend NotInheritable Class MainForm
         End Using
     End Sub
 
-    Private Sub FormatDateFromText(sender As Object, e As EventArgs)
+    Private Sub FormatDateFromText(sender As Object, e As EventArgs) Handles FilterCombo.SelectedIndexChanged
         ' The combo text is stored first, because the value read back from GetServerUrl is the
         ' format string used for the date below, for SetCurrentDateText and for the encoder tab.
         SingletonBase(Of AppSettings).Instance.SetServerUrl(GetFilterCombo().Text)
@@ -64,7 +64,7 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ClearErrorText(sender As Object, e As EventArgs)
+    Private Sub ClearErrorText(sender As Object, e As EventArgs) Handles CategoryComboBox.SelectedIndexChanged
         GetDateTextEdit().ErrorText = String.Empty
     End Sub
 
@@ -103,14 +103,14 @@ Partial Friend NotInheritable Class MainForm
         GetDateTextEdit().Select()
     End Sub
 
-    Private Sub SizeFilterBuilderForm(sender As Object, e As DevExpress.XtraGrid.Views.Base.FilterControlEventArgs)
+    Private Sub SizeFilterBuilderForm(sender As Object, e As DevExpress.XtraGrid.Views.Base.FilterControlEventArgs) Handles GridView.FilterEditorCreated, DetailGridView.FilterEditorCreated
         Dim screenBounds = Screen.PrimaryScreen.Bounds
         ' The builder form is sized to the primary screen divided by 2.5, so 1920x1080 gives
         ' 768x432. The cast assumes the form hosting the filter builder is an XtraForm.
         CType(e.FilterBuilder.FindForm, XtraForm).Size = New Drawing.Size(CInt(screenBounds.Width / 2.5), CInt(screenBounds.Height / 2.5))
     End Sub
 
-    Private Sub CopyCellOnControlC(sender As Object, e As KeyEventArgs)
+    Private Sub CopyCellOnControlC(sender As Object, e As KeyEventArgs) Handles GridView.KeyDown, DetailGridView.KeyDown
         Dim view = DirectCast(sender, GridView)
         If e.Control Then
             If e.KeyCode = Keys.C Then
@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub DisableFilterOnColumn(sender As Object, e As EventArgs)
+    Private Sub DisableFilterOnColumn(sender As Object, e As EventArgs) Handles GridView.Layout
         Dim view = DirectCast(sender, GridView)
         For Each column As GridColumn In view.Columns
             ' AbsoluteIndex is the position in the Columns collection, counted from zero, not the
@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class MainForm
         Next
     End Sub
 
-    Private Sub ShowRowPopupMenu(sender As Object, e As DevExpress.XtraGrid.Views.Grid.PopupMenuShowingEventArgs)
+    Private Sub ShowRowPopupMenu(sender As Object, e As DevExpress.XtraGrid.Views.Grid.PopupMenuShowingEventArgs) Handles GridView.PopupMenuShowing, DetailGridView.PopupMenuShowing
         If e.HitInfo.InRow Then
             Dim view = TryCast(sender, GridView)
             ' The row under the cursor is focused and selected before the menu opens, so menu
@@ -155,17 +155,17 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub CloseForm(sender As Object, e As ItemClickEventArgs)
+    Private Sub CloseForm(sender As Object, e As ItemClickEventArgs) Handles SaveItem.ItemClick
         Close()
     End Sub
 
-    Private Sub ShowAboutForm(sender As Object, e As ItemClickEventArgs)
+    Private Sub ShowAboutForm(sender As Object, e As ItemClickEventArgs) Handles OpenDialogItem.ItemClick
         Using updateDialog As New AboutForm()
             updateDialog.ShowDialog()
         End Using
     End Sub
 
-    Private Sub UpdateButtonsForPage(sender As Object, e As EventArgs)
+    Private Sub UpdateButtonsForPage(sender As Object, e As EventArgs) Handles ExportMenu.Popup
         ' Any exception, such as SelectedPage being Nothing, is swallowed, and the toolbar keeps
         ' whatever state it already had.
         Try
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class MainForm
 
                     ' The filter-clearing menu item is enabled only while this grid has an active
                     ' filter string.
-                    ContextCloseItem.Enabled = Not String.IsNullOrEmpty(GetGridView().ActiveFilterString)
+                    ClearFilterItem.Enabled = Not String.IsNullOrEmpty(GetGridView().ActiveFilterString)
 
                 Case StringTable.GetString(1150576369)
                     If GetDetailGridView().RowCount > 0 Then
@@ -200,14 +200,14 @@ Partial Friend NotInheritable Class MainForm
                         GetPrintButtonItem().Enabled = False
                     End If
 
-                    ContextCloseItem.Enabled = Not String.IsNullOrEmpty(GetDetailGridView().ActiveFilterString)
+                    ClearFilterItem.Enabled = Not String.IsNullOrEmpty(GetDetailGridView().ActiveFilterString)
             End Select
         Catch
 
         End Try
     End Sub
 
-    Private Sub RunPageCommands(sender As Object, e As ItemClickEventArgs)
+    Private Sub RunPageCommands(sender As Object, e As ItemClickEventArgs) Handles ExportItem.ItemClick
         Try
             Select Case GetTabPane().SelectedPage.Name
                 Case StringTable.GetString(1150576165)
@@ -220,33 +220,33 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub ApplyDefaultFilter(sender As Object, e As ItemClickEventArgs)
+    Private Sub ApplyDefaultFilter(sender As Object, e As ItemClickEventArgs) Handles ApplyFilterItem.ItemClick
         ' The format string receives the stored start date as argument 0 and the end date as
         ' argument 1.
         GetGridView().ActiveFilterString = String.Format(StringTable.GetString(1150577745), SingletonBase(Of AppSettings).Instance.GetStartDate(), SingletonBase(Of AppSettings).Instance.GetEndDate())
     End Sub
 
-    Private Sub SetCurrentDateText(sender As Object, e As ItemClickEventArgs)
+    Private Sub SetCurrentDateText(sender As Object, e As ItemClickEventArgs) Handles DeleteItem.ItemClick
         GetSearchEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetServerUrl())
     End Sub
 
-    Private Sub ShowOptionsForm(sender As Object, e As ItemClickEventArgs) Handles ContextPrintItem.ItemClick
+    Private Sub ShowOptionsForm(sender As Object, e As ItemClickEventArgs) Handles RefreshItem.ItemClick
         Using dateRangeForm As New DateRangeDialog()
             dateRangeForm.ShowDialog()
         End Using
     End Sub
 
-    Private Sub ClearActiveFilter(sender As Object, e As ItemClickEventArgs) Handles ContextCloseItem.ItemClick
+    Private Sub ClearActiveFilter(sender As Object, e As ItemClickEventArgs) Handles ClearFilterItem.ItemClick
         GetGridView().ActiveFilter.Clear()
     End Sub
 
-    Private Sub ShowLogForm(sender As Object, e As ItemClickEventArgs)
+    Private Sub ShowLogForm(sender As Object, e As ItemClickEventArgs) Handles ReportItem.ItemClick
         Using timeZoneDialog As New TimeZoneForm()
             timeZoneDialog.ShowDialog()
         End Using
     End Sub
 
-    Private Sub RunPageAltCommands(sender As Object, e As ItemClickEventArgs)
+    Private Sub RunPageAltCommands(sender As Object, e As ItemClickEventArgs) Handles ExportButtonItem.ItemClick
         Try
             Select Case GetTabPane().SelectedPage.Name
                 Case StringTable.GetString(1150576165)
@@ -259,11 +259,11 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub RefreshGridView(sender As Object, e As ItemClickEventArgs)
+    Private Sub RefreshGridView(sender As Object, e As ItemClickEventArgs) Handles PrintButtonItem.ItemClick
         CopyActiveGrid()
     End Sub
 
-    Private Sub UpdateToolbarState(sender As Object, e As EventArgs)
+    Private Sub UpdateToolbarState(sender As Object, e As EventArgs) Handles ContextMenu.BeforePopup
         Try
             ' The export submenu is always enabled. The commands inside it are enabled only when
             ' the current page's grid has rows.
@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub ExportGridToExcel(sender As Object, e As ItemClickEventArgs)
+    Private Sub ExportGridToExcel(sender As Object, e As ItemClickEventArgs) Handles ClearItem.ItemClick
         ' If the selected page matches neither name, view stays Nothing and the export call fails
         ' inside the Try, so the message box below reports it.
         Dim view As GridView = Nothing
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub ExportGridToPdf(sender As Object, e As ItemClickEventArgs)
+    Private Sub ExportGridToPdf(sender As Object, e As ItemClickEventArgs) Handles RefreshItem2.ItemClick
         Dim view As GridView = Nothing
 
         Try
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenProjectLink(sender As Object, e As ItemClickEventArgs)
+    Private Sub OpenProjectLink(sender As Object, e As ItemClickEventArgs) Handles PrintItem.ItemClick
         Try
             Process.Start(AppInfo.GetTitle())
         Catch
@@ -380,7 +380,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnTabPageChanged(sender As Object, e As EventArgs)
+    Private Sub OnTabPageChanged(sender As Object, e As EventArgs) Handles TabPane.SelectedPageChanged
         Dim currentTabName As String = DirectCast(sender, TabPane).SelectedPage.Name
         Select Case currentTabName
             Case StringTable.GetString(1150576165)

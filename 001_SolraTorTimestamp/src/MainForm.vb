@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class MainForm
     ''' Runs each time the File menu opens, so export is enabled only if the grid on the selected
     ''' tab page has rows at that moment.
     ''' </summary>
-    Private Sub FileMenu_Popup(sender As Object, e As EventArgs) Handles FileMenu.Popup
+    Private Sub FileMenu_Popup(sender As Object, e As EventArgs) Handles ActionMenu.Popup
         Try
             ' A page matching neither case, or any exception here, leaves the export item as it
             ' was and the menu still opens.
@@ -70,17 +70,17 @@ Partial Friend NotInheritable Class MainForm
         End Using
     End Sub
 
-    Private Sub CategoryComboBox_TextChanged(sender As Object, e As EventArgs) Handles CategoryComboBox.TextChanged
+    Private Sub CategoryComboBox_TextChanged(sender As Object, e As EventArgs) Handles PeriodComboBox.TextChanged
         Try
             ' Clear any earlier error first, so that a valid format removes the error mark.
-            CategoryComboBox.ErrorText = String.Empty
+            PeriodComboBox.ErrorText = String.Empty
             ' The combo text is used as a DateTime format string; "yyyy-MM-dd" shows a four-digit
             ' year with a two-digit month and day, and an invalid format throws.
-            NameTextBox.Text = DateTime.Now.ToString(CategoryComboBox.Text)
+            TitleTextEdit.Text = DateTime.Now.ToString(PeriodComboBox.Text)
         Catch ex As Exception
             ' Blank the name so an older date is not shown next to the error.
-            NameTextBox.Text = String.Empty
-            CategoryComboBox.ErrorText = StringTable.aia(1150578055)
+            TitleTextEdit.Text = String.Empty
+            PeriodComboBox.ErrorText = StringTable.aia(1150578055)
         End Try
     End Sub
 End Class

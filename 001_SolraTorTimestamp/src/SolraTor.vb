@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class MainForm
 	''' The search button stays disabled while the input is empty, so a conversion never starts
 	''' without text.
 	''' </summary>
-	Private Sub OnInputTextChanged(sender As Object, e As EventArgs)
+	Private Sub OnInputTextChanged(sender As Object, e As EventArgs) Handles DateTextEdit.TextChanged
 		GetDateTextEdit().ErrorText = String.Empty
 
 		If String.IsNullOrEmpty(GetDateTextEdit().Text) Then
@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class MainForm
 	''' Filters keystrokes by the selected input format. Control characters such as backspace always
 	''' pass, and setting Handled drops the character.
 	''' </summary>
-	Private Sub OnInputKeyPress(sender As Object, e As KeyPressEventArgs)
+	Private Sub OnInputKeyPress(sender As Object, e As KeyPressEventArgs) Handles DateTextEdit.KeyPress
 		Dim edit = CType(sender, TextEdit)
 
 		If Not Char.IsControl(e.KeyChar) Then
@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class MainForm
 			End Select
 		End If
 	End Sub
-	Private Sub OnHexInputTextChanged(sender As Object, e As EventArgs)
+	Private Sub OnHexInputTextChanged(sender As Object, e As EventArgs) Handles SearchEdit.TextChanged
 		GetSearchEdit().ErrorText = String.Empty
 
 		If String.IsNullOrEmpty(GetSearchEdit().Text) Then
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class MainForm
 #End Region
 
 #Region "Public Subs"
-	Private Sub OnConvertClicked()
+	Private Sub OnConvertClicked() Handles SearchButton.Click
 		' Options are saved first, so the current selections persist even when validation fails.
 		SaveOptions()
 
@@ -316,8 +316,10 @@ Partial Friend NotInheritable Class MainForm
 
 		' A column named Category must exist. It is sorted, grouped and filtered by the
 		' Description field.
-		GetGridView().Columns.ColumnByName("Category").FieldNameSortGroup = "Description"
-		GetGridView().Columns.ColumnByName("Category").OptionsFilter.FilterBySortField = DefaultBoolean.True
+		If GetGridView().Columns.ColumnByName("Category") IsNot Nothing Then
+			GetGridView().Columns.ColumnByName("Category").FieldNameSortGroup = "Description"
+			GetGridView().Columns.ColumnByName("Category").OptionsFilter.FilterBySortField = DefaultBoolean.True
+		End If
 
 		GetGridView().OptionsView.FilterCriteriaDisplayStyle = DevExpress.XtraEditors.FilterCriteriaDisplayStyle.Text
 

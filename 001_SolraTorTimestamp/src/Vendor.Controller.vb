@@ -45,7 +45,7 @@ Partial Friend NotInheritable Class MainForm
     ''' Saves the grid on the selected tab page to a text file the user picks, and remembers the
     ''' chosen folder for the next save.
     ''' </summary>
-    Private Sub ExportGridToText(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles ContextDeleteItem.ItemClick
+    Private Sub ExportGridToText(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles TextExportItem.ItemClick
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView
         Dim pageName As String
         Try
