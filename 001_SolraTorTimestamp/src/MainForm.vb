@@ -46,7 +46,7 @@ Partial Friend NotInheritable Class MainForm
             Select Case CType(TabPane.SelectedPage, Control).Name
                 Case StringTable.aia(1150576165)
                     ' RowCount counts the rows the view shows.
-                    If ItemsGridView.RowCount > 0 Then
+                    If GridView.RowCount > 0 Then
                         GetExportSubItem.Enabled = True
                     Else
                         GetExportSubItem.Enabled = False
