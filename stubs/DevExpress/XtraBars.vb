@@ -2,7 +2,6 @@
 Imports System.Collections.ObjectModel
 Imports System.ComponentModel
 Imports DevExpress.Utils
-Imports DevExpress.XtraBars.Navigation
 
 Namespace DevExpress.XtraBars
     Public Enum BarDockStyle

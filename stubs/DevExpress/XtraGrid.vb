@@ -453,8 +453,13 @@ Namespace DevExpress.XtraGrid.Views.Grid
             _filling = False
         End Sub
 
+        ''' <summary>A cell the user picks becomes the focus; a move the DataGridView makes by itself (on creation) is undone.</summary>
         Friend Sub OnCurrentCellChanged(grid As DataGridView)
             If _filling OrElse grid.CurrentCell Is Nothing Then Return
+            If Not grid.Focused AndAlso Control.MouseButtons = MouseButtons.None Then
+                If grid.IsHandleCreated Then grid.BeginInvoke(New MethodInvoker(AddressOf ShowFocus))
+                Return
+            End If
             _focusedRow = grid.CurrentCell.RowIndex
             _focusedColumn = CType(grid.Columns(grid.CurrentCell.ColumnIndex).Tag, GridColumn)
             _selected.Clear()
