@@ -57,6 +57,16 @@ Namespace DevExpress.XtraEditors
                 Return FormShowMode.Default
             End Get
         End Property
+
+        ' Controls keep their designer pixels: Mono's font metrics would otherwise scale them past the window.
+        Protected Overrides Sub ScaleControl(factor As SizeF, specified As BoundsSpecified)
+        End Sub
+
+        Protected Overrides ReadOnly Property ScaleChildren As Boolean
+            Get
+                Return False
+            End Get
+        End Property
     End Class
 
     Public NotInheritable Class XtraMessageBox

@@ -17,7 +17,6 @@ Namespace DevExpress.XtraLayout
         Public Property AllowCustomization As Boolean = True
         Public ReadOnly Property OptionsCustomizationForm As New OptionsCustomizationForm()
 
-        ' Fixed positions can fall outside a smaller window: scrolling keeps every control reachable.
         Public Sub New()
             AutoScroll = True
         End Sub
@@ -25,7 +24,9 @@ Namespace DevExpress.XtraLayout
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
+        ' The designer size is the least the content takes: a smaller window scrolls instead of squeezing it.
         Public Sub EndInit() Implements ISupportInitialize.EndInit
+            AutoScrollMinSize = Size
         End Sub
     End Class
 
