@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class CoreTests
 
-    Private Shared ReadOnly Zone As New TimeZoneWrapper("FT.UTC.ZoneInfo.tz")
+    Private Shared ReadOnly Zone As New TimeZoneWrapper(StringDecoder.GetString(705279213))
     Private Const Pattern As String = "yyyy-MM-dd HH:mm:ss"
 
     ' OnConvertClicked: validate, read the value, decode it into rows.

@@ -11,11 +11,11 @@ Friend NotInheritable Class TimeZoneWrapper
     ''' </summary>
     ''' <param name="id">The id.</param>
     Public Sub New(ByVal id As String)
-        ' This id selects a built-in UTC zone with zero offset and no daylight rules instead of a
+        ' The picker's built-in UTC id selects a zone with zero offset and no daylight rules instead of a
         ' system lookup. It is the only case where regionSupported becomes false.
-        If id = "FT.UTC.ZoneInfo.tz" Then
+        If id = StringDecoder.GetString(705279213) Then
             regionSupported = False
-            ft = TimeZoneInfo.CreateCustomTimeZone("FT.UTC.ZoneInfo.tz", New TimeSpan(0, 0, 0), "UTC/GMT", "UTC/GMT")
+            ft = TimeZoneInfo.CreateCustomTimeZone(StringDecoder.GetString(705279213), New TimeSpan(0, 0, 0), "UTC/GMT", "UTC/GMT")
         Else
             Try
                 ft = TimeZoneInfo.FindSystemTimeZoneById(id)
@@ -77,7 +77,7 @@ Friend NotInheritable Class TimeZoneWrapper
     Public Shared Function GetDisplayNameById(ByVal input As String) As String
         ' The built-in UTC id is answered without a lookup. Any lookup failure, including a null
         ' id, returns an empty string.
-        If input = "FT.UTC.ZoneInfo.tz" Then Return "UTC/GMT"
+        If input = StringDecoder.GetString(705279213) Then Return "UTC/GMT"
         Try
             Dim tz As TimeZoneInfo = TimeZoneInfo.FindSystemTimeZoneById(input)
             Return tz.DisplayName
