@@ -15,12 +15,7 @@ Namespace Extensions
         ''' </summary>
         <Extension()>
         Public Function IsHexDigit(value As Char) As Boolean
-            Select Case value
-                Case "0"c To "9"c, "A"c To "F"c, "a"c To "f"c
-                    Return True
-                Case Else
-                    Return False
-            End Select
+            Return Uri.IsHexDigit(value)
         End Function
 
     End Module
