@@ -32,6 +32,13 @@ Public Class DialogTests
         Using form As New TimeZonePickerForm()
             form.SetSelectedId(stored)
             form.Show()
+            ' Its size on a 1920x1080 screen: the buttons stay below the tree and inside the layout.
+            form.Size = New Drawing.Size(873, 491)
+            Application.DoEvents()
+            For Each button As Control In {form.OkButton, form.CancelDialogButton, form.LocalButton, form.UtcButton}
+                Assert.False(form.TimeZoneTree.Bounds.IntersectsWith(button.Bounds), button.Name)
+                Assert.True(form.LayoutControl.ClientRectangle.Contains(button.Bounds), button.Name)
+            Next
             Dim rows = form.TimeZoneTree.Nodes.ToList()
             Assert.Equal(zones.Count + 1, rows.Count)
             Assert.Equal(stored, form.TimeZoneTree.FocusedNode.Tag)

@@ -24,9 +24,12 @@ Namespace DevExpress.XtraLayout
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
-        ' The designer size is the least the content takes: a smaller window scrolls instead of squeezing it.
+        ' The child controls keep their designer place and size: no anchor stretches one over another or
+        ' squeezes it, and a window smaller than the content scrolls.
         Public Sub EndInit() Implements ISupportInitialize.EndInit
-            AutoScrollMinSize = Size
+            For Each child As Control In Controls
+                child.Anchor = AnchorStyles.Top Or AnchorStyles.Left
+            Next
         End Sub
     End Class
 
