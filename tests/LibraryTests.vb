@@ -27,6 +27,8 @@ Public Class LibraryTests
         Assert.Equal(&H3412US, Hex.SwapEndian(&H1234US))
         Assert.Equal(&H44332211UI, Hex.SwapEndian(&H11223344UI))
         Assert.Equal(New Byte() {3, 2, 1}, Hex.SwapEndian(New Byte() {1, 2, 3}))
+        ' The pattern matches just after the bytes.
+        Assert.Equal(5, Text.RegularExpressions.Regex.Match("abc" & Chr(10) & Chr(11) & "z", Hex.ToRegex(New Byte() {&HA, &HB})).Index)
     End Sub
 
     <Fact>
@@ -127,6 +129,10 @@ Public Class LibraryTests
             DebugHelper.DumpData(folder, "a.bin", New Byte() {1, 2})
             Assert.Equal(New Byte() {1, 2}, File.ReadAllBytes(Path.Combine(folder, "a.bin")))
             Assert.StartsWith(Path.Combine(folder, "Debug."), DebugHelper.GetLogFullPath(folder))
+            Using reader As New BinaryReader(New MemoryStream(Enumerable.Range(0, 200).Select(Function(i) CByte(i)).ToArray()))
+                DebugHelper.DumpBytes(reader, 100, 8, Path.Combine(folder, "dump.txt"))
+            End Using
+            Assert.Equal("5C 5D 5E 5F 60 61 62 63 64 65 66 67, 100", File.ReadAllLines(Path.Combine(folder, "dump.txt")).Single())
         Finally
             Directory.Delete(folder, True)
         End Try
@@ -149,8 +155,7 @@ Public Class LibraryTests
         Using c As New AesCrypto("password", Encoding.ASCII.GetBytes("saltsalt"))
             Dim cipher As Byte() = c.EncryptBytes(Plain)
             Assert.Equal(32, cipher.Length)
-            ' The result keeps the ciphertext's length; the plaintext comes first.
-            Assert.Equal(Plain, c.DecryptBytes(cipher).Take(Plain.Length).ToArray())
+            Assert.Equal(Plain, c.DecryptBytes(cipher))
         End Using
     End Sub
 
@@ -182,7 +187,7 @@ Public Class LibraryTests
             cipher = tdes.CreateEncryptor().TransformFinalBlock(Plain, 0, Plain.Length)
         End Using
         Using c As New TripleDESCrypto(key, iv)
-            Assert.Equal(Plain, c.DecryptBytes(cipher).Take(Plain.Length).ToArray())
+            Assert.Equal(Plain, c.DecryptBytes(cipher))
         End Using
     End Sub
 

@@ -343,7 +343,7 @@ Public Class BitConverter
         If buffer Is Nothing OrElse buffer.Length = 0 Then Return String.Empty
         ' The pattern is wrapped in a lookbehind, so a match is zero-width and sits just after
         ' the byte sequence.
-        Return String.Format("(?<={0})", System.BitConverter.ToString(buffer).Replace("-", "\x"))
+        Return String.Format("(?<=\x{0})", System.BitConverter.ToString(buffer).Replace("-", "\x"))
     End Function
 
     ''' <summary>

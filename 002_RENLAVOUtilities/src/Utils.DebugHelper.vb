@@ -32,7 +32,7 @@ Public Class DebugHelper
 		' Reads count bytes before offset plus 4 from offset. For example, offset 100 and count 8
 		' give bytes 92 to 103. Near the end of the stream fewer bytes are read.
 		br.BaseStream.Seek(offset - count, SeekOrigin.Begin)
-		Dim val As String = BitConverter.ToString(br.ReadBytes(count + 4)).Replace("-"c, " "c) & ", " & offset
+		Dim val As String = System.BitConverter.ToString(br.ReadBytes(count + 4)).Replace("-"c, " "c) & ", " & offset
 		Using sw As StreamWriter = IO.File.AppendText(outFile)
 			sw.WriteLine(val)
 		End Using

@@ -52,10 +52,10 @@ Namespace Cryptography
       Using memSt As New MemoryStream(buffer)
         Using aesSt As New CryptoStream(memSt, Me.tripleDesProvider.CreateDecryptor(), CryptoStreamMode.Read)
           ' The buffer is sized to the ciphertext length, which is never shorter than the
-          ' plaintext because padding only adds bytes.
+          ' plaintext because padding only adds bytes; it is cut to the count read.
           Dim decrypt As Byte() = New Byte(CInt((memSt.Length - 1)) + 1 - 1) {}
           Try
-            aesSt.Read(decrypt, 0, CInt(memSt.Length))
+            Array.Resize(decrypt, aesSt.Read(decrypt, 0, CInt(memSt.Length)))
             Return decrypt
           Catch ex As CryptographicException
             Throw
