@@ -51,6 +51,8 @@ Public Class CoreTests
         Assert.Equal("2023-11-14 22:13:21", Rows(Decode(EntryFormat.HexBigEndian, "6553F101"), ValueKind.UnixSeconds)(0))
         Assert.Equal("2023-11-14 22:13:21", Rows(Decode(EntryFormat.HexLittleEndian, "01F15365"), ValueKind.UnixSeconds)(0))
         Assert.Equal("1970-07-03 01:12:05", Rows(Decode(EntryFormat.HexLittleEndian, "6553F100"), ValueKind.UnixSeconds)(0))
+        ' The encoder's own little-endian text: its leading zero byte is the lowest one.
+        Assert.Equal("2023-11-14 22:13:20", Rows(Decode(EntryFormat.HexLittleEndian, "00F15365"), ValueKind.UnixSeconds)(0))
     End Sub
 
     <Fact>
@@ -59,6 +61,8 @@ Public Class CoreTests
         Assert.Equal({"2024-01-22 04:31:50", "2024-01-22 04:31:50"}, entries.Select(Function(e) e.FormattedValue))
         Dim week = Decode(EntryFormat.Text, "24-01 (1 of 7)")
         Assert.Contains(week, Function(e) e.DisplayName = String.Format(DCRes.Global_TimestampLocal, TypeDescriptions.DescribeType(ValueKind.milliseconds_625)) AndAlso e.FormattedValue = "2023-07-01 00:00:00")
+        ' A settings token whose text has no key:value pair is no token.
+        Assert.False(New TokenParser().TryParse("1ABCDEFGH"))
     End Sub
 
     <Fact>
@@ -74,7 +78,7 @@ Public Class CoreTests
 
     <Fact>
     Public Sub Validator_RejectsEmptyBadHexTooLongHexBadNumberAndBadText()
-        Assert.False(New InputValidator(EntryFormat.Numeric).TryValidate("000"))
+        Assert.False(New InputValidator(EntryFormat.Numeric).TryValidate(String.Empty))
         Assert.False(New InputValidator(EntryFormat.HexBigEndian).TryValidate("12G4"))
         Assert.False(New InputValidator(EntryFormat.HexBigEndian).TryValidate(New String("A"c, 18)))
         Assert.True(New InputValidator(EntryFormat.HexBigEndian).TryValidate(New String("A"c, 28)))
@@ -87,6 +91,20 @@ Public Class CoreTests
         Assert.Equal("2023-11-14 22:13:20", Rows(Decode(EntryFormat.HexBigEndian, "07E70B0E160D14"), ValueKind.BinaryDateUtc)(0))
         Assert.Empty(Rows(Decode(EntryFormat.HexLittleEndian, "07E70B0E160D14"), ValueKind.BinaryDateUtc))
         Assert.Empty(Rows(Decode(EntryFormat.HexBigEndian, "6553F101"), ValueKind.BinaryDateUtc))
+    End Sub
+
+    <Fact>
+    Public Sub Dos_CentisecondByteCarriesTheOddSecondAndTheMilliseconds()
+        Dim d As New Date(2000, 1, 1, 12, 0, 37, 500)
+        Assert.Equal("9612602128", Value(Encode(EntryFormat.HexLittleEndian, d), ValueKind.DosCentiTimeDate))
+        Dim name = TypeDescriptions.DescribeType(ValueKind.DosCentiTimeDate)
+        Assert.Equal(d, Decode(EntryFormat.HexLittleEndian, "9612602128").First(Function(e) e.DisplayName.StartsWith(name)).Value)
+    End Sub
+
+    <Fact>
+    Public Sub UnixTime_DateBefore1970_ComesBack()
+        Dim encoded = Value(Encode(EntryFormat.HexBigEndian, New Date(1969, 12, 31, 23, 59, 59)), ValueKind.UnixTime)
+        Assert.Equal("1969-12-31 23:59:59", Rows(Decode(EntryFormat.HexBigEndian, encoded), ValueKind.UnixTime)(0))
     End Sub
 
     <Fact>

@@ -133,6 +133,7 @@ Public Class LibraryTests
                 DebugHelper.DumpBytes(reader, 100, 8, Path.Combine(folder, "dump.txt"))
             End Using
             Assert.Equal("5C 5D 5E 5F 60 61 62 63 64 65 66 67, 100", File.ReadAllLines(Path.Combine(folder, "dump.txt")).Single())
+            Assert.Contains("- Count: 2", DebugHelper.PrintObject(New List(Of Integer) From {1, 2}))
         Finally
             Directory.Delete(folder, True)
         End Try

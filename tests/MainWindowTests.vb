@@ -248,6 +248,9 @@ Public Class MainWindowTests
             Assert.Equal(StringTable.aia(1150577709), form.DetailGridView.ActiveFilterString)
 
             form.TabPane.SelectedPage = form.DetailPage
+            Popup(form, form.ExportMenu)
+            Click(form, form.ClearFilterItem)
+            Assert.Equal(String.Empty, form.DetailGridView.ActiveFilterString)
             form.FilterCombo.SelectedIndex = form.FilterCombo.Properties.Items.IndexOf(AppResources.CultureInfoDisplayName_German_Germany)
             form.SearchEdit.Text = String.Empty
             Click(form, form.DeleteItem)

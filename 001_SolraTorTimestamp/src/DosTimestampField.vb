@@ -117,7 +117,7 @@ Friend NotInheritable Class DosTimestampField
             ' Stored seconds step by two; a centisecond count of 100 or more adds the odd second,
             ' so 18 and 150 give 37.
             Dim second As Integer = (timePart And 31) * 2 + centiseconds \ 100
-            Dim millisecond As Integer = centiseconds Mod 100 * 10
+            Dim millisecond As Integer = (centiseconds Mod 100) * 10
             result = New DateTime(year, month, day, hour, minute, second, millisecond)
         End If
         Return result
@@ -130,7 +130,7 @@ Friend NotInheritable Class DosTimestampField
         End If
         datePart = CUShort(((moment.Year - 1980) << 9 And 65024) Or (moment.Month << 5 And 480) Or (moment.Day And 31))
         timePart = CUShort((moment.Hour << 11 And 63488) Or (moment.Minute << 5 And 2016) Or (moment.Second \ 2 And 31))
-        centiseconds = CByte(moment.Second Mod 2 * 100 + moment.Millisecond \ 10)
+        centiseconds = CByte((moment.Second Mod 2) * 100 + moment.Millisecond \ 10)
     End Sub
 
     Private Function EncodeTimeDate(moment As DateTime) As String

@@ -22,9 +22,9 @@ Friend NotInheritable Class InputValidator
     End Function
 
     Public Function TryValidate(value As String) As Boolean
-        ' Leading zeros are stripped first, so an input of only zeros becomes empty and fails as
-        ' an empty field.
-        Me.fmtValue = RemoveZeros(value)
+        ' Leading zeros are stripped first, down to the last one, so zero stays a value. Hex keeps
+        ' them, as they are bytes of the value (the low ones in little-endian).
+        Me.fmtValue = If(dataType = EntryFormat.HexLittleEndian OrElse dataType = EntryFormat.HexBigEndian, value, RemoveZeros(value))
 
         If String.IsNullOrEmpty(fmtValue) Then
             fmtAdvice = "Campo vacío"
@@ -68,7 +68,7 @@ Friend NotInheritable Class InputValidator
     End Function
 
     Private Function RemoveZeros(value As String) As String
-        Return Regex.Replace(value, "(^0+)", String.Empty)
+        Return Regex.Replace(value, "(^0+(?=.))", String.Empty)
     End Function
 
     Private Function IsNumericValid(value As String) As Boolean
@@ -104,7 +104,7 @@ Friend NotInheritable Class InputValidator
         ' Adjust length.
         If value.Length Mod 2 > 0 Then ' Odd length.
             ' Odd lengths get a leading "0" to make whole bytes, so "ABC" becomes "0ABC". The
-            ' length check below still uses the unpadded value.
+            ' length check below uses the padded value.
             fmtValue = String.Format("0{0}", value)
         End If
 
@@ -114,7 +114,7 @@ Friend NotInheritable Class InputValidator
         End If
 
         ' Validar longitud de codigo hexadecimal.
-        If value.Length > expectedHexLen AndAlso value.Length <> 32 AndAlso value.Length <> 28 Then
+        If fmtValue.Length > expectedHexLen AndAlso fmtValue.Length <> 32 AndAlso fmtValue.Length <> 28 Then
             fmtAdvice = "Máxima longitud de codigo hexadecimal válido: 16 Bytes."
             Return False
         End If

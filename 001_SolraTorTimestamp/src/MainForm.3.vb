@@ -237,7 +237,11 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub ClearActiveFilter(sender As Object, e As ItemClickEventArgs) Handles ClearFilterItem.ItemClick
-        GetGridView().ActiveFilter.Clear()
+        If GetTabPane().SelectedPage.Name = StringTable.GetString(1150576369) Then
+            GetDetailGridView().ActiveFilter.Clear()
+        Else
+            GetGridView().ActiveFilter.Clear()
+        End If
     End Sub
 
     Private Sub ShowLogForm(sender As Object, e As ItemClickEventArgs) Handles ReportItem.ItemClick

@@ -67,7 +67,7 @@ Friend NotInheritable Class SecondsTimestampValue
 			Dim epoch As DateTime = New DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 			' Fewer than four decoded bytes throw and set Invalid. Bytes after the fourth are
 			' ignored. Byte order follows BitConverter's machine order.
-			Dim seconds As Double = BitConverter.ToUInt32(New Base64UrlDecoder().Decode(value), 0)
+			Dim seconds As Double = BitConverter.ToInt32(New Base64UrlDecoder().Decode(value), 0)
 			_status = ParseStatus.Valid
 			_moment = epoch.AddSeconds(seconds)
 		Catch

@@ -15,13 +15,15 @@ Friend NotInheritable Class SkinnedSeparatorLabel
 
     Public Sub New()
         InitializeComponent()
-        ' Follows later skin changes of the default look and feel; the call below applies the skin
-        ' in effect now.
-        AddHandler UserLookAndFeel.Default.StyleChanged,
+        ' Follows later skin changes of the default look and feel until it is disposed; the call
+        ' below applies the skin in effect now.
+        Dim onStyleChanged As EventHandler =
             Sub(sender As Object, e As EventArgs)
                 Dim lookAndFeel As UserLookAndFeel = DirectCast(sender, UserLookAndFeel)
                 ApplySkin(lookAndFeel)
             End Sub
+        AddHandler UserLookAndFeel.Default.StyleChanged, onStyleChanged
+        AddHandler Me.Disposed, Sub() RemoveHandler UserLookAndFeel.Default.StyleChanged, onStyleChanged
         ApplySkin(UserLookAndFeel.Default)
         TitleLabel.Location = New Point(0, 0)
         Me.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
@@ -34,8 +36,7 @@ Friend NotInheritable Class SkinnedSeparatorLabel
     ''' </summary>
     Private Sub SkinnedSeparatorLabel_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
         Dim lineY As Integer = TitleLabel.Top + TitleLabel.Height + 5
-        Dim linePen As New Pen(_lineColor)
-        Using g As Graphics = Me.CreateGraphics()
+        Using linePen As New Pen(_lineColor), g As Graphics = Me.CreateGraphics()
             g.DrawLine(linePen, New Point(0, lineY), New Point(Me.Width, lineY))
         End Using
     End Sub

@@ -35,6 +35,8 @@ Public NotInheritable Class TokenParser
 
                     If timestampRecord.TryMerge(d) Then
                         _token = timestampRecord
+                    Else
+                        Return False
                     End If
 
                 Case 1
@@ -44,6 +46,8 @@ Public NotInheritable Class TokenParser
                     ' For example, "1ABCDEFGH" passes "ABCDEFGH" as the text.
                     If textToken.TryParseSettings(value.Substring(1)) Then
                         _token = textToken
+                    Else
+                        Return False
                     End If
                 Case Else
                     Return False

@@ -55,8 +55,8 @@ Friend NotInheritable Class UnixTimeRecord
 	End Sub
 
 	Private Sub ReadBytes(value As Byte())
-		' buffer(7) stays 0, so the result is between 0 and 2^56-1. Input needs at least 13 bytes.
-		' Bytes 0-5 and the checksum are not read.
+		' buffer(7) extends the sign of the 56-bit count, so dates before 1970 come back. Input
+		' needs at least 13 bytes. Bytes 0-5 and the checksum are not read.
 		Dim buffer(7) As Byte
 		buffer(6) = value(9)
 		buffer(5) = value(10)
@@ -65,6 +65,7 @@ Friend NotInheritable Class UnixTimeRecord
 		buffer(2) = value(6)
 		buffer(1) = value(7)
 		buffer(0) = value(8)
+		If buffer(6) >= &H80 Then buffer(7) = &HFF
 		Dim micros As Long = System.BitConverter.ToInt64(buffer, 0)
 		Dim u As New DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
@@ -85,7 +86,8 @@ Friend NotInheritable Class UnixTimeRecord
 		Try
 			dt = zone.ConvertToUtc(dt)
 			Dim d As TimeSpan = dt - u
-			' Integer division drops sub-microsecond ticks. micros(7) is never stored.
+			' Integer division drops sub-microsecond ticks. micros(7) is never stored; it is only the
+			' sign of micros(6).
 			Dim micros As Byte() = System.BitConverter.GetBytes(d.Ticks \ 10)
 			bytes(8) = micros(0)
 			bytes(7) = micros(1)

@@ -73,11 +73,11 @@ Friend NotInheritable Class ValueConverter
     End Sub
 
     Friend Shared Function FitsInt32(value As Long) As Boolean
-        Return value < Integer.MaxValue AndAlso value > Integer.MinValue
+        Return value <= Integer.MaxValue AndAlso value >= Integer.MinValue
     End Function
 
     Friend Shared Function FitsUInt32(value As Long) As Boolean
-        Return value < UInteger.MaxValue AndAlso value > 0L
+        Return value <= UInteger.MaxValue AndAlso value >= 0L
     End Function
 
     Friend Shared Function FitsInt32(value As Object) As Boolean
@@ -90,7 +90,7 @@ Friend NotInheritable Class ValueConverter
 
     Friend Shared Function IsWholeNumber(value As Object) As Boolean
         Dim number As Long = CLng(value)
-        Return (number And -1L) = number
+        Return number = CDbl(value)
     End Function
 
     Friend Shared Function TryBoxSmallInteger(value As Long, ByRef boxed As Object) As Boolean

@@ -160,8 +160,8 @@ Friend NotInheritable Class ValueParser
         ' so the value splits into whole bytes.
         '
         If text.Length Mod 2 > 0 Then
-            ' Only parsedValue receives the pad, so "ABC" is stored as "0ABC". The check below
-            ' reads the unpadded text.
+            ' Only parsedValue receives the pad, so "ABC" is stored as "0ABC". The checks below
+            ' read the padded text.
             Me.parsedValue = String.Format("0{0}", text)
         End If
 
@@ -171,7 +171,7 @@ Friend NotInheritable Class ValueParser
         End If
 
         ' Values longer than 8 bytes are only accepted with a length of 14 or 16 bytes.
-        If text.Length > (8 * 2) AndAlso text.Length <> (16 * 2) AndAlso text.Length <> (14 * 2) Then
+        If Me.parsedValue.Length > (8 * 2) AndAlso Me.parsedValue.Length <> (16 * 2) AndAlso Me.parsedValue.Length <> (14 * 2) Then
             ' Lengths up to 16 hex digits (8 bytes) pass, as do exactly 28 or 32 digits (14 or 16
             ' bytes). For example, 20 digits (10 bytes) end here.
             Me.errorMessage = "Cast error: only supports first 1,2,4,8,16 and 28 bytes."
@@ -278,8 +278,8 @@ Friend NotInheritable Class ValueParser
     ''' <param name="value">Value to check.</param>
     ''' <returns>True if the value is an IPv6 address, otherwise false.</returns>
     Private Function IsIPv6Address(ByVal value As String) As Boolean
-        ' REGEX - Accepts all forms of IPv6 support
-        Return System.Text.RegularExpressions.Regex.IsMatch(value, "(?=(.*::.*){0,1}$)(?=(.*::.*::.*){0,2}$)([A-F0-9]{0,4}(::?|$)){1,8}", RegexOptions.IgnoreCase)
+        ' REGEX - Accepts all forms of IPv6 support: the whole value, with at most one "::".
+        Return System.Text.RegularExpressions.Regex.IsMatch(value, "^(?!(.*::){2})([A-F0-9]{0,4}(::?|$)){1,8}$", RegexOptions.IgnoreCase)
     End Function
 
     ''' <summary>

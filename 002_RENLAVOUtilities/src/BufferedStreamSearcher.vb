@@ -29,7 +29,13 @@ Public Class BufferedStreamSearcher
         Me.m_buffer = New Byte(Me.m_bufferLength - 1) {}
         ' The stream must support seeking. Its position is left wherever the read ended.
         stream.Seek(0, SeekOrigin.Begin)
-        stream.Read(Me.m_buffer, 0, Me.m_bufferLength)
+        ' Read may return fewer bytes than asked, so it is called until the buffer is full.
+        Dim total As Integer = 0
+        Do While total < Me.m_bufferLength
+            Dim count As Integer = stream.Read(Me.m_buffer, total, Me.m_bufferLength - total)
+            If count = 0 Then Exit Do
+            total += count
+        Loop
     End Sub
 
 #End Region 'Constructors

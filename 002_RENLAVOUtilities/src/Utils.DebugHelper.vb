@@ -49,9 +49,11 @@ Public Class DebugHelper
 
 		Dim properties = obj.GetType().GetProperties()
 		Dim sb As New System.Text.StringBuilder()
-		sb.AppendLine($"Object of type {obj}:")
+		sb.AppendLine($"Object of type {obj.GetType()}:")
 
 		For Each prop In properties
+			' Indexers (a list's Item, a string's Chars) need index arguments, so they are skipped.
+			If prop.GetIndexParameters().Length > 0 Then Continue For
 			sb.AppendLine($"- {prop.Name}: {prop.GetValue(obj, Nothing)}")
 		Next
 

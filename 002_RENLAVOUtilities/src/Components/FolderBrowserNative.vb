@@ -77,7 +77,9 @@ Namespace Components
                     If NativeMethods.SHParseDisplayName(SelectedPath, rawPidl, Sfgao) = NativeMethods.S_OK Then
                         If NativeMethods.SHCreateShellItem(IntPtr.Zero, IntPtr.Zero, rawPidl, pathToRoot) = NativeMethods.S_OK Then
                             frm.SetFolder(pathToRoot)
+                            Marshal.ReleaseComObject(pathToRoot)
                         End If
+                        Marshal.FreeCoTaskMem(rawPidl)
                     End If
 
                 End If

@@ -51,18 +51,22 @@ Namespace Cryptography
     ''' and the output is short.
     ''' </summary>
     Public Function EncryptBytes(ByVal buffer As Byte()) As Byte()
-      Dim memSt As New MemoryStream()
-      Dim aesSt As New CryptoStream(memSt, Me.aesProvider.CreateEncryptor(), CryptoStreamMode.Write)
-      Try
-        aesSt.Write(buffer, 0, buffer.Length)
-        aesSt.FlushFinalBlock()
-      Catch ex As CryptographicException
-        ' The exception is rethrown as it is, so a wrong key or corrupt input reaches the caller
-        ' as CryptographicException.
-        Throw
-      End Try
+      Using enc As ICryptoTransform = Me.aesProvider.CreateEncryptor()
+        Using memSt As New MemoryStream()
+          Using aesSt As New CryptoStream(memSt, enc, CryptoStreamMode.Write)
+            Try
+              aesSt.Write(buffer, 0, buffer.Length)
+              aesSt.FlushFinalBlock()
+            Catch ex As CryptographicException
+              ' The exception is rethrown as it is, so a wrong key or corrupt input reaches the caller
+              ' as CryptographicException.
+              Throw
+            End Try
 
-      Return memSt.ToArray()
+            Return memSt.ToArray()
+          End Using
+        End Using
+      End Using
     End Function
 
     Public Function DecryptBytes(ByVal buffer As Byte()) As Byte()

@@ -74,18 +74,22 @@ Public Class HiddenItemRecycle
     ''' Only version 3 is decoded; other versions keep the raw bytes and still return True.
     ''' </summary>
     Public Overrides Function TryRead() As Boolean
-        Using reader As New BinaryReader(_hiddenItemId.Data.ToMemoryStream)
-            reader.Skip(8)
-            Dim version As UInt16 = _version
-            If version = 3 Then
-                If Not ReadVersion3Data(reader) Then Return False
+        Try
+            Using reader As New BinaryReader(_hiddenItemId.Data.ToMemoryStream)
+                reader.Skip(8)
+                Dim version As UInt16 = _version
+                If version = 3 Then
+                    If Not ReadVersion3Data(reader) Then Return False
 
-            Else
-                _data = _hiddenItemId.Data
-            End If
-        End Using
+                Else
+                    _data = _hiddenItemId.Data
+                End If
+            End Using
 
-        Return True
+            Return True
+        Catch
+            Return False
+        End Try
     End Function
 
     ''' <summary>

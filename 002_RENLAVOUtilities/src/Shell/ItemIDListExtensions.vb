@@ -54,7 +54,7 @@ Namespace Shell
                     Return Nothing
                 End If
             Catch ex As Exception
-                Return ex.Message.ToString()
+                Return Nothing
             Finally
                 Marshal.FreeCoTaskMem(ptr)
             End Try
@@ -76,7 +76,7 @@ Namespace Shell
 
                 Return Nothing
             Catch ex As Exception
-                Return ex.Message.ToString()
+                Return Nothing
             Finally
                 ' The list buffer is freed on every path. The returned name does not depend on it.
                 Marshal.FreeCoTaskMem(pPath)
