@@ -69,6 +69,10 @@ Public Class CoreTests
     Public Sub Encode_GivesEachOutputForm()
         Dim d As New Date(2023, 11, 14, 22, 13, 20)
         Assert.Equal("1700000000", Value(Encode(EntryFormat.Numeric, d), ValueKind.UnixSeconds))
+        ' Int32.MaxValue itself still fits 32 bits.
+        Dim last = Encode(EntryFormat.Numeric, New Date(2038, 1, 19, 3, 14, 7)).Single(Function(e) e.DisplayName.StartsWith(TypeDescriptions.GetTypeLabel(ValueKind.UnixSeconds)))
+        Assert.Equal("2147483647", last.Value)
+        Assert.EndsWith("[Int32]", last.DisplayName)
         Assert.Equal("6553F100", Value(Encode(EntryFormat.HexBigEndian, d), ValueKind.UnixSeconds))
         Assert.Equal("00F15365", Value(Encode(EntryFormat.HexLittleEndian, d), ValueKind.UnixSeconds))
         Dim text = Encode(EntryFormat.Text, d)
