@@ -34,9 +34,13 @@ Public Class CoreTests
         Return String.Format(DCRes.Global_TimestampUTC, TypeDescriptions.DescribeType(kind))
     End Function
 
-    Private Shared Function Value(entries As List(Of IEncoderEntry), kind As ValueKind) As String
+    Private Shared Function Entry(entries As List(Of IEncoderEntry), kind As ValueKind) As IEncoderEntry
         Dim label = TypeDescriptions.GetTypeLabel(kind)
-        Return entries.Where(Function(e) e.DisplayName.StartsWith(label)).Select(Function(e) e.Value).SingleOrDefault()
+        Return entries.SingleOrDefault(Function(e) e.DisplayName.StartsWith(label))
+    End Function
+
+    Private Shared Function Value(entries As List(Of IEncoderEntry), kind As ValueKind) As String
+        Return Entry(entries, kind)?.Value
     End Function
 
     <Fact>
@@ -70,7 +74,7 @@ Public Class CoreTests
         Dim d As New Date(2023, 11, 14, 22, 13, 20)
         Assert.Equal("1700000000", Value(Encode(EntryFormat.Numeric, d), ValueKind.UnixSeconds))
         ' Int32.MaxValue itself still fits 32 bits.
-        Dim last = Encode(EntryFormat.Numeric, New Date(2038, 1, 19, 3, 14, 7)).Single(Function(e) e.DisplayName.StartsWith(TypeDescriptions.GetTypeLabel(ValueKind.UnixSeconds)))
+        Dim last = Entry(Encode(EntryFormat.Numeric, New Date(2038, 1, 19, 3, 14, 7)), ValueKind.UnixSeconds)
         Assert.Equal("2147483647", last.Value)
         Assert.EndsWith("[Int32]", last.DisplayName)
         Assert.Equal("6553F100", Value(Encode(EntryFormat.HexBigEndian, d), ValueKind.UnixSeconds))
