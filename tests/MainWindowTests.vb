@@ -245,7 +245,7 @@ Public Class MainWindowTests
             Click(form, form.ClearFilterItem)
             Assert.Equal(String.Empty, form.GridView.ActiveFilterString)
             Click(form, form.CloseItem)
-            Assert.Equal(StringTable.aia(1150577709), form.DetailGridView.ActiveFilterString)
+            Assert.Equal(StringTable.GetString(1150577709), form.DetailGridView.ActiveFilterString)
 
             form.TabPane.SelectedPage = form.DetailPage
             Popup(form, form.ExportMenu)

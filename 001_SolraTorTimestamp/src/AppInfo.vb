@@ -1,15 +1,15 @@
 Friend NotInheritable Class AppInfo
-    Private Shared s_title As String = StringTable.aia(1150579067)
+    Private Shared s_title As String = StringTable.GetString(1150579067)
     ''' <summary>
     ''' Joins only the major and minor version parts; build and revision are left out.
     ''' </summary>
-    Private Shared s_versionText As String = String.Join(StringTable.aia(1150579027), New Object() {My.Application.Info.Version.Major, My.Application.Info.Version.Minor})
+    Private Shared s_versionText As String = String.Join(StringTable.GetString(1150579027), New Object() {My.Application.Info.Version.Major, My.Application.Info.Version.Minor})
     ''' <summary>
     ''' Initializers run in declaration order; s_versionText must stay above this field or the
     ''' version is left out.
     ''' </summary>
-    Private Shared s_fullProductName As String = String.Concat(Application.ProductName, StringTable.aia(1150579019), GetVersionText())
-    Private Shared s_footer As String = StringTable.aia(1150579010)
+    Private Shared s_fullProductName As String = String.Concat(Application.ProductName, StringTable.GetString(1150579019), GetVersionText())
+    Private Shared s_footer As String = StringTable.GetString(1150579010)
 
     Friend Shared Function GetTitle() As String
         Return s_title

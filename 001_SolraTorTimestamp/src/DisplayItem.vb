@@ -5,7 +5,7 @@ Friend NotInheritable Class DisplayItem
 	Private mValue As String = String.Empty
 
 	Public Sub New()
-		mDisplayName = StringTable.aia(1150567792)
+		mDisplayName = StringTable.GetString(1150567792)
 	End Sub
 
 	Public ReadOnly Property DisplayName As String Implements SolraTor.Timestamp.IEncoderEntry.DisplayName
@@ -34,7 +34,7 @@ Friend NotInheritable Class DisplayItem
 		Dim converter As RENLAVO.Utilities.Converters.Int64Converter
 		If entry.GetStatus() <> ParseStatus.KO Then
 			converter.Int64 = CLng(entry.GetPayload())
-			mValue = String.Format(StringTable.aia(1150567044), converter.UInt32Low, converter.UInt32High)
+			mValue = String.Format(StringTable.GetString(1150567044), converter.UInt32Low, converter.UInt32High)
 		End If
 	End Sub
 

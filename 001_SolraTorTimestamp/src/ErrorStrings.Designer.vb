@@ -8,7 +8,7 @@ Friend NotInheritable Class ErrorStrings
 
 	Friend Shared Function GetResourceManager() As Global.System.Resources.ResourceManager
 		If Object.ReferenceEquals(resourceMan, Nothing) Then
-			resourceMan = New Global.System.Resources.ResourceManager(StringTable.aia(1150574508), GetType(ErrorStrings).Assembly)
+			resourceMan = New Global.System.Resources.ResourceManager(StringTable.GetString(1150574508), GetType(ErrorStrings).Assembly)
 		End If
 		Return resourceMan
 	End Function
@@ -22,7 +22,7 @@ Friend NotInheritable Class ErrorStrings
 	End Sub
 
 	Friend Shared Function GetResourceText() As String
-		Return GetResourceManager().GetString(StringTable.aia(1150574497), resourceCulture)
+		Return GetResourceManager().GetString(StringTable.GetString(1150574497), resourceCulture)
 	End Function
 
 End Class

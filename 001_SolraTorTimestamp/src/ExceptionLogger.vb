@@ -16,27 +16,27 @@ Friend NotInheritable Class ExceptionLogger
         Else
             Dim incidentId As String = Guid.NewGuid().ToString()
             ' Only Warning picks the first label; every other entry type uses the second.
-            Dim severity As String = If(entryType = EventLogEntryType.Warning, StringTable.aia(1150579116), StringTable.aia(1150579142))
+            Dim severity As String = If(entryType = EventLogEntryType.Warning, StringTable.GetString(1150579116), StringTable.GetString(1150579142))
             report = New StringBuilder()
-            report.AppendLine(String.Format(StringTable.aia(1150579090), severity))
-            report.AppendLine(String.Format(StringTable.aia(1150579072), DateTime.UtcNow))
-            report.AppendLine(String.Format(StringTable.aia(1150578793), incidentId))
-            report.AppendLine(String.Format(StringTable.aia(1150578767), context))
-            report.AppendLine(String.Format(StringTable.aia(1150578748), Application.ProductVersion))
-            report.AppendLine(String.Format(StringTable.aia(1150578721), Environment.OSVersion, If(Environment.Is64BitOperatingSystem, StringTable.aia(1150578939), StringTable.aia(1150578693))))
-            report.AppendLine(String.Format(StringTable.aia(1150578929), Environment.UserName, Environment.MachineName, If(RENLAVO.Utilities.EnvironmentHelper.IsUserAdmin(), StringTable.aia(1150578905), String.Empty)))
-            report.AppendLine(String.Format(StringTable.aia(1150578883), AppDomain.CurrentDomain.BaseDirectory))
+            report.AppendLine(String.Format(StringTable.GetString(1150579090), severity))
+            report.AppendLine(String.Format(StringTable.GetString(1150579072), DateTime.UtcNow))
+            report.AppendLine(String.Format(StringTable.GetString(1150578793), incidentId))
+            report.AppendLine(String.Format(StringTable.GetString(1150578767), context))
+            report.AppendLine(String.Format(StringTable.GetString(1150578748), Application.ProductVersion))
+            report.AppendLine(String.Format(StringTable.GetString(1150578721), Environment.OSVersion, If(Environment.Is64BitOperatingSystem, StringTable.GetString(1150578939), StringTable.GetString(1150578693))))
+            report.AppendLine(String.Format(StringTable.GetString(1150578929), Environment.UserName, Environment.MachineName, If(RENLAVO.Utilities.EnvironmentHelper.IsUserAdmin(), StringTable.GetString(1150578905), String.Empty)))
+            report.AppendLine(String.Format(StringTable.GetString(1150578883), AppDomain.CurrentDomain.BaseDirectory))
             report.AppendLine()
             level = 0
             current = ex
             ' Level 0 is the outermost exception, and each inner exception adds one.
             While current IsNot Nothing
-                report.AppendLine(String.Format(StringTable.aia(1150578857), level))
-                report.AppendLine(String.Format(StringTable.aia(1150578823), current.GetType().FullName))
-                report.AppendLine(String.Format(StringTable.aia(1150579575), current.Message))
-                report.AppendLine(String.Format(StringTable.aia(1150579556), current.Source))
-                report.AppendLine(String.Format(StringTable.aia(1150579538), current.TargetSite))
-                report.AppendLine(StringTable.aia(1150579516))
+                report.AppendLine(String.Format(StringTable.GetString(1150578857), level))
+                report.AppendLine(String.Format(StringTable.GetString(1150578823), current.GetType().FullName))
+                report.AppendLine(String.Format(StringTable.GetString(1150579575), current.Message))
+                report.AppendLine(String.Format(StringTable.GetString(1150579556), current.Source))
+                report.AppendLine(String.Format(StringTable.GetString(1150579538), current.TargetSite))
+                report.AppendLine(StringTable.GetString(1150579516))
                 report.AppendLine(current.StackTrace)
                 report.AppendLine()
                 current = current.InnerException

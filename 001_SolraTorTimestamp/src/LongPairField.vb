@@ -12,7 +12,7 @@ Friend NotInheritable Class LongPairField
 
 #Region "ctor"
     Public Sub New()
-        _displayName = StringTable.aia(1150567151)
+        _displayName = StringTable.GetString(1150567151)
     End Sub
 #End Region
 
@@ -44,7 +44,7 @@ Friend NotInheritable Class LongPairField
         If entry.GetStatus() <> ParseStatus.Invalid Then
             ' The payload must convert to Long, or CLng throws to the caller.
             converter.Int64 = CLng(entry.GetPayload())
-            _value = String.Format(StringTable.aia(1150567101), converter.UInt32Low, converter.UInt32High)
+            _value = String.Format(StringTable.GetString(1150567101), converter.UInt32Low, converter.UInt32High)
         End If
     End Sub
 #End Region

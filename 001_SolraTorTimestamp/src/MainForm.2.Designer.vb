@@ -205,40 +205,40 @@ Partial Friend NotInheritable Class MainForm
         CType(Me.ContextMenu, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         'DateColumn
-        Me.DateColumn.Caption = StringTable.aia(1150581601)
-        Me.DateColumn.FieldName = StringTable.aia(1150581581)
-        Me.DateColumn.Name = StringTable.aia(1150581568)
+        Me.DateColumn.Caption = StringTable.GetString(1150581601)
+        Me.DateColumn.FieldName = StringTable.GetString(1150581581)
+        Me.DateColumn.Name = StringTable.GetString(1150581568)
         'KeyColumn
-        Me.KeyColumn.Caption = StringTable.aia(1150581552)
-        Me.KeyColumn.FieldName = StringTable.aia(1150581541)
-        Me.KeyColumn.Name = StringTable.aia(1150581523)
+        Me.KeyColumn.Caption = StringTable.GetString(1150581552)
+        Me.KeyColumn.FieldName = StringTable.GetString(1150581541)
+        Me.KeyColumn.Name = StringTable.GetString(1150581523)
         Me.KeyColumn.Visible = True
         Me.KeyColumn.VisibleIndex = 0
         Me.KeyColumn.Width = 229
         'AmountColumn
-        Me.AmountColumn.Caption = StringTable.aia(1150581758)
-        Me.AmountColumn.FieldName = StringTable.aia(1150581738)
-        Me.AmountColumn.Name = StringTable.aia(1150581725)
+        Me.AmountColumn.Caption = StringTable.GetString(1150581758)
+        Me.AmountColumn.FieldName = StringTable.GetString(1150581738)
+        Me.AmountColumn.Name = StringTable.GetString(1150581725)
         'FirstColumn
-        Me.FirstColumn.Caption = StringTable.aia(1150581552)
-        Me.FirstColumn.FieldName = StringTable.aia(1150581541)
-        Me.FirstColumn.Name = StringTable.aia(1150581709)
+        Me.FirstColumn.Caption = StringTable.GetString(1150581552)
+        Me.FirstColumn.FieldName = StringTable.GetString(1150581541)
+        Me.FirstColumn.Name = StringTable.GetString(1150581709)
         Me.FirstColumn.Visible = True
         Me.FirstColumn.VisibleIndex = 0
         Me.FirstColumn.Width = 260
         'SecondColumn
-        Me.SecondColumn.Caption = StringTable.aia(1150579233)
-        Me.SecondColumn.FieldName = StringTable.aia(1150579233)
-        Me.SecondColumn.Name = StringTable.aia(1150581687)
+        Me.SecondColumn.Caption = StringTable.GetString(1150579233)
+        Me.SecondColumn.FieldName = StringTable.GetString(1150579233)
+        Me.SecondColumn.Name = StringTable.GetString(1150581687)
         Me.SecondColumn.Visible = True
         Me.SecondColumn.VisibleIndex = 1
         Me.SecondColumn.Width = 226
         'GridControl
         Me.GridControl.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.GridControl.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GridControl.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GridControl.Location = New System.Drawing.Point(12, 12)
         Me.GridControl.MainView = Me.GridView
-        Me.GridControl.Name = StringTable.aia(1150581664)
+        Me.GridControl.Name = StringTable.GetString(1150581664)
         Me.GridControl.Size = New System.Drawing.Size(499, 453)
         Me.GridControl.TabIndex = 0
         Me.GridControl.ViewCollection.AddRange(New DevExpress.XtraGrid.Views.Base.BaseView() {Me.GridView})
@@ -248,74 +248,74 @@ Partial Friend NotInheritable Class MainForm
         GridFormatRule1.Column = Me.DateColumn
         GridFormatRule1.ColumnApplyTo = Me.KeyColumn
         GridFormatRule1.Description = Nothing
-        GridFormatRule1.Name = StringTable.aia(1150581645)
-        FormatConditionIconSet1.CategoryName = StringTable.aia(1150581372)
-        FormatConditionIconSetIcon1.Icon = CType(resources.GetObject(StringTable.aia(1150581358)), System.Drawing.Image)
+        GridFormatRule1.Name = StringTable.GetString(1150581645)
+        FormatConditionIconSet1.CategoryName = StringTable.GetString(1150581372)
+        FormatConditionIconSetIcon1.Icon = CType(resources.GetObject(StringTable.GetString(1150581358)), System.Drawing.Image)
         FormatConditionIconSetIcon1.ValueComparison = DevExpress.XtraEditors.FormatConditionComparisonType.GreaterOrEqual
-        FormatConditionIconSetIcon2.Icon = CType(resources.GetObject(StringTable.aia(1150581319)), System.Drawing.Image)
+        FormatConditionIconSetIcon2.Icon = CType(resources.GetObject(StringTable.GetString(1150581319)), System.Drawing.Image)
         FormatConditionIconSetIcon2.Value = New Decimal(New Integer() {1, 0, 0, 0})
         FormatConditionIconSetIcon2.ValueComparison = DevExpress.XtraEditors.FormatConditionComparisonType.GreaterOrEqual
-        FormatConditionIconSetIcon3.PredefinedName = StringTable.aia(1150581280)
+        FormatConditionIconSetIcon3.PredefinedName = StringTable.GetString(1150581280)
         FormatConditionIconSetIcon3.Value = New Decimal(New Integer() {1, 0, 0, -2147483648})
         FormatConditionIconSetIcon3.ValueComparison = DevExpress.XtraEditors.FormatConditionComparisonType.GreaterOrEqual
         FormatConditionIconSet1.Icons.Add(FormatConditionIconSetIcon1)
         FormatConditionIconSet1.Icons.Add(FormatConditionIconSetIcon2)
         FormatConditionIconSet1.Icons.Add(FormatConditionIconSetIcon3)
-        FormatConditionIconSet1.Name = StringTable.aia(1150581261)
+        FormatConditionIconSet1.Name = StringTable.GetString(1150581261)
         FormatConditionRuleIconSet1.IconSet = FormatConditionIconSet1
         GridFormatRule1.Rule = FormatConditionRuleIconSet1
         Me.GridView.FormatRules.Add(GridFormatRule1)
         Me.GridView.GridControl = Me.GridControl
-        Me.GridView.Name = StringTable.aia(1150581248)
+        Me.GridView.Name = StringTable.GetString(1150581248)
         Me.GridView.OptionsView.ShowGroupPanel = False
         'TitleColumn
-        Me.TitleColumn.Caption = StringTable.aia(1150581481)
-        Me.TitleColumn.FieldName = StringTable.aia(1150581465)
-        Me.TitleColumn.Name = StringTable.aia(1150581444)
+        Me.TitleColumn.Caption = StringTable.GetString(1150581481)
+        Me.TitleColumn.FieldName = StringTable.GetString(1150581465)
+        Me.TitleColumn.Name = StringTable.GetString(1150581444)
         Me.TitleColumn.Visible = True
         Me.TitleColumn.VisibleIndex = 1
         Me.TitleColumn.Width = 257
         'ThirdColumn
-        Me.ThirdColumn.Caption = StringTable.aia(1150581481)
-        Me.ThirdColumn.FieldName = StringTable.aia(1150579233)
-        Me.ThirdColumn.Name = StringTable.aia(1150581420)
+        Me.ThirdColumn.Caption = StringTable.GetString(1150581481)
+        Me.ThirdColumn.FieldName = StringTable.GetString(1150579233)
+        Me.ThirdColumn.Name = StringTable.GetString(1150581420)
         'MainBar
-        Me.MainBar.BarName = StringTable.aia(1150581405)
+        Me.MainBar.BarName = StringTable.GetString(1150581405)
         Me.MainBar.CanDockStyle = DevExpress.XtraBars.BarCanDockStyle.Bottom
         Me.MainBar.DockCol = 0
         Me.MainBar.DockStyle = DevExpress.XtraBars.BarDockStyle.Bottom
         Me.MainBar.OptionsBar.AllowQuickCustomization = False
         Me.MainBar.OptionsBar.DrawDragBorder = False
         Me.MainBar.OptionsBar.UseWholeRow = True
-        Me.MainBar.Text = StringTable.aia(1150581405)
+        Me.MainBar.Text = StringTable.GetString(1150581405)
         'FileBar
-        Me.FileBar.BarName = StringTable.aia(1150581405)
+        Me.FileBar.BarName = StringTable.GetString(1150581405)
         Me.FileBar.CanDockStyle = DevExpress.XtraBars.BarCanDockStyle.Bottom
         Me.FileBar.DockCol = 0
         Me.FileBar.DockStyle = DevExpress.XtraBars.BarDockStyle.Bottom
         Me.FileBar.OptionsBar.AllowQuickCustomization = False
         Me.FileBar.OptionsBar.DrawDragBorder = False
         Me.FileBar.OptionsBar.UseWholeRow = True
-        Me.FileBar.Text = StringTable.aia(1150581405)
+        Me.FileBar.Text = StringTable.GetString(1150581405)
         'EditBar
-        Me.EditBar.BarName = StringTable.aia(1150581405)
+        Me.EditBar.BarName = StringTable.GetString(1150581405)
         Me.EditBar.CanDockStyle = DevExpress.XtraBars.BarCanDockStyle.Bottom
         Me.EditBar.DockCol = 0
         Me.EditBar.DockStyle = DevExpress.XtraBars.BarDockStyle.Bottom
         Me.EditBar.OptionsBar.AllowQuickCustomization = False
         Me.EditBar.OptionsBar.DrawDragBorder = False
         Me.EditBar.OptionsBar.UseWholeRow = True
-        Me.EditBar.Text = StringTable.aia(1150581405)
+        Me.EditBar.Text = StringTable.GetString(1150581405)
         'SearchButton
         Me.SearchButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.SearchButton.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.SearchButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.SearchButton.Appearance.Options.UseFont = True
         Me.SearchButton.Location = New System.Drawing.Point(840, 118)
-        Me.SearchButton.Name = StringTable.aia(1150581388)
+        Me.SearchButton.Name = StringTable.GetString(1150581388)
         Me.SearchButton.Size = New System.Drawing.Size(96, 26)
         Me.SearchButton.StyleController = Me.MainLayout
         Me.SearchButton.TabIndex = 4
-        Me.SearchButton.Text = StringTable.aia(1150582137)
+        Me.SearchButton.Text = StringTable.GetString(1150582137)
         'MainLayout
         Me.MainLayout.Controls.Add(Me.AddButton2)
         Me.MainLayout.Controls.Add(Me.AddButton)
@@ -329,38 +329,38 @@ Partial Friend NotInheritable Class MainForm
         Me.MainLayout.Controls.Add(Me.RunButton)
         Me.MainLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainLayout.Location = New System.Drawing.Point(0, 0)
-        Me.MainLayout.Name = StringTable.aia(1150582124)
+        Me.MainLayout.Name = StringTable.GetString(1150582124)
         Me.MainLayout.OptionsCustomizationForm.DesignTimeCustomizationFormPositionAndSize = New System.Drawing.Rectangle(1087, 318, 650, 400)
         Me.MainLayout.Root = Me.RootGroup2
         Me.MainLayout.Size = New System.Drawing.Size(960, 477)
         Me.MainLayout.TabIndex = 4
-        Me.MainLayout.Text = StringTable.aia(1150579588)
+        Me.MainLayout.Text = StringTable.GetString(1150579588)
         'AddButton2
         Me.AddButton2.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.AddButton2.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.AddButton2.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.AddButton2.Appearance.Options.UseFont = True
         Me.AddButton2.Location = New System.Drawing.Point(716, 242)
-        Me.AddButton2.Name = StringTable.aia(1150582092)
+        Me.AddButton2.Name = StringTable.GetString(1150582092)
         Me.AddButton2.Size = New System.Drawing.Size(116, 26)
         Me.AddButton2.StyleController = Me.MainLayout
         Me.AddButton2.TabIndex = 6
-        Me.AddButton2.Text = StringTable.aia(1150582059)
+        Me.AddButton2.Text = StringTable.GetString(1150582059)
         'AddButton
         Me.AddButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.AddButton.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.AddButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.AddButton.Appearance.Options.UseFont = True
         Me.AddButton.Location = New System.Drawing.Point(840, 242)
-        Me.AddButton.Name = StringTable.aia(1150582039)
+        Me.AddButton.Name = StringTable.GetString(1150582039)
         Me.AddButton.Size = New System.Drawing.Size(96, 26)
         Me.AddButton.StyleController = Me.MainLayout
         Me.AddButton.TabIndex = 7
-        Me.AddButton.Text = StringTable.aia(1150582260)
+        Me.AddButton.Text = StringTable.GetString(1150582260)
         'TitleTextEdit
         Me.TitleTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.TitleTextEdit.EditValue = StringTable.aia(1150582247)
+        Me.TitleTextEdit.EditValue = StringTable.GetString(1150582247)
         Me.TitleTextEdit.Location = New System.Drawing.Point(605, 363)
-        Me.TitleTextEdit.Name = StringTable.aia(1150582213)
-        Me.TitleTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TitleTextEdit.Name = StringTable.GetString(1150582213)
+        Me.TitleTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TitleTextEdit.Properties.Appearance.Options.UseFont = True
         Me.TitleTextEdit.Properties.AutoHeight = False
         Me.TitleTextEdit.Properties.ReadOnly = True
@@ -371,8 +371,8 @@ Partial Friend NotInheritable Class MainForm
         Me.CategoryComboBox.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.CategoryComboBox.EditValue = ""
         Me.CategoryComboBox.Location = New System.Drawing.Point(605, 51)
-        Me.CategoryComboBox.Name = StringTable.aia(1150582175)
-        Me.CategoryComboBox.Properties.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.CategoryComboBox.Name = StringTable.GetString(1150582175)
+        Me.CategoryComboBox.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.CategoryComboBox.Properties.Appearance.Options.UseFont = True
         Me.CategoryComboBox.Properties.AutoHeight = False
         Me.CategoryComboBox.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
@@ -384,8 +384,8 @@ Partial Friend NotInheritable Class MainForm
         Me.PeriodComboBox.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.PeriodComboBox.EditValue = ""
         Me.PeriodComboBox.Location = New System.Drawing.Point(605, 331)
-        Me.PeriodComboBox.Name = StringTable.aia(1150581881)
-        Me.PeriodComboBox.Properties.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PeriodComboBox.Name = StringTable.GetString(1150581881)
+        Me.PeriodComboBox.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.PeriodComboBox.Properties.Appearance.Options.UseFont = True
         Me.PeriodComboBox.Properties.AutoHeight = False
         Me.PeriodComboBox.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
@@ -396,8 +396,8 @@ Partial Friend NotInheritable Class MainForm
         Me.NameTextEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.NameTextEdit.EditValue = ""
         Me.NameTextEdit.Location = New System.Drawing.Point(605, 207)
-        Me.NameTextEdit.Name = StringTable.aia(1150581832)
-        Me.NameTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.NameTextEdit.Name = StringTable.GetString(1150581832)
+        Me.NameTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.NameTextEdit.Properties.Appearance.Options.UseFont = True
         Me.NameTextEdit.Properties.AutoHeight = False
         Me.NameTextEdit.Properties.ReadOnly = True
@@ -408,8 +408,8 @@ Partial Friend NotInheritable Class MainForm
         Me.DateTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.DateTextEdit.EditValue = ""
         Me.DateTextEdit.Location = New System.Drawing.Point(605, 83)
-        Me.DateTextEdit.Name = StringTable.aia(1150581797)
-        Me.DateTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DateTextEdit.Name = StringTable.GetString(1150581797)
+        Me.DateTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DateTextEdit.Properties.Appearance.Options.UseFont = True
         Me.DateTextEdit.Properties.AutoHeight = False
         Me.DateTextEdit.Size = New System.Drawing.Size(331, 24)
@@ -417,22 +417,22 @@ Partial Friend NotInheritable Class MainForm
         Me.DateTextEdit.TabIndex = 3
         'RunButton
         Me.RunButton.Location = New System.Drawing.Point(840, 398)
-        Me.RunButton.Name = StringTable.aia(1150581764)
+        Me.RunButton.Name = StringTable.GetString(1150581764)
         Me.RunButton.Size = New System.Drawing.Size(96, 26)
         Me.RunButton.StyleController = Me.MainLayout
         Me.RunButton.TabIndex = 10
-        Me.RunButton.Text = StringTable.aia(1150581984)
+        Me.RunButton.Text = StringTable.GetString(1150581984)
         'RootGroup2
         Me.RootGroup2.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
         Me.RootGroup2.GroupBordersVisible = False
         Me.RootGroup2.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.SearchItem, Me.SpacerItem, Me.RightSpacer, Me.FilterGroup, Me.OptionsGroup, Me.SpacerTwo, Me.ContentGroup})
-        Me.RootGroup2.Name = StringTable.aia(1150579395)
+        Me.RootGroup2.Name = StringTable.GetString(1150579395)
         Me.RootGroup2.Size = New System.Drawing.Size(960, 477)
         Me.RootGroup2.TextVisible = False
         'SearchItem
         Me.SearchItem.Control = Me.GridControl
         Me.SearchItem.Location = New System.Drawing.Point(0, 0)
-        Me.SearchItem.Name = StringTable.aia(1150579362)
+        Me.SearchItem.Name = StringTable.GetString(1150579362)
         Me.SearchItem.Size = New System.Drawing.Size(503, 457)
         Me.SearchItem.TextSize = New System.Drawing.Size(0, 0)
         Me.SearchItem.TextVisible = False
@@ -441,7 +441,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerItem.Location = New System.Drawing.Point(503, 0)
         Me.SpacerItem.MaxSize = New System.Drawing.Size(8, 0)
         Me.SpacerItem.MinSize = New System.Drawing.Size(8, 24)
-        Me.SpacerItem.Name = StringTable.aia(1150579337)
+        Me.SpacerItem.Name = StringTable.GetString(1150579337)
         Me.SpacerItem.Size = New System.Drawing.Size(8, 457)
         Me.SpacerItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerItem.TextSize = New System.Drawing.Size(0, 0)
@@ -450,35 +450,35 @@ Partial Friend NotInheritable Class MainForm
         Me.RightSpacer.Location = New System.Drawing.Point(511, 272)
         Me.RightSpacer.MaxSize = New System.Drawing.Size(0, 8)
         Me.RightSpacer.MinSize = New System.Drawing.Size(10, 8)
-        Me.RightSpacer.Name = StringTable.aia(1150579384)
+        Me.RightSpacer.Name = StringTable.GetString(1150579384)
         Me.RightSpacer.Size = New System.Drawing.Size(429, 8)
         Me.RightSpacer.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.RightSpacer.TextSize = New System.Drawing.Size(0, 0)
         'FilterGroup
-        Me.FilterGroup.CustomizationFormText = StringTable.aia(1150581970)
+        Me.FilterGroup.CustomizationFormText = StringTable.GetString(1150581970)
         Me.FilterGroup.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.NameItem, Me.MiddleSpacer, Me.FilterSpacer, Me.EditItem, Me.SecondEditItem, Me.SpacerFour})
         Me.FilterGroup.Location = New System.Drawing.Point(511, 156)
-        Me.FilterGroup.Name = StringTable.aia(1150581944)
+        Me.FilterGroup.Name = StringTable.GetString(1150581944)
         Me.FilterGroup.Size = New System.Drawing.Size(429, 116)
-        Me.FilterGroup.Text = StringTable.aia(1150581911)
+        Me.FilterGroup.Text = StringTable.GetString(1150581911)
         'NameItem
         Me.NameItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
         Me.NameItem.Control = Me.NameTextEdit
         Me.NameItem.Location = New System.Drawing.Point(0, 0)
         Me.NameItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.NameItem.MinSize = New System.Drawing.Size(124, 32)
-        Me.NameItem.Name = StringTable.aia(1150581895)
+        Me.NameItem.Name = StringTable.GetString(1150581895)
         Me.NameItem.Padding = New DevExpress.XtraLayout.Utils.Padding(24, 2, 4, 4)
         Me.NameItem.Size = New System.Drawing.Size(405, 32)
         Me.NameItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
-        Me.NameItem.Text = StringTable.aia(1150581552)
+        Me.NameItem.Text = StringTable.GetString(1150581552)
         Me.NameItem.TextSize = New System.Drawing.Size(36, 13)
         'MiddleSpacer
         Me.MiddleSpacer.AllowHotTrack = False
         Me.MiddleSpacer.Location = New System.Drawing.Point(301, 37)
         Me.MiddleSpacer.MaxSize = New System.Drawing.Size(4, 30)
         Me.MiddleSpacer.MinSize = New System.Drawing.Size(4, 30)
-        Me.MiddleSpacer.Name = StringTable.aia(1150582618)
+        Me.MiddleSpacer.Name = StringTable.GetString(1150582618)
         Me.MiddleSpacer.Size = New System.Drawing.Size(4, 30)
         Me.MiddleSpacer.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.MiddleSpacer.TextSize = New System.Drawing.Size(0, 0)
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class MainForm
         Me.FilterSpacer.Location = New System.Drawing.Point(0, 37)
         Me.FilterSpacer.MaxSize = New System.Drawing.Size(0, 30)
         Me.FilterSpacer.MinSize = New System.Drawing.Size(10, 30)
-        Me.FilterSpacer.Name = StringTable.aia(1150582595)
+        Me.FilterSpacer.Name = StringTable.GetString(1150582595)
         Me.FilterSpacer.Size = New System.Drawing.Size(181, 30)
         Me.FilterSpacer.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.FilterSpacer.TextSize = New System.Drawing.Size(0, 0)
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class MainForm
         Me.EditItem.Location = New System.Drawing.Point(305, 37)
         Me.EditItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.EditItem.MinSize = New System.Drawing.Size(100, 30)
-        Me.EditItem.Name = StringTable.aia(1150582572)
+        Me.EditItem.Name = StringTable.GetString(1150582572)
         Me.EditItem.Size = New System.Drawing.Size(100, 30)
         Me.EditItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.EditItem.TextSize = New System.Drawing.Size(0, 0)
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SecondEditItem.Location = New System.Drawing.Point(181, 37)
         Me.SecondEditItem.MaxSize = New System.Drawing.Size(120, 30)
         Me.SecondEditItem.MinSize = New System.Drawing.Size(120, 30)
-        Me.SecondEditItem.Name = StringTable.aia(1150582783)
+        Me.SecondEditItem.Name = StringTable.GetString(1150582783)
         Me.SecondEditItem.Size = New System.Drawing.Size(120, 30)
         Me.SecondEditItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SecondEditItem.TextSize = New System.Drawing.Size(0, 0)
@@ -516,28 +516,28 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerFour.Location = New System.Drawing.Point(0, 32)
         Me.SpacerFour.MaxSize = New System.Drawing.Size(0, 5)
         Me.SpacerFour.MinSize = New System.Drawing.Size(104, 5)
-        Me.SpacerFour.Name = StringTable.aia(1150582740)
+        Me.SpacerFour.Name = StringTable.GetString(1150582740)
         Me.SpacerFour.Size = New System.Drawing.Size(405, 5)
         Me.SpacerFour.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerFour.TextSize = New System.Drawing.Size(0, 0)
         'OptionsGroup
-        Me.OptionsGroup.CustomizationFormText = StringTable.aia(1150582717)
+        Me.OptionsGroup.CustomizationFormText = StringTable.GetString(1150582717)
         Me.OptionsGroup.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.OptionsItem, Me.ApplyItem, Me.TrailingSpacer, Me.FooterSpacer, Me.DetailItem, Me.SpacerFive})
         Me.OptionsGroup.Location = New System.Drawing.Point(511, 280)
-        Me.OptionsGroup.Name = StringTable.aia(1150582692)
+        Me.OptionsGroup.Name = StringTable.GetString(1150582692)
         Me.OptionsGroup.Size = New System.Drawing.Size(429, 177)
-        Me.OptionsGroup.Text = StringTable.aia(1150582717)
+        Me.OptionsGroup.Text = StringTable.GetString(1150582717)
         'OptionsItem
         Me.OptionsItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
         Me.OptionsItem.Control = Me.PeriodComboBox
         Me.OptionsItem.Location = New System.Drawing.Point(0, 0)
         Me.OptionsItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.OptionsItem.MinSize = New System.Drawing.Size(124, 32)
-        Me.OptionsItem.Name = StringTable.aia(1150582657)
+        Me.OptionsItem.Name = StringTable.GetString(1150582657)
         Me.OptionsItem.Padding = New DevExpress.XtraLayout.Utils.Padding(24, 2, 4, 4)
         Me.OptionsItem.Size = New System.Drawing.Size(405, 32)
         Me.OptionsItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
-        Me.OptionsItem.Text = StringTable.aia(1150582342)
+        Me.OptionsItem.Text = StringTable.GetString(1150582342)
         Me.OptionsItem.TextSize = New System.Drawing.Size(36, 13)
         'ApplyItem
         Me.ApplyItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
@@ -545,24 +545,24 @@ Partial Friend NotInheritable Class MainForm
         Me.ApplyItem.Location = New System.Drawing.Point(0, 32)
         Me.ApplyItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.ApplyItem.MinSize = New System.Drawing.Size(124, 32)
-        Me.ApplyItem.Name = StringTable.aia(1150582328)
+        Me.ApplyItem.Name = StringTable.GetString(1150582328)
         Me.ApplyItem.Padding = New DevExpress.XtraLayout.Utils.Padding(24, 2, 4, 4)
         Me.ApplyItem.Size = New System.Drawing.Size(405, 32)
         Me.ApplyItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
-        Me.ApplyItem.Text = StringTable.aia(1150582280)
+        Me.ApplyItem.Text = StringTable.GetString(1150582280)
         Me.ApplyItem.TextSize = New System.Drawing.Size(36, 13)
         'TrailingSpacer
         Me.TrailingSpacer.AllowHotTrack = False
         Me.TrailingSpacer.Location = New System.Drawing.Point(0, 99)
         Me.TrailingSpacer.MinSize = New System.Drawing.Size(104, 1)
-        Me.TrailingSpacer.Name = StringTable.aia(1150582523)
+        Me.TrailingSpacer.Name = StringTable.GetString(1150582523)
         Me.TrailingSpacer.Size = New System.Drawing.Size(405, 29)
         Me.TrailingSpacer.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.TrailingSpacer.TextSize = New System.Drawing.Size(0, 0)
         'FooterSpacer
         Me.FooterSpacer.AllowHotTrack = False
         Me.FooterSpacer.Location = New System.Drawing.Point(0, 69)
-        Me.FooterSpacer.Name = StringTable.aia(1150582501)
+        Me.FooterSpacer.Name = StringTable.GetString(1150582501)
         Me.FooterSpacer.Size = New System.Drawing.Size(305, 30)
         Me.FooterSpacer.TextSize = New System.Drawing.Size(0, 0)
         'DetailItem
@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class MainForm
         Me.DetailItem.Location = New System.Drawing.Point(305, 69)
         Me.DetailItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.DetailItem.MinSize = New System.Drawing.Size(100, 30)
-        Me.DetailItem.Name = StringTable.aia(1150580083)
+        Me.DetailItem.Name = StringTable.GetString(1150580083)
         Me.DetailItem.Size = New System.Drawing.Size(100, 30)
         Me.DetailItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.DetailItem.TextSize = New System.Drawing.Size(0, 0)
@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerFive.Location = New System.Drawing.Point(0, 64)
         Me.SpacerFive.MaxSize = New System.Drawing.Size(0, 5)
         Me.SpacerFive.MinSize = New System.Drawing.Size(104, 5)
-        Me.SpacerFive.Name = StringTable.aia(1150582479)
+        Me.SpacerFive.Name = StringTable.GetString(1150582479)
         Me.SpacerFive.Size = New System.Drawing.Size(405, 5)
         Me.SpacerFive.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerFive.TextSize = New System.Drawing.Size(0, 0)
@@ -589,22 +589,22 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerTwo.Location = New System.Drawing.Point(511, 148)
         Me.SpacerTwo.MaxSize = New System.Drawing.Size(0, 8)
         Me.SpacerTwo.MinSize = New System.Drawing.Size(104, 8)
-        Me.SpacerTwo.Name = StringTable.aia(1150582456)
+        Me.SpacerTwo.Name = StringTable.GetString(1150582456)
         Me.SpacerTwo.Size = New System.Drawing.Size(429, 8)
         Me.SpacerTwo.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerTwo.TextSize = New System.Drawing.Size(0, 0)
         'ContentGroup
         Me.ContentGroup.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.SpacerOne, Me.LabelItem, Me.SummaryItem, Me.FooterItem, Me.SpacerThree})
         Me.ContentGroup.Location = New System.Drawing.Point(511, 0)
-        Me.ContentGroup.Name = StringTable.aia(1150582434)
+        Me.ContentGroup.Name = StringTable.GetString(1150582434)
         Me.ContentGroup.Size = New System.Drawing.Size(429, 148)
-        Me.ContentGroup.Text = StringTable.aia(1150574975)
+        Me.ContentGroup.Text = StringTable.GetString(1150574975)
         'SpacerOne
         Me.SpacerOne.AllowHotTrack = False
         Me.SpacerOne.Location = New System.Drawing.Point(0, 69)
         Me.SpacerOne.MaxSize = New System.Drawing.Size(0, 30)
         Me.SpacerOne.MinSize = New System.Drawing.Size(104, 30)
-        Me.SpacerOne.Name = StringTable.aia(1150574957)
+        Me.SpacerOne.Name = StringTable.GetString(1150574957)
         Me.SpacerOne.Size = New System.Drawing.Size(305, 30)
         Me.SpacerOne.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerOne.TextSize = New System.Drawing.Size(0, 0)
@@ -614,11 +614,11 @@ Partial Friend NotInheritable Class MainForm
         Me.LabelItem.Location = New System.Drawing.Point(0, 0)
         Me.LabelItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.LabelItem.MinSize = New System.Drawing.Size(124, 32)
-        Me.LabelItem.Name = StringTable.aia(1150574934)
+        Me.LabelItem.Name = StringTable.GetString(1150574934)
         Me.LabelItem.Padding = New DevExpress.XtraLayout.Utils.Padding(24, 2, 4, 4)
         Me.LabelItem.Size = New System.Drawing.Size(405, 32)
         Me.LabelItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
-        Me.LabelItem.Text = StringTable.aia(1150581738)
+        Me.LabelItem.Text = StringTable.GetString(1150581738)
         Me.LabelItem.TextSize = New System.Drawing.Size(36, 13)
         'SummaryItem
         Me.SummaryItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
@@ -626,18 +626,18 @@ Partial Friend NotInheritable Class MainForm
         Me.SummaryItem.Location = New System.Drawing.Point(0, 32)
         Me.SummaryItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.SummaryItem.MinSize = New System.Drawing.Size(124, 32)
-        Me.SummaryItem.Name = StringTable.aia(1150574886)
+        Me.SummaryItem.Name = StringTable.GetString(1150574886)
         Me.SummaryItem.Padding = New DevExpress.XtraLayout.Utils.Padding(24, 2, 4, 4)
         Me.SummaryItem.Size = New System.Drawing.Size(405, 32)
         Me.SummaryItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
-        Me.SummaryItem.Text = StringTable.aia(1150579233)
+        Me.SummaryItem.Text = StringTable.GetString(1150579233)
         Me.SummaryItem.TextSize = New System.Drawing.Size(36, 13)
         'FooterItem
         Me.FooterItem.Control = Me.SearchButton
         Me.FooterItem.Location = New System.Drawing.Point(305, 69)
         Me.FooterItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.FooterItem.MinSize = New System.Drawing.Size(100, 30)
-        Me.FooterItem.Name = StringTable.aia(1150575099)
+        Me.FooterItem.Name = StringTable.GetString(1150575099)
         Me.FooterItem.Size = New System.Drawing.Size(100, 30)
         Me.FooterItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.FooterItem.TextSize = New System.Drawing.Size(0, 0)
@@ -647,7 +647,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerThree.Location = New System.Drawing.Point(0, 64)
         Me.SpacerThree.MaxSize = New System.Drawing.Size(0, 5)
         Me.SpacerThree.MinSize = New System.Drawing.Size(104, 5)
-        Me.SpacerThree.Name = StringTable.aia(1150579986)
+        Me.SpacerThree.Name = StringTable.GetString(1150579986)
         Me.SpacerThree.Size = New System.Drawing.Size(405, 5)
         Me.SpacerThree.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerThree.TextSize = New System.Drawing.Size(0, 0)
@@ -665,126 +665,126 @@ Partial Friend NotInheritable Class MainForm
         Me.BarManager.MaxItemId = 42
         Me.BarManager.StatusBar = Me.ToolBar
         'NavBar
-        Me.NavBar.BarName = StringTable.aia(1150575070)
+        Me.NavBar.BarName = StringTable.GetString(1150575070)
         Me.NavBar.DockCol = 0
         Me.NavBar.DockRow = 0
         Me.NavBar.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
         Me.NavBar.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ActionMenu), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportMenu), New DevExpress.XtraBars.LinkPersistInfo(Me.ActionsMenu), New DevExpress.XtraBars.LinkPersistInfo(Me.ToolsMenu)})
         Me.NavBar.OptionsBar.MultiLine = True
         Me.NavBar.OptionsBar.UseWholeRow = True
-        Me.NavBar.Text = StringTable.aia(1150575054)
+        Me.NavBar.Text = StringTable.GetString(1150575054)
         'ActionMenu
-        Me.ActionMenu.Caption = StringTable.aia(1150575038)
+        Me.ActionMenu.Caption = StringTable.GetString(1150575038)
         Me.ActionMenu.Id = 5
         Me.ActionMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ExportSubItem), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.SaveItem, "", True, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph)})
-        Me.ActionMenu.Name = StringTable.aia(1150575026)
+        Me.ActionMenu.Name = StringTable.GetString(1150575026)
         'ExportSubItem
-        Me.ExportSubItem.Caption = StringTable.aia(1150575011)
+        Me.ExportSubItem.Caption = StringTable.GetString(1150575011)
         Me.ExportSubItem.Id = 35
-        Me.ExportSubItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150574997)), DevExpress.Utils.Svg.SvgImage)
+        Me.ExportSubItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574997)), DevExpress.Utils.Svg.SvgImage)
         Me.ExportSubItem.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.TextExportItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ClearItem), New DevExpress.XtraBars.LinkPersistInfo(Me.RefreshItem2, True)})
-        Me.ExportSubItem.Name = StringTable.aia(1150574697)
+        Me.ExportSubItem.Name = StringTable.GetString(1150574697)
         'TextExportItem
-        Me.TextExportItem.Caption = StringTable.aia(1150574675)
+        Me.TextExportItem.Caption = StringTable.GetString(1150574675)
         Me.TextExportItem.Id = 36
-        Me.TextExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150574656)), DevExpress.Utils.Svg.SvgImage)
-        Me.TextExportItem.Name = StringTable.aia(1150574608)
+        Me.TextExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574656)), DevExpress.Utils.Svg.SvgImage)
+        Me.TextExportItem.Name = StringTable.GetString(1150574608)
         'ClearItem
-        Me.ClearItem.Caption = StringTable.aia(1150574838)
+        Me.ClearItem.Caption = StringTable.GetString(1150574838)
         Me.ClearItem.Id = 37
-        Me.ClearItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150574818)), DevExpress.Utils.Svg.SvgImage)
-        Me.ClearItem.Name = StringTable.aia(1150574769)
+        Me.ClearItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574818)), DevExpress.Utils.Svg.SvgImage)
+        Me.ClearItem.Name = StringTable.GetString(1150574769)
         'RefreshItem2
-        Me.RefreshItem2.Caption = StringTable.aia(1150574742)
+        Me.RefreshItem2.Caption = StringTable.GetString(1150574742)
         Me.RefreshItem2.Id = 38
-        Me.RefreshItem2.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150574724)), DevExpress.Utils.Svg.SvgImage)
-        Me.RefreshItem2.Name = StringTable.aia(1150575445)
+        Me.RefreshItem2.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574724)), DevExpress.Utils.Svg.SvgImage)
+        Me.RefreshItem2.Name = StringTable.GetString(1150575445)
         'SaveItem
-        Me.SaveItem.Caption = StringTable.aia(1150575420)
+        Me.SaveItem.Caption = StringTable.GetString(1150575420)
         Me.SaveItem.Id = 6
-        Me.SaveItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150575408)), DevExpress.Utils.Svg.SvgImage)
+        Me.SaveItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575408)), DevExpress.Utils.Svg.SvgImage)
         Me.SaveItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F4 Or System.Windows.Forms.Keys.Control)
-        Me.SaveItem.Name = StringTable.aia(1150575367)
+        Me.SaveItem.Name = StringTable.GetString(1150575367)
         Me.SaveItem.ShowItemShortcut = DevExpress.Utils.DefaultBoolean.[True]
         'ExportMenu
-        Me.ExportMenu.Caption = StringTable.aia(1150575604)
+        Me.ExportMenu.Caption = StringTable.GetString(1150575604)
         Me.ExportMenu.Id = 10
         Me.ExportMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.DeleteItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ApplyFilterItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.CloseItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ClearFilterItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportButtonItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.PrintButtonItem), New DevExpress.XtraBars.LinkPersistInfo(Me.RefreshItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.ReportItem, True)})
-        Me.ExportMenu.Name = StringTable.aia(1150575591)
+        Me.ExportMenu.Name = StringTable.GetString(1150575591)
         'DeleteItem
-        Me.DeleteItem.Caption = StringTable.aia(1150575575)
+        Me.DeleteItem.Caption = StringTable.GetString(1150575575)
         Me.DeleteItem.Id = 13
-        Me.DeleteItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150575551)), DevExpress.Utils.Svg.SvgImage)
+        Me.DeleteItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575551)), DevExpress.Utils.Svg.SvgImage)
         Me.DeleteItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F8)
-        Me.DeleteItem.Name = StringTable.aia(1150575493)
+        Me.DeleteItem.Name = StringTable.GetString(1150575493)
         'ApplyFilterItem
-        Me.ApplyFilterItem.Caption = StringTable.aia(1150575201)
+        Me.ApplyFilterItem.Caption = StringTable.GetString(1150575201)
         Me.ApplyFilterItem.Id = 16
-        Me.ApplyFilterItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150575178)), DevExpress.Utils.Svg.SvgImage)
+        Me.ApplyFilterItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575178)), DevExpress.Utils.Svg.SvgImage)
         Me.ApplyFilterItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F9)
-        Me.ApplyFilterItem.Name = StringTable.aia(1150575126)
+        Me.ApplyFilterItem.Name = StringTable.GetString(1150575126)
         'CloseItem
-        Me.CloseItem.Caption = StringTable.aia(1150575352)
+        Me.CloseItem.Caption = StringTable.GetString(1150575352)
         Me.CloseItem.Id = 39
         Me.CloseItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.R Or System.Windows.Forms.Keys.Control)
-        Me.CloseItem.Name = StringTable.aia(1150575328)
+        Me.CloseItem.Name = StringTable.GetString(1150575328)
         'ClearFilterItem
-        Me.ClearFilterItem.Caption = StringTable.aia(1150575297)
+        Me.ClearFilterItem.Caption = StringTable.GetString(1150575297)
         Me.ClearFilterItem.Id = 41
-        Me.ClearFilterItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150575277)), DevExpress.Utils.Svg.SvgImage)
+        Me.ClearFilterItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575277)), DevExpress.Utils.Svg.SvgImage)
         Me.ClearFilterItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F5)
-        Me.ClearFilterItem.Name = StringTable.aia(1150575995)
+        Me.ClearFilterItem.Name = StringTable.GetString(1150575995)
         'ExportItem
-        Me.ExportItem.Caption = StringTable.aia(1150575967)
+        Me.ExportItem.Caption = StringTable.GetString(1150575967)
         Me.ExportItem.Id = 17
-        Me.ExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150575944)), DevExpress.Utils.Svg.SvgImage)
+        Me.ExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575944)), DevExpress.Utils.Svg.SvgImage)
         Me.ExportItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.A Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control)
-        Me.ExportItem.Name = StringTable.aia(1150575892)
+        Me.ExportItem.Name = StringTable.GetString(1150575892)
         'ExportButtonItem
-        Me.ExportButtonItem.Caption = StringTable.aia(1150576118)
+        Me.ExportButtonItem.Caption = StringTable.GetString(1150576118)
         Me.ExportButtonItem.Id = 26
-        Me.ExportButtonItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150576102)), DevExpress.Utils.Svg.SvgImage)
-        Me.ExportButtonItem.Name = StringTable.aia(1150576056)
-        Me.ExportButtonItem.ShortcutKeyDisplayString = StringTable.aia(1150576032)
+        Me.ExportButtonItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150576102)), DevExpress.Utils.Svg.SvgImage)
+        Me.ExportButtonItem.Name = StringTable.GetString(1150576056)
+        Me.ExportButtonItem.ShortcutKeyDisplayString = StringTable.GetString(1150576032)
         'PrintButtonItem
-        Me.PrintButtonItem.Caption = StringTable.aia(1150576019)
+        Me.PrintButtonItem.Caption = StringTable.GetString(1150576019)
         Me.PrintButtonItem.Id = 27
         Me.PrintButtonItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.C Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control)
-        Me.PrintButtonItem.Name = StringTable.aia(1150576004)
+        Me.PrintButtonItem.Name = StringTable.GetString(1150576004)
         'RefreshItem
-        Me.RefreshItem.Caption = StringTable.aia(1150575725)
+        Me.RefreshItem.Caption = StringTable.GetString(1150575725)
         Me.RefreshItem.Id = 20
-        Me.RefreshItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150575697)), DevExpress.Utils.Svg.SvgImage)
-        Me.RefreshItem.Name = StringTable.aia(1150575640)
+        Me.RefreshItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575697)), DevExpress.Utils.Svg.SvgImage)
+        Me.RefreshItem.Name = StringTable.GetString(1150575640)
         'ReportItem
-        Me.ReportItem.Caption = StringTable.aia(1150575861)
+        Me.ReportItem.Caption = StringTable.GetString(1150575861)
         Me.ReportItem.Id = 40
-        Me.ReportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150575844)), DevExpress.Utils.Svg.SvgImage)
-        Me.ReportItem.Name = StringTable.aia(1150575799)
+        Me.ReportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575844)), DevExpress.Utils.Svg.SvgImage)
+        Me.ReportItem.Name = StringTable.GetString(1150575799)
         'ActionsMenu
-        Me.ActionsMenu.Caption = StringTable.aia(1150575776)
+        Me.ActionsMenu.Caption = StringTable.GetString(1150575776)
         Me.ActionsMenu.Id = 21
         Me.ActionsMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.SkinPaletteItem)})
-        Me.ActionsMenu.Name = StringTable.aia(1150575763)
+        Me.ActionsMenu.Name = StringTable.GetString(1150575763)
         'SkinPaletteItem
         Me.SkinPaletteItem.Id = 22
-        Me.SkinPaletteItem.Name = StringTable.aia(1150575747)
+        Me.SkinPaletteItem.Name = StringTable.GetString(1150575747)
         'ToolsMenu
-        Me.ToolsMenu.Caption = StringTable.aia(1150576478)
+        Me.ToolsMenu.Caption = StringTable.GetString(1150576478)
         Me.ToolsMenu.Id = 11
         Me.ToolsMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.PrintItem), New DevExpress.XtraBars.LinkPersistInfo(Me.OpenDialogItem, True)})
-        Me.ToolsMenu.Name = StringTable.aia(1150576466)
+        Me.ToolsMenu.Name = StringTable.GetString(1150576466)
         'PrintItem
-        Me.PrintItem.Caption = StringTable.aia(1150580360)
+        Me.PrintItem.Caption = StringTable.GetString(1150580360)
         Me.PrintItem.Id = 18
-        Me.PrintItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.aia(1150576451)), DevExpress.Utils.Svg.SvgImage)
-        Me.PrintItem.Name = StringTable.aia(1150576392)
+        Me.PrintItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150576451)), DevExpress.Utils.Svg.SvgImage)
+        Me.PrintItem.Name = StringTable.GetString(1150576392)
         'OpenDialogItem
-        Me.OpenDialogItem.Caption = StringTable.aia(1150576611)
+        Me.OpenDialogItem.Caption = StringTable.GetString(1150576611)
         Me.OpenDialogItem.Id = 15
-        Me.OpenDialogItem.Name = StringTable.aia(1150576580)
+        Me.OpenDialogItem.Name = StringTable.GetString(1150576580)
         'ToolBar
-        Me.ToolBar.BarName = StringTable.aia(1150576560)
+        Me.ToolBar.BarName = StringTable.GetString(1150576560)
         Me.ToolBar.CanDockStyle = DevExpress.XtraBars.BarCanDockStyle.Bottom
         Me.ToolBar.DockCol = 0
         Me.ToolBar.DockRow = 0
@@ -793,12 +793,12 @@ Partial Friend NotInheritable Class MainForm
         Me.ToolBar.OptionsBar.AllowQuickCustomization = False
         Me.ToolBar.OptionsBar.DrawDragBorder = False
         Me.ToolBar.OptionsBar.UseWholeRow = True
-        Me.ToolBar.Text = StringTable.aia(1150576544)
+        Me.ToolBar.Text = StringTable.GetString(1150576544)
         'StatusItem
         Me.StatusItem.Border = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
-        Me.StatusItem.Caption = StringTable.aia(1150576527)
+        Me.StatusItem.Caption = StringTable.GetString(1150576527)
         Me.StatusItem.Id = 25
-        Me.StatusItem.Name = StringTable.aia(1150576239)
+        Me.StatusItem.Name = StringTable.GetString(1150576239)
         Me.StatusItem.Size = New System.Drawing.Size(0, 24)
         'LeftDock
         Me.LeftDock.CausesValidation = False
@@ -830,23 +830,23 @@ Partial Friend NotInheritable Class MainForm
         Me.TabPane.Controls.Add(Me.SummaryPage)
         Me.TabPane.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TabPane.Location = New System.Drawing.Point(0, 24)
-        Me.TabPane.Name = StringTable.aia(1150576218)
+        Me.TabPane.Name = StringTable.GetString(1150576218)
         Me.TabPane.Pages.AddRange(New DevExpress.XtraBars.Navigation.NavigationPageBase() {Me.ListPage, Me.DetailPage, Me.SummaryPage})
         Me.TabPane.RegularSize = New System.Drawing.Size(960, 504)
         Me.TabPane.SelectedPage = Me.ListPage
         Me.TabPane.Size = New System.Drawing.Size(960, 504)
         Me.TabPane.TabIndex = 0
-        Me.TabPane.Text = StringTable.aia(1150576200)
+        Me.TabPane.Text = StringTable.GetString(1150576200)
         'ListPage
-        Me.ListPage.Caption = StringTable.aia(1150576185)
+        Me.ListPage.Caption = StringTable.GetString(1150576185)
         Me.ListPage.Controls.Add(Me.MainLayout)
-        Me.ListPage.Name = StringTable.aia(1150576165)
+        Me.ListPage.Name = StringTable.GetString(1150576165)
         Me.ListPage.PageText = ""
         Me.ListPage.Size = New System.Drawing.Size(960, 477)
         'DetailPage
-        Me.DetailPage.Caption = StringTable.aia(1150576133)
+        Me.DetailPage.Caption = StringTable.GetString(1150576133)
         Me.DetailPage.Controls.Add(Me.FilterLayout)
-        Me.DetailPage.Name = StringTable.aia(1150576369)
+        Me.DetailPage.Name = StringTable.GetString(1150576369)
         Me.DetailPage.Size = New System.Drawing.Size(960, 477)
         'FilterLayout
         Me.FilterLayout.Controls.Add(Me.RemoveButton)
@@ -859,37 +859,37 @@ Partial Friend NotInheritable Class MainForm
         Me.FilterLayout.Controls.Add(Me.DetailGrid)
         Me.FilterLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FilterLayout.Location = New System.Drawing.Point(0, 0)
-        Me.FilterLayout.Name = StringTable.aia(1150576337)
+        Me.FilterLayout.Name = StringTable.GetString(1150576337)
         Me.FilterLayout.Root = Me.ButtonGroup
         Me.FilterLayout.Size = New System.Drawing.Size(960, 477)
         Me.FilterLayout.TabIndex = 8
-        Me.FilterLayout.Text = StringTable.aia(1150579588)
+        Me.FilterLayout.Text = StringTable.GetString(1150579588)
         'RemoveButton
         Me.RemoveButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.RemoveButton.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.RemoveButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.RemoveButton.Appearance.Options.UseFont = True
         Me.RemoveButton.Location = New System.Drawing.Point(716, 242)
-        Me.RemoveButton.Name = StringTable.aia(1150576305)
+        Me.RemoveButton.Name = StringTable.GetString(1150576305)
         Me.RemoveButton.Size = New System.Drawing.Size(116, 26)
         Me.RemoveButton.StyleController = Me.FilterLayout
         Me.RemoveButton.TabIndex = 6
-        Me.RemoveButton.Text = StringTable.aia(1150582059)
+        Me.RemoveButton.Text = StringTable.GetString(1150582059)
         'FirstButton
         Me.FirstButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.FirstButton.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FirstButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FirstButton.Appearance.Options.UseFont = True
         Me.FirstButton.Location = New System.Drawing.Point(840, 118)
-        Me.FirstButton.Name = StringTable.aia(1150576272)
+        Me.FirstButton.Name = StringTable.GetString(1150576272)
         Me.FirstButton.Size = New System.Drawing.Size(96, 26)
         Me.FirstButton.StyleController = Me.FilterLayout
         Me.FirstButton.TabIndex = 4
-        Me.FirstButton.Text = StringTable.aia(1150577021)
+        Me.FirstButton.Text = StringTable.GetString(1150577021)
         'FilterCombo
         Me.FilterCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.FilterCombo.EditValue = ""
         Me.FilterCombo.Location = New System.Drawing.Point(605, 51)
-        Me.FilterCombo.Name = StringTable.aia(1150577008)
-        Me.FilterCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FilterCombo.Name = StringTable.GetString(1150577008)
+        Me.FilterCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FilterCombo.Properties.Appearance.Options.UseFont = True
         Me.FilterCombo.Properties.AutoHeight = False
         Me.FilterCombo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
@@ -901,8 +901,8 @@ Partial Friend NotInheritable Class MainForm
         Me.SearchEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.SearchEdit.EditValue = ""
         Me.SearchEdit.Location = New System.Drawing.Point(605, 83)
-        Me.SearchEdit.Name = StringTable.aia(1150576959)
-        Me.SearchEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.SearchEdit.Name = StringTable.GetString(1150576959)
+        Me.SearchEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.SearchEdit.Properties.Appearance.Options.UseFont = True
         Me.SearchEdit.Properties.AutoHeight = False
         Me.SearchEdit.Size = New System.Drawing.Size(331, 24)
@@ -910,20 +910,20 @@ Partial Friend NotInheritable Class MainForm
         Me.SearchEdit.TabIndex = 3
         'SecondButton
         Me.SecondButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.SecondButton.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.SecondButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.SecondButton.Appearance.Options.UseFont = True
         Me.SecondButton.Location = New System.Drawing.Point(840, 242)
-        Me.SecondButton.Name = StringTable.aia(1150576926)
+        Me.SecondButton.Name = StringTable.GetString(1150576926)
         Me.SecondButton.Size = New System.Drawing.Size(96, 26)
         Me.SecondButton.StyleController = Me.FilterLayout
         Me.SecondButton.TabIndex = 2
-        Me.SecondButton.Text = StringTable.aia(1150582260)
+        Me.SecondButton.Text = StringTable.GetString(1150582260)
         'SortCombo
         Me.SortCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.SortCombo.EditValue = ""
         Me.SortCombo.Location = New System.Drawing.Point(605, 331)
-        Me.SortCombo.Name = StringTable.aia(1150577147)
-        Me.SortCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.SortCombo.Name = StringTable.GetString(1150577147)
+        Me.SortCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.SortCombo.Properties.Appearance.Options.UseFont = True
         Me.SortCombo.Properties.AutoHeight = False
         Me.SortCombo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
@@ -935,8 +935,8 @@ Partial Friend NotInheritable Class MainForm
         Me.NameEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.NameEdit.EditValue = ""
         Me.NameEdit.Location = New System.Drawing.Point(605, 207)
-        Me.NameEdit.Name = StringTable.aia(1150577108)
-        Me.NameEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.NameEdit.Name = StringTable.GetString(1150577108)
+        Me.NameEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.NameEdit.Properties.Appearance.Options.UseFont = True
         Me.NameEdit.Properties.AutoHeight = False
         Me.NameEdit.Properties.ReadOnly = True
@@ -945,10 +945,10 @@ Partial Friend NotInheritable Class MainForm
         Me.NameEdit.TabIndex = 1
         'DetailGrid
         Me.DetailGrid.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.DetailGrid.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DetailGrid.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DetailGrid.Location = New System.Drawing.Point(12, 12)
         Me.DetailGrid.MainView = Me.DetailGridView
-        Me.DetailGrid.Name = StringTable.aia(1150577073)
+        Me.DetailGrid.Name = StringTable.GetString(1150577073)
         Me.DetailGrid.Size = New System.Drawing.Size(499, 453)
         Me.DetailGrid.TabIndex = 4
         Me.DetailGrid.ViewCollection.AddRange(New DevExpress.XtraGrid.Views.Base.BaseView() {Me.DetailGridView})
@@ -958,43 +958,43 @@ Partial Friend NotInheritable Class MainForm
         GridFormatRule2.Column = Me.AmountColumn
         GridFormatRule2.ColumnApplyTo = Me.FirstColumn
         GridFormatRule2.Description = Nothing
-        GridFormatRule2.Name = StringTable.aia(1150581645)
-        FormatConditionIconSet2.CategoryName = StringTable.aia(1150581372)
-        FormatConditionIconSetIcon4.Icon = CType(resources.GetObject(StringTable.aia(1150577054)), System.Drawing.Image)
+        GridFormatRule2.Name = StringTable.GetString(1150581645)
+        FormatConditionIconSet2.CategoryName = StringTable.GetString(1150581372)
+        FormatConditionIconSetIcon4.Icon = CType(resources.GetObject(StringTable.GetString(1150577054)), System.Drawing.Image)
         FormatConditionIconSetIcon4.Value = New Decimal(New Integer() {1, 0, 0, 0})
         FormatConditionIconSetIcon4.ValueComparison = DevExpress.XtraEditors.FormatConditionComparisonType.GreaterOrEqual
-        FormatConditionIconSetIcon5.Icon = CType(resources.GetObject(StringTable.aia(1150576759)), System.Drawing.Image)
+        FormatConditionIconSetIcon5.Icon = CType(resources.GetObject(StringTable.GetString(1150576759)), System.Drawing.Image)
         FormatConditionIconSetIcon5.Value = New Decimal(New Integer() {2, 0, 0, 0})
         FormatConditionIconSetIcon5.ValueComparison = DevExpress.XtraEditors.FormatConditionComparisonType.GreaterOrEqual
-        FormatConditionIconSetIcon6.Icon = CType(resources.GetObject(StringTable.aia(1150576720)), System.Drawing.Image)
+        FormatConditionIconSetIcon6.Icon = CType(resources.GetObject(StringTable.GetString(1150576720)), System.Drawing.Image)
         FormatConditionIconSetIcon6.Value = New Decimal(New Integer() {3, 0, 0, 0})
         FormatConditionIconSetIcon6.ValueComparison = DevExpress.XtraEditors.FormatConditionComparisonType.GreaterOrEqual
-        FormatConditionIconSetIcon7.Icon = CType(resources.GetObject(StringTable.aia(1150576681)), System.Drawing.Image)
+        FormatConditionIconSetIcon7.Icon = CType(resources.GetObject(StringTable.GetString(1150576681)), System.Drawing.Image)
         FormatConditionIconSetIcon7.Value = New Decimal(New Integer() {4, 0, 0, 0})
         FormatConditionIconSetIcon7.ValueComparison = DevExpress.XtraEditors.FormatConditionComparisonType.GreaterOrEqual
         FormatConditionIconSet2.Icons.Add(FormatConditionIconSetIcon4)
         FormatConditionIconSet2.Icons.Add(FormatConditionIconSetIcon5)
         FormatConditionIconSet2.Icons.Add(FormatConditionIconSetIcon6)
         FormatConditionIconSet2.Icons.Add(FormatConditionIconSetIcon7)
-        FormatConditionIconSet2.Name = StringTable.aia(1150581261)
+        FormatConditionIconSet2.Name = StringTable.GetString(1150581261)
         FormatConditionIconSet2.ValueType = DevExpress.XtraEditors.FormatConditionValueType.Automatic
         FormatConditionRuleIconSet2.IconSet = FormatConditionIconSet2
         GridFormatRule2.Rule = FormatConditionRuleIconSet2
         Me.DetailGridView.FormatRules.Add(GridFormatRule2)
         Me.DetailGridView.GridControl = Me.DetailGrid
-        Me.DetailGridView.Name = StringTable.aia(1150576642)
+        Me.DetailGridView.Name = StringTable.GetString(1150576642)
         Me.DetailGridView.OptionsView.ShowGroupPanel = False
         'ButtonGroup
         Me.ButtonGroup.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
         Me.ButtonGroup.GroupBordersVisible = False
         Me.ButtonGroup.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.SortItem, Me.LeftSpacer, Me.RootGroup, Me.TabGroup, Me.BottomGroup, Me.SpacerTwelve, Me.SpacerThirteen})
-        Me.ButtonGroup.Name = StringTable.aia(1150576875)
+        Me.ButtonGroup.Name = StringTable.GetString(1150576875)
         Me.ButtonGroup.Size = New System.Drawing.Size(960, 477)
         Me.ButtonGroup.TextVisible = False
         'SortItem
         Me.SortItem.Control = Me.DetailGrid
         Me.SortItem.Location = New System.Drawing.Point(0, 0)
-        Me.SortItem.Name = StringTable.aia(1150576849)
+        Me.SortItem.Name = StringTable.GetString(1150576849)
         Me.SortItem.Size = New System.Drawing.Size(503, 457)
         Me.SortItem.TextSize = New System.Drawing.Size(0, 0)
         Me.SortItem.TextVisible = False
@@ -1003,58 +1003,58 @@ Partial Friend NotInheritable Class MainForm
         Me.LeftSpacer.Location = New System.Drawing.Point(503, 0)
         Me.LeftSpacer.MaxSize = New System.Drawing.Size(8, 0)
         Me.LeftSpacer.MinSize = New System.Drawing.Size(8, 1)
-        Me.LeftSpacer.Name = StringTable.aia(1150576824)
+        Me.LeftSpacer.Name = StringTable.GetString(1150576824)
         Me.LeftSpacer.Size = New System.Drawing.Size(8, 457)
         Me.LeftSpacer.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.LeftSpacer.TextSize = New System.Drawing.Size(0, 0)
         'RootGroup
         Me.RootGroup.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.ColumnItem, Me.SpacerSix})
         Me.RootGroup.Location = New System.Drawing.Point(511, 280)
-        Me.RootGroup.Name = StringTable.aia(1150576802)
+        Me.RootGroup.Name = StringTable.GetString(1150576802)
         Me.RootGroup.Size = New System.Drawing.Size(429, 177)
-        Me.RootGroup.Text = StringTable.aia(1150577534)
+        Me.RootGroup.Text = StringTable.GetString(1150577534)
         'ColumnItem
         Me.ColumnItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
         Me.ColumnItem.Control = Me.SortCombo
         Me.ColumnItem.Location = New System.Drawing.Point(0, 0)
         Me.ColumnItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.ColumnItem.MinSize = New System.Drawing.Size(168, 32)
-        Me.ColumnItem.Name = StringTable.aia(1150577515)
+        Me.ColumnItem.Name = StringTable.GetString(1150577515)
         Me.ColumnItem.Padding = New DevExpress.XtraLayout.Utils.Padding(24, 2, 4, 4)
         Me.ColumnItem.Size = New System.Drawing.Size(405, 32)
         Me.ColumnItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
-        Me.ColumnItem.Text = StringTable.aia(1150581738)
+        Me.ColumnItem.Text = StringTable.GetString(1150581738)
         Me.ColumnItem.TextSize = New System.Drawing.Size(36, 13)
         'SpacerSix
         Me.SpacerSix.AllowHotTrack = False
         Me.SpacerSix.Location = New System.Drawing.Point(0, 32)
-        Me.SpacerSix.Name = StringTable.aia(1150577466)
+        Me.SpacerSix.Name = StringTable.GetString(1150577466)
         Me.SpacerSix.Size = New System.Drawing.Size(405, 96)
         Me.SpacerSix.TextSize = New System.Drawing.Size(0, 0)
         'TabGroup
         Me.TabGroup.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.TextItem, Me.CheckItem, Me.GridItem, Me.SpacerSeven, Me.SpacerEight, Me.SpacerNine})
         Me.TabGroup.Location = New System.Drawing.Point(511, 156)
-        Me.TabGroup.Name = StringTable.aia(1150577443)
+        Me.TabGroup.Name = StringTable.GetString(1150577443)
         Me.TabGroup.Size = New System.Drawing.Size(429, 116)
-        Me.TabGroup.Text = StringTable.aia(1150581911)
+        Me.TabGroup.Text = StringTable.GetString(1150581911)
         'TextItem
         Me.TextItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
         Me.TextItem.Control = Me.NameEdit
         Me.TextItem.Location = New System.Drawing.Point(0, 0)
         Me.TextItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.TextItem.MinSize = New System.Drawing.Size(168, 32)
-        Me.TextItem.Name = StringTable.aia(1150577658)
+        Me.TextItem.Name = StringTable.GetString(1150577658)
         Me.TextItem.Padding = New DevExpress.XtraLayout.Utils.Padding(24, 2, 4, 4)
         Me.TextItem.Size = New System.Drawing.Size(405, 32)
         Me.TextItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
-        Me.TextItem.Text = StringTable.aia(1150581552)
+        Me.TextItem.Text = StringTable.GetString(1150581552)
         Me.TextItem.TextSize = New System.Drawing.Size(36, 13)
         'CheckItem
         Me.CheckItem.Control = Me.SecondButton
         Me.CheckItem.Location = New System.Drawing.Point(305, 37)
         Me.CheckItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.CheckItem.MinSize = New System.Drawing.Size(100, 30)
-        Me.CheckItem.Name = StringTable.aia(1150577613)
+        Me.CheckItem.Name = StringTable.GetString(1150577613)
         Me.CheckItem.Size = New System.Drawing.Size(100, 30)
         Me.CheckItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.CheckItem.TextSize = New System.Drawing.Size(0, 0)
@@ -1064,7 +1064,7 @@ Partial Friend NotInheritable Class MainForm
         Me.GridItem.Location = New System.Drawing.Point(181, 37)
         Me.GridItem.MaxSize = New System.Drawing.Size(120, 30)
         Me.GridItem.MinSize = New System.Drawing.Size(120, 30)
-        Me.GridItem.Name = StringTable.aia(1150577588)
+        Me.GridItem.Name = StringTable.GetString(1150577588)
         Me.GridItem.Size = New System.Drawing.Size(120, 30)
         Me.GridItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.GridItem.TextSize = New System.Drawing.Size(0, 0)
@@ -1073,7 +1073,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerSeven.AllowHotTrack = False
         Me.SpacerSeven.Location = New System.Drawing.Point(0, 37)
         Me.SpacerSeven.MinSize = New System.Drawing.Size(104, 24)
-        Me.SpacerSeven.Name = StringTable.aia(1150580033)
+        Me.SpacerSeven.Name = StringTable.GetString(1150580033)
         Me.SpacerSeven.Size = New System.Drawing.Size(181, 30)
         Me.SpacerSeven.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerSeven.TextSize = New System.Drawing.Size(0, 0)
@@ -1082,7 +1082,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerEight.Location = New System.Drawing.Point(301, 37)
         Me.SpacerEight.MaxSize = New System.Drawing.Size(4, 0)
         Me.SpacerEight.MinSize = New System.Drawing.Size(4, 24)
-        Me.SpacerEight.Name = StringTable.aia(1150577563)
+        Me.SpacerEight.Name = StringTable.GetString(1150577563)
         Me.SpacerEight.Size = New System.Drawing.Size(4, 30)
         Me.SpacerEight.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerEight.TextSize = New System.Drawing.Size(0, 0)
@@ -1091,27 +1091,27 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerNine.Location = New System.Drawing.Point(0, 32)
         Me.SpacerNine.MaxSize = New System.Drawing.Size(0, 5)
         Me.SpacerNine.MinSize = New System.Drawing.Size(104, 5)
-        Me.SpacerNine.Name = StringTable.aia(1150577541)
+        Me.SpacerNine.Name = StringTable.GetString(1150577541)
         Me.SpacerNine.Size = New System.Drawing.Size(405, 5)
         Me.SpacerNine.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerNine.TextSize = New System.Drawing.Size(0, 0)
         'BottomGroup
         Me.BottomGroup.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.DateItem, Me.TypeItem, Me.CodeItem, Me.SpacerTen, Me.SpacerEleven})
         Me.BottomGroup.Location = New System.Drawing.Point(511, 0)
-        Me.BottomGroup.Name = StringTable.aia(1150577262)
+        Me.BottomGroup.Name = StringTable.GetString(1150577262)
         Me.BottomGroup.Size = New System.Drawing.Size(429, 148)
-        Me.BottomGroup.Text = StringTable.aia(1150577228)
+        Me.BottomGroup.Text = StringTable.GetString(1150577228)
         'DateItem
         Me.DateItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
         Me.DateItem.Control = Me.FilterCombo
         Me.DateItem.Location = New System.Drawing.Point(0, 0)
         Me.DateItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.DateItem.MinSize = New System.Drawing.Size(168, 32)
-        Me.DateItem.Name = StringTable.aia(1150577211)
+        Me.DateItem.Name = StringTable.GetString(1150577211)
         Me.DateItem.Padding = New DevExpress.XtraLayout.Utils.Padding(24, 2, 4, 4)
         Me.DateItem.Size = New System.Drawing.Size(405, 32)
         Me.DateItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
-        Me.DateItem.Text = StringTable.aia(1150582342)
+        Me.DateItem.Text = StringTable.GetString(1150582342)
         Me.DateItem.TextSize = New System.Drawing.Size(36, 13)
         'TypeItem
         Me.TypeItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
@@ -1119,18 +1119,18 @@ Partial Friend NotInheritable Class MainForm
         Me.TypeItem.Location = New System.Drawing.Point(0, 32)
         Me.TypeItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.TypeItem.MinSize = New System.Drawing.Size(168, 32)
-        Me.TypeItem.Name = StringTable.aia(1150577152)
+        Me.TypeItem.Name = StringTable.GetString(1150577152)
         Me.TypeItem.Padding = New DevExpress.XtraLayout.Utils.Padding(24, 2, 4, 4)
         Me.TypeItem.Size = New System.Drawing.Size(405, 32)
         Me.TypeItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
-        Me.TypeItem.Text = StringTable.aia(1150579233)
+        Me.TypeItem.Text = StringTable.GetString(1150579233)
         Me.TypeItem.TextSize = New System.Drawing.Size(36, 13)
         'CodeItem
         Me.CodeItem.Control = Me.FirstButton
         Me.CodeItem.Location = New System.Drawing.Point(305, 69)
         Me.CodeItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.CodeItem.MinSize = New System.Drawing.Size(100, 30)
-        Me.CodeItem.Name = StringTable.aia(1150577365)
+        Me.CodeItem.Name = StringTable.GetString(1150577365)
         Me.CodeItem.Size = New System.Drawing.Size(100, 30)
         Me.CodeItem.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.CodeItem.TextSize = New System.Drawing.Size(0, 0)
@@ -1139,7 +1139,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerTen.AllowHotTrack = False
         Me.SpacerTen.Location = New System.Drawing.Point(0, 69)
         Me.SpacerTen.MinSize = New System.Drawing.Size(104, 24)
-        Me.SpacerTen.Name = StringTable.aia(1150577339)
+        Me.SpacerTen.Name = StringTable.GetString(1150577339)
         Me.SpacerTen.Size = New System.Drawing.Size(305, 30)
         Me.SpacerTen.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerTen.TextSize = New System.Drawing.Size(0, 0)
@@ -1148,7 +1148,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerEleven.Location = New System.Drawing.Point(0, 64)
         Me.SpacerEleven.MaxSize = New System.Drawing.Size(0, 5)
         Me.SpacerEleven.MinSize = New System.Drawing.Size(104, 5)
-        Me.SpacerEleven.Name = StringTable.aia(1150577316)
+        Me.SpacerEleven.Name = StringTable.GetString(1150577316)
         Me.SpacerEleven.Size = New System.Drawing.Size(405, 5)
         Me.SpacerEleven.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerEleven.TextSize = New System.Drawing.Size(0, 0)
@@ -1157,7 +1157,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerTwelve.Location = New System.Drawing.Point(511, 148)
         Me.SpacerTwelve.MaxSize = New System.Drawing.Size(0, 8)
         Me.SpacerTwelve.MinSize = New System.Drawing.Size(104, 8)
-        Me.SpacerTwelve.Name = StringTable.aia(1150577293)
+        Me.SpacerTwelve.Name = StringTable.GetString(1150577293)
         Me.SpacerTwelve.Size = New System.Drawing.Size(429, 8)
         Me.SpacerTwelve.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerTwelve.TextSize = New System.Drawing.Size(0, 0)
@@ -1166,17 +1166,17 @@ Partial Friend NotInheritable Class MainForm
         Me.SpacerThirteen.Location = New System.Drawing.Point(511, 272)
         Me.SpacerThirteen.MaxSize = New System.Drawing.Size(0, 8)
         Me.SpacerThirteen.MinSize = New System.Drawing.Size(104, 8)
-        Me.SpacerThirteen.Name = StringTable.aia(1150578038)
+        Me.SpacerThirteen.Name = StringTable.GetString(1150578038)
         Me.SpacerThirteen.Size = New System.Drawing.Size(429, 8)
         Me.SpacerThirteen.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.SpacerThirteen.TextSize = New System.Drawing.Size(0, 0)
         'SummaryPage
-        Me.SummaryPage.Caption = StringTable.aia(1150578015)
-        Me.SummaryPage.Name = StringTable.aia(1150577993)
+        Me.SummaryPage.Caption = StringTable.GetString(1150578015)
+        Me.SummaryPage.Name = StringTable.GetString(1150577993)
         Me.SummaryPage.PageVisible = False
         Me.SummaryPage.Size = New System.Drawing.Size(1004, 472)
         'ToolBar2
-        Me.ToolBar2.BarName = StringTable.aia(1150577955)
+        Me.ToolBar2.BarName = StringTable.GetString(1150577955)
         Me.ToolBar2.CanDockStyle = DevExpress.XtraBars.BarCanDockStyle.Bottom
         Me.ToolBar2.DockCol = 0
         Me.ToolBar2.DockRow = 0
@@ -1184,11 +1184,11 @@ Partial Friend NotInheritable Class MainForm
         Me.ToolBar2.OptionsBar.AllowQuickCustomization = False
         Me.ToolBar2.OptionsBar.DrawDragBorder = False
         Me.ToolBar2.OptionsBar.UseWholeRow = True
-        Me.ToolBar2.Text = StringTable.aia(1150577955)
+        Me.ToolBar2.Text = StringTable.GetString(1150577955)
         'ContextMenu
         Me.ContextMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ExportItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportButtonItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.PrintButtonItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportSubItem, True)})
         Me.ContextMenu.Manager = Me.BarManager
-        Me.ContextMenu.Name = StringTable.aia(1150577940)
+        Me.ContextMenu.Name = StringTable.GetString(1150577940)
         'MainForm
         Me.AcceptButton = Me.SearchButton
         Me.Appearance.Options.UseFont = True
@@ -1200,11 +1200,11 @@ Partial Friend NotInheritable Class MainForm
         Me.Controls.Add(Me.BottomDock)
         Me.Controls.Add(Me.RightDock)
         Me.Controls.Add(Me.LeftDock)
-        Me.Font = New System.Drawing.Font(StringTable.aia(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.IconOptions.Image = CType(resources.GetObject(StringTable.aia(1150578164)), System.Drawing.Image)
-        Me.Name = StringTable.aia(1150578131)
+        Me.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.IconOptions.Image = CType(resources.GetObject(StringTable.GetString(1150578164)), System.Drawing.Image)
+        Me.Name = StringTable.GetString(1150578131)
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = StringTable.aia(1150578116)
+        Me.Text = StringTable.GetString(1150578116)
         CType(Me.GridControl, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.GridView, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.MainLayout, System.ComponentModel.ISupportInitialize).EndInit()

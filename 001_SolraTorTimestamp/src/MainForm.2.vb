@@ -62,6 +62,6 @@ End Sub
 Private Sub DetailExportItem_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles CloseItem.ItemClick
     ' Assigning ActiveFilterString replaces the whole active filter, so any filter the user built
     ' in the grid is discarded.
-    DetailGridView.ActiveFilterString = StringTable.aia(1150577709)
+    DetailGridView.ActiveFilterString = StringTable.GetString(1150577709)
 End Sub
 End Class

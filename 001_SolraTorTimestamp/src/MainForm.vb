@@ -44,14 +44,14 @@ Partial Friend NotInheritable Class MainForm
             ' A page matching neither case, or any exception here, leaves the export item as it
             ' was and the menu still opens.
             Select Case CType(TabPane.SelectedPage, Control).Name
-                Case StringTable.aia(1150576165)
+                Case StringTable.GetString(1150576165)
                     ' RowCount counts the rows the view shows.
                     If GridView.RowCount > 0 Then
                         GetExportSubItem.Enabled = True
                     Else
                         GetExportSubItem.Enabled = False
                     End If
-                Case StringTable.aia(1150576369)
+                Case StringTable.GetString(1150576369)
                     If DetailGridView.RowCount > 0 Then
                         GetExportSubItem.Enabled = True
                     Else
@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class MainForm
         Catch ex As Exception
             ' Blank the name so an older date is not shown next to the error.
             TitleTextEdit.Text = String.Empty
-            PeriodComboBox.ErrorText = StringTable.aia(1150578055)
+            PeriodComboBox.ErrorText = StringTable.GetString(1150578055)
         End Try
     End Sub
 End Class

@@ -8,7 +8,7 @@ Friend NotInheritable Class MessageStrings
 
 	Friend Shared Function GetResourceManager() As Global.System.Resources.ResourceManager
 		If Object.ReferenceEquals(resourceMan, Nothing) Then
-			resourceMan = New Global.System.Resources.ResourceManager(StringTable.aia(1150573422), GetType(MessageStrings).Assembly)
+			resourceMan = New Global.System.Resources.ResourceManager(StringTable.GetString(1150573422), GetType(MessageStrings).Assembly)
 		End If
 		Return resourceMan
 	End Function
@@ -22,7 +22,7 @@ Friend NotInheritable Class MessageStrings
 	End Sub
 
 	Friend Shared Function GetResourceText() As String
-		Return GetResourceManager().GetString(StringTable.aia(1150573411), resourceCulture)
+		Return GetResourceManager().GetString(StringTable.GetString(1150573411), resourceCulture)
 	End Function
 
 End Class

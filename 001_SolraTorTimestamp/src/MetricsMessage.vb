@@ -173,7 +173,7 @@ Friend NotInheritable Class MetricsMessage
                         ' Any field number not listed here, such as 3, 4, 8–12 or 14, stops the
                         ' parse with an exception. It is not skipped, so input that carries extra
                         ' fields cannot be read.
-                        Throw New InvalidDataException(StringTable.aia(1150578995))
+                        Throw New InvalidDataException(StringTable.GetString(1150578995))
                 End Select
             End If
         Loop

@@ -40,7 +40,7 @@ Friend NotInheritable Class PayloadMessage
 				Case 2
 					_sequence = input.ReadInt64()
 				Case Else
-					Throw New InvalidDataException(StringTable.aia(1150578995))
+					Throw New InvalidDataException(StringTable.GetString(1150578995))
 			End Select
 			tag = input.ReadTag()
 		Loop

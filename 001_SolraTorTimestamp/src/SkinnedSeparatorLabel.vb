@@ -79,8 +79,8 @@ Friend NotInheritable Class SkinnedSeparatorLabel
 
     Private Sub ApplySkin(lookAndFeel As UserLookAndFeel)
         Dim skin As Skin = CommonSkins.GetSkin(lookAndFeel)
-        TitleLabel.ForeColor = skin.Colors(StringTable.aia(1150572318))
-        SetAccentColor(skin.Colors(StringTable.aia(1150572301)))
+        TitleLabel.ForeColor = skin.Colors(StringTable.GetString(1150572318))
+        SetAccentColor(skin.Colors(StringTable.GetString(1150572301)))
         Dim border As SkinElement = skin(CommonSkins.SkinTextBorder)
         _lineColor = border.Border.All
     End Sub

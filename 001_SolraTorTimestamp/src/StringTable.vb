@@ -2,16 +2,12 @@
 ' digits, so the same id always gives the same text (see README).
 Public NotInheritable Class StringTable
 
-    Public Shared Function aia(id As Integer) As String
+    Public Shared Function GetString(id As Integer) As String
         Return id.ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
-    Public Shared Function GetString(id As Integer) As String
-        Return aia(id)
-    End Function
-
     Public Shared Function GetCachedString(id As Integer) As String
-        Return aia(id)
+        Return GetString(id)
     End Function
 
 End Class
@@ -20,7 +16,7 @@ End Class
 Public NotInheritable Class StringDecoder
 
     Public Shared Function GetString(id As Integer) As String
-        Return StringTable.aia(id)
+        Return StringTable.GetString(id)
     End Function
 
 End Class
