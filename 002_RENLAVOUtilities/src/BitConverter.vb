@@ -222,7 +222,7 @@ Public Class BitConverter
         Dim s As String = Encoding.GetEncoding(codePage).GetString(value)
         If String.IsNullOrEmpty(s) Then Return String.Empty
         ' Trim removes NUL characters only at the two ends. NULs inside the text are kept.
-        Return s.Trim(Convert.ToChar(0))
+        Return s.Trim(ControlChars.NullChar)
     End Function
 
     ''' <summary>
@@ -240,7 +240,7 @@ Public Class BitConverter
         End If
         Dim s As String = Encoding.GetEncoding(codePage).GetString(value, 0, count)
         If String.IsNullOrEmpty(s) Then Return String.Empty
-        Return s.Trim(Convert.ToChar(0))
+        Return s.Trim(ControlChars.NullChar)
     End Function
 
     ''' <summary>
@@ -460,7 +460,7 @@ Public Class BitConverter
         ' trimmed from the result.
         Dim s As String = Encoding.Unicode.GetString(value)
         If String.IsNullOrEmpty(s) Then Return String.Empty
-        Return s.Trim(Convert.ToChar(0))
+        Return s.Trim(ControlChars.NullChar)
     End Function
 
     ''' <summary>
@@ -488,7 +488,7 @@ Public Class BitConverter
         Dim bigEndian As UnicodeEncoding = New UnicodeEncoding(True, False, False)
         Dim s As String = bigEndian.GetString(value)
         If String.IsNullOrEmpty(s) Then Return String.Empty
-        Return s.Trim(Convert.ToChar(0))
+        Return s.Trim(ControlChars.NullChar)
     End Function
 
     ''' <summary>
@@ -500,8 +500,8 @@ Public Class BitConverter
         ' This overload cuts the text at the first NUL instead of trimming, so text after an
         ' embedded NUL is dropped. A null array throws from GetString.
         Dim s As String = Encoding.UTF8.GetString(value)
-        If s.Contains(Convert.ToChar(0)) Then
-            Dim i As Integer = s.IndexOf(Convert.ToChar(0))
+        If s.Contains(ControlChars.NullChar) Then
+            Dim i As Integer = s.IndexOf(ControlChars.NullChar)
             Return s.Substring(0, i)
         Else
             Return s

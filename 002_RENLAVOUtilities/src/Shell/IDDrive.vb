@@ -69,7 +69,7 @@ Namespace Shell
                     ._flags = reader.ReadByte()
                     ' Trailing nulls are trimmed, so a 4-byte field such as "C:\" plus a null
                     ' becomes "C:\".
-                    ._driveName = reader.ReadAnsiString(4, Me._encoding).TrimEnd(Chr(0))
+                    ._driveName = reader.ReadAnsiString(4, Me._encoding).TrimEnd(ControlChars.NullChar)
                     ._size = reader.ReadUInt64()
                     ._freeSpace = reader.ReadUInt64()
                     ._signature = reader.ReadUInt16()

@@ -84,7 +84,7 @@ Namespace Shell
                 If Me.size = 282 Then
                     buffer = reader.ReadBytes(260)
 
-                    Me._originalFilePath = Me.encoding.GetString(buffer).TrimEnd(Convert.ToChar(0))
+                    Me._originalFilePath = Me.encoding.GetString(buffer).TrimEnd(ControlChars.NullChar)
                     ' A zero first byte marks the entry as removed. The path's first character is
                     ' then rebuilt from the drive letter below.
                     Me._removed = buffer(0) = 0
@@ -109,7 +109,7 @@ Namespace Shell
 
                     shortNameBuffer = reader.ReadBytes(260)
 
-                    Me._shortName = System.Text.Encoding.ASCII.GetString(shortNameBuffer).TrimEnd(Convert.ToChar(0))
+                    Me._shortName = System.Text.Encoding.ASCII.GetString(shortNameBuffer).TrimEnd(ControlChars.NullChar)
                     Me._removed = shortNameBuffer(0) = 0
                     Me._index = reader.ReadInt32()
                     Me._driveId = reader.ReadInt32()
@@ -121,7 +121,7 @@ Namespace Shell
 
                     buffer = reader.ReadBytes(520)
 
-                    Me._originalFilePath = System.Text.Encoding.Unicode.GetString(buffer).TrimEnd(Convert.ToChar(0))
+                    Me._originalFilePath = System.Text.Encoding.Unicode.GetString(buffer).TrimEnd(ControlChars.NullChar)
 
                     If Me._removed Then
                         Me._originalFilePath = Me._driveLetter & Me._originalFilePath.Substring(1)
