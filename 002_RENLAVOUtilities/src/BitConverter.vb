@@ -113,9 +113,7 @@ Public Class BitConverter
     ''' <returns>System.Int16.</returns>
     <CLSCompliant(False)>
     Public Shared Function SwapEndian(value As Int16) As Int16
-        Dim v As Int16 = value
-        v = IPAddress.HostToNetworkOrder(v)
-        Return v
+        Return IPAddress.HostToNetworkOrder(value)
     End Function
 
     ''' <summary>
@@ -124,9 +122,7 @@ Public Class BitConverter
     ''' <param name="value">The original value.</param>
     ''' <returns>System.Int32.</returns>
     Public Shared Function SwapEndian(value As Int32) As Int32
-        Dim v As Int32 = value
-        v = IPAddress.HostToNetworkOrder(v)
-        Return v
+        Return IPAddress.HostToNetworkOrder(value)
     End Function
 
     ''' <summary>
@@ -136,9 +132,7 @@ Public Class BitConverter
     ''' <returns>System.Int64.</returns>
     <CLSCompliant(False)>
     Public Shared Function SwapEndian(value As Int64) As Int64
-        Dim v As Int64 = value
-        v = IPAddress.HostToNetworkOrder(v)
-        Return v
+        Return IPAddress.HostToNetworkOrder(value)
     End Function
 
     ''' <summary>
@@ -148,11 +142,9 @@ Public Class BitConverter
     ''' <returns>System.UInt16.</returns>
     <CLSCompliant(False)>
     Public Shared Function SwapEndian(value As UInt16) As UInt16
-        Dim v As UInt16 = value
         ' Each byte is isolated by a shift and mask, then the two are recombined. For example,
         ' &H1234 becomes &H3412.
-        v = CUShort(((v >> 8) And &HFF) Or ((v << 8) And &HFF00))
-        Return v
+        Return CUShort(((value >> 8) And &HFF) Or ((value << 8) And &HFF00))
     End Function
 
     ''' <summary>
@@ -162,11 +154,9 @@ Public Class BitConverter
     ''' <returns>System.UInt32.</returns>
     <CLSCompliant(False)>
     Public Shared Function SwapEndian(value As UInt32) As UInt32
-        Dim v As UInt32 = value
         ' Each term moves one byte to its mirrored position, and its mask drops the other
         ' bytes. For example, &H11223344 becomes &H44332211.
-        v = ((v >> 24) And &HFFUI) Or ((v >> 8) And &HFF00UI) Or ((v << 8) And &HFF0000UI) Or ((v << 24) And &HFF000000UI)
-        Return v
+        Return ((value >> 24) And &HFFUI) Or ((value >> 8) And &HFF00UI) Or ((value << 8) And &HFF0000UI) Or ((value << 24) And &HFF000000UI)
     End Function
 
     ''' <summary>
@@ -176,13 +166,11 @@ Public Class BitConverter
     ''' <returns>System.UInt64.</returns>
     <CLSCompliant(False)>
     Public Shared Function SwapEndian(value As UInt64) As UInt64
-        Dim v As UInt64 = value
         ' Same pattern over eight bytes: byte k moves to byte 7 - k. For example,
         ' &H0102030405060708 becomes &H0807060504030201.
-        v = ((v >> 56) And &HFFUL) Or ((v >> 40) And &HFF00UL) Or ((v >> 24) And &HFF0000UL) Or
-            ((v >> 8) And &HFF000000UL) Or ((v << 8) And &HFF00000000UL) Or
-            ((v << 24) And &HFF0000000000UL) Or ((v << 40) And &HFF000000000000UL) Or ((v << 56) And &HFF00000000000000UL)
-        Return v
+        Return ((value >> 56) And &HFFUL) Or ((value >> 40) And &HFF00UL) Or ((value >> 24) And &HFF0000UL) Or
+            ((value >> 8) And &HFF000000UL) Or ((value << 8) And &HFF00000000UL) Or
+            ((value << 24) And &HFF0000000000UL) Or ((value << 40) And &HFF000000000000UL) Or ((value << 56) And &HFF00000000000000UL)
     End Function
 
     ''' <summary>
