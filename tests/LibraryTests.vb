@@ -235,10 +235,10 @@ Public Class LibraryTests
     <Fact>
     Public Sub BinaryCodedDecimal_TimeZoneByteCountsQuarterHours_WithASignBit()
         Dim zone As TimeZoneInfo = TimeZoneInfo.CreateCustomTimeZone("T", TimeSpan.FromMinutes(-330), "T", "T")
-        Dim b As Byte = BinaryCodedDecimal.SetTomeZoneOffset(New Date(2024, 1, 1), zone, True)
+        Dim b As Byte = BinaryCodedDecimal.SetTimeZoneOffset(New Date(2024, 1, 1), zone, True)
         Assert.Equal(CByte(&H80 Or &H22), b)
         Assert.Equal(TimeSpan.FromMinutes(-330), BinaryCodedDecimal.GetTimeZoneOffset(b, True))
-        Dim swapped As Byte = BinaryCodedDecimal.SetTomeZoneOffset(New Date(2024, 1, 1), TimeZoneInfo.Utc, False)
+        Dim swapped As Byte = BinaryCodedDecimal.SetTimeZoneOffset(New Date(2024, 1, 1), TimeZoneInfo.Utc, False)
         Assert.Equal(TimeSpan.Zero, BinaryCodedDecimal.GetTimeZoneOffset(swapped, False))
         Assert.Equal(TimeSpan.FromHours(9), BinaryCodedDecimal.GetTimeZoneOffset(&H63, False))
     End Sub

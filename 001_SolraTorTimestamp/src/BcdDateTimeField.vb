@@ -144,7 +144,7 @@ Friend NotInheritable Class BcdDateTimeField
             bcd(3) = RENLAVO.Utilities.BinaryCodedDecimal.SetValue(value.Hour, True)
             bcd(4) = RENLAVO.Utilities.BinaryCodedDecimal.SetValue(value.Minute, True)
             bcd(5) = RENLAVO.Utilities.BinaryCodedDecimal.SetValue(value.Second, True)
-            bcd(6) = RENLAVO.Utilities.BinaryCodedDecimal.SetTomeZoneOffset(value, timeZone.GetTimeZoneInfo(), True)
+            bcd(6) = RENLAVO.Utilities.BinaryCodedDecimal.SetTimeZoneOffset(value, timeZone.GetTimeZoneInfo(), True)
 
             _status = ParseStatus.Success
         Catch ex As Exception

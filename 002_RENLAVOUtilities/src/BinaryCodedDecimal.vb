@@ -58,7 +58,7 @@ Public Class BinaryCodedDecimal
     ''' Converts the offset of the time zone at the given date to a BCD time zone byte, in the
     ''' layout read by <see cref="GetTimeZoneOffset"/>.
     ''' </summary>
-    Public Shared Function SetTomeZoneOffset(value As Date, timeZone As TimeZoneInfo, bigEndian As Boolean) As Byte
+    Public Shared Function SetTimeZoneOffset(value As Date, timeZone As TimeZoneInfo, bigEndian As Boolean) As Byte
         Dim quarters As Integer = CInt(timeZone.GetUtcOffset(value).TotalMinutes) \ 15
         Dim b As Byte = SetValue(Math.Abs(quarters), True)
         If quarters < 0 Then b = CByte(b Or &H80)
