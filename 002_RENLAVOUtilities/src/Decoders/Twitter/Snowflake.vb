@@ -147,8 +147,8 @@ Public Class Snowflake
 	Private Function milliSecondToDateTime(millisecond As Long) As DateTime
 		' Added so the call gets Unix milliseconds; for example, 1 millisecond becomes
 		' 1288834974658.
-		Const snowflakeConst As Long = 1288834974657
-		Return DateConverter.FromUnixMilliseconds(CLng(millisecond) + snowflakeConst)
+		Const twitterEpoch As Long = 1288834974657
+		Return DateConverter.FromUnixMilliseconds(millisecond + twitterEpoch)
 	End Function
 End Class
 End Namespace
