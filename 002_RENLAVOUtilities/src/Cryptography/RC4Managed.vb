@@ -69,49 +69,49 @@ Namespace Cryptography
 #Region "Subroutines"
 
     Private Sub InitializePermutation(ByRef state As Byte())
-      Dim num As Integer
-      Dim num2 As Integer = 0
+      Dim j As Integer
+      Dim i As Integer = 0
       Do
-        state(num2) = CByte(num2)
-        num2 += 1
-      Loop While (num2 <= &HFF)
+        state(i) = CByte(i)
+        i += 1
+      Loop While (i <= &HFF)
 
-      num = 0
+      j = 0
 
-      num2 = 0
+      i = 0
       Do
         ' An empty key makes keyLength zero, so this Mod throws DivideByZeroException. After
         ' Dispose, keyBytes is Nothing and this line throws NullReferenceException.
-        num = CInt(((num + state(num2) + Me.keyBytes(num2 Mod Me.keyLength)) Mod 256))
-        Me.Swap(state, num2, num)
-        num2 += 1
-      Loop While (num2 <= &HFF)
+        j = (j + state(i) + Me.keyBytes(i Mod Me.keyLength)) Mod 256
+        Me.Swap(state, i, j)
+        i += 1
+      Loop While (i <= &HFF)
     End Sub
 
     Private Sub Swap(ByRef state As Byte(), ByVal first As Integer, ByVal second As Integer)
-      Dim num As Byte = state(first)
+      Dim temp As Byte = state(first)
       state(first) = state(second)
-      state(second) = num
+      state(second) = temp
     End Sub
 
     Private Function Transform(ByRef state As Byte(), ByVal input As Byte()) As Byte()
-      Dim num As Integer
-      Dim num2 As Integer
-      Dim num3 As Integer
+      Dim i As Integer
+      Dim position As Integer
+      Dim j As Integer
       ' The output has the same length as the input, and empty input gives an empty array.
-      Dim numArray As Byte() = New Byte((input.Length - 1) + 1 - 1) {}
-      num = 0
-      num3 = 0
+      Dim output As Byte() = New Byte((input.Length - 1) + 1 - 1) {}
+      i = 0
+      j = 0
 
-      For num2 = 0 To input.Length - 1
-        num = (num + 1) Mod 256
-        num3 = CInt(((num3 + state(num)) Mod 256))
-        Me.Swap(state, num, num3)
-        Dim num4 As Integer = CInt(((CInt(state(num)) + state(num3)) Mod 256))
-        numArray(num2) = CByte((CInt(input(num2)) Xor CInt(state(num4))))
-      Next num2
+      For position = 0 To input.Length - 1
+        i = (i + 1) Mod 256
+        j = (j + state(i)) Mod 256
+        Me.Swap(state, i, j)
+        Dim k As Integer = (CInt(state(i)) + state(j)) Mod 256
+        output(position) = CByte((CInt(input(position)) Xor CInt(state(k))))
+      Next position
 
-      Return numArray
+      Return output
     End Function
 
 #End Region
