@@ -15,10 +15,6 @@ Namespace Cryptography
 
   Public Class AesCrypto : Implements IDisposable
 
-#Region "Constants"
-
-#End Region
-
 #Region "Members"
 
     Private ReadOnly aesProvider As AesCryptoServiceProvider

@@ -13,10 +13,6 @@ Namespace Cryptography
 
   Public Class RC4Managed : Implements IDisposable
 
-#Region "Constants"
-
-#End Region
-
 #Region "Members"
 
     ''' <summary>

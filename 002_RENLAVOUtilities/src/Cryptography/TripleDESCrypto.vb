@@ -14,10 +14,6 @@ Namespace Cryptography
 
   Public Class TripleDESCrypto : Implements IDisposable
 
-#Region "Constants"
-
-#End Region
-
 #Region "Members"
 
     Private ReadOnly tripleDesProvider As TripleDESCryptoServiceProvider
@@ -50,12 +46,12 @@ Namespace Cryptography
 
     Public Function DecryptBytes(ByVal buffer As Byte()) As Byte()
       Using memSt As New MemoryStream(buffer)
-        Using aesSt As New CryptoStream(memSt, Me.tripleDesProvider.CreateDecryptor(), CryptoStreamMode.Read)
+        Using cryptoSt As New CryptoStream(memSt, Me.tripleDesProvider.CreateDecryptor(), CryptoStreamMode.Read)
           ' The buffer is sized to the ciphertext length, which is never shorter than the
           ' plaintext because padding only adds bytes; it is cut to the count read.
           Dim decrypt As Byte() = New Byte(CInt((memSt.Length - 1)) + 1 - 1) {}
           Try
-            Array.Resize(decrypt, aesSt.Read(decrypt, 0, CInt(memSt.Length)))
+            Array.Resize(decrypt, cryptoSt.Read(decrypt, 0, CInt(memSt.Length)))
             Return decrypt
           Catch ex As CryptographicException
             Throw
