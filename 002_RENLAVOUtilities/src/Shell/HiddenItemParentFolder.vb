@@ -37,10 +37,9 @@ Public Class HiddenItemParentFolder
     Public Overrides Function TryRead() As Boolean
         Try
             Using reader As New BinaryReader(_hiddenItemId.Data.ToMemoryStream)
-                reader.Skip(8)
-                Dim version As UInt16 = _version
+                reader.Skip(HiddenItem.HeaderSize)
                 ' Data stays Nothing when the source ID is decoded, so JSON output leaves it out.
-                If version = 0 Then
+                If _version = 0 Then
                     _sourceId = reader.ReadUInt32
                 Else
                     ' Any other version keeps the raw bytes and still reports success.

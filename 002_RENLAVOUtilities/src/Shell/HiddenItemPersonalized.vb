@@ -18,7 +18,7 @@ Public Class HiddenItemPersonalized
     Public Overrides Function TryRead() As Boolean
         Try
             Using reader As New BinaryReader(_hiddenItemId.Data.ToMemoryStream)
-                reader.Skip(8)
+                reader.Skip(HiddenItem.HeaderSize)
                 _userName = reader.ReadNullTerminatedUnicodeString
             End Using
 

@@ -76,9 +76,8 @@ Public Class HiddenItemRecycle
     Public Overrides Function TryRead() As Boolean
         Try
             Using reader As New BinaryReader(_hiddenItemId.Data.ToMemoryStream)
-                reader.Skip(8)
-                Dim version As UInt16 = _version
-                If version = 3 Then
+                reader.Skip(HiddenItem.HeaderSize)
+                If _version = 3 Then
                     If Not ReadVersion3Data(reader) Then Return False
 
                 Else
@@ -110,7 +109,6 @@ Public Class HiddenItemRecycle
         Dim longNameOffset As UInt32 = reader.ReadUInt16
         Dim resourceOffset As UInt32 = reader.ReadUInt16
 
-        Dim originalStream As Int64 = reader.BaseStream.Position
         ' This is True even when one or both offsets are 0, as long as neither lies past the end.
         Dim offsets As Boolean = longNameOffset < reader.BaseStream.Length AndAlso resourceOffset < reader.BaseStream.Length
         ' The stream is moved directly to each offset, so the order in which the strings are

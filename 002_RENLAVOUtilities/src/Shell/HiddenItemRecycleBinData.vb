@@ -34,12 +34,11 @@ Public Class HiddenItemRecycleBinData
                 Return False
             End If
             Using reader As New BinaryReader(_hiddenItemId.Data.ToMemoryStream)
-                reader.Skip(8)
-                Dim version As UInt16 = _version
-                If version = 0 Then
+                reader.Skip(HiddenItem.HeaderSize)
+                If _version = 0 Then
                     ' The entry gets the length after the 8-byte header; for example, Size 300
                     ' gives 292.
-                    Dim entry As RecycleDataEntry = New RecycleDataEntry(_encoding, _hiddenItemId.Size - 8)
+                    Dim entry As RecycleDataEntry = New RecycleDataEntry(_encoding, _hiddenItemId.Size - HiddenItem.HeaderSize)
                     If entry.TryRead(reader) Then
                         Me._recycleDataEntry = entry
                         Return True

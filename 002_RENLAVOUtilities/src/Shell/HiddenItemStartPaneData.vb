@@ -41,9 +41,8 @@ Public Class HiddenItemStartPaneData
     Public Overrides Function TryRead() As Boolean
         Try
             Using reader As New BinaryReader(_hiddenItemId.Data.ToMemoryStream)
-                reader.Skip(8)
-                Dim version As UInt16 = _version
-                If version = 0 Then
+                reader.Skip(HiddenItem.HeaderSize)
+                If _version = 0 Then
                     ' The 8 bytes at offsets 8 to 15 decide the layout: if they are all zero, the
                     ' target path starts at 16; otherwise it starts at 14.
                     Dim offset As UInt16 = If(reader.ReadBytes(8).ContainsOnlyNullBytes, 16US, 14US)

@@ -42,9 +42,8 @@ Public Class HiddenItemUri
     Public Overrides Function TryRead() As Boolean
         Try
             Using reader As New BinaryReader(_hiddenItemId.Data.ToMemoryStream)
-                reader.Skip(8)
-                Dim version As UInt16 = _version
-                If version = 0 Then
+                reader.Skip(HiddenItem.HeaderSize)
+                If _version = 0 Then
                     _clsId = New GuidFolder(reader.ReadGuid)
 
                     ' This jump skips whatever lies between the GUID and offset 60.

@@ -30,7 +30,7 @@ Namespace Shell
             Try
                 Using reader As BinaryReader = New BinaryReader(Me._hiddenItemId.Data.ToMemoryStream())
                     ' Skips the 8 header bytes so the reader sits on the version-specific payload.
-                    reader.Skip(8)
+                    reader.Skip(HiddenItem.HeaderSize)
 
                     Select Case Me._version
                         Case 0

@@ -66,8 +66,6 @@ Public Class MftReference
         Implements IBinaryTryReadable.TryRead
         ' Any exception, including one from a Nothing reader, returns False.
         Try
-            Dim pos = reader.BaseStream.Position
-
             If Not reader.CanRead(8) Then
                 Return False
             End If
