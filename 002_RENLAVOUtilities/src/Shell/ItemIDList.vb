@@ -48,13 +48,13 @@ Namespace Shell
             Me.ReadItemID(reader)
         End Sub
 
-        Private Sub ReadItemID(shell As BinaryReader)
+        Private Sub ReadItemID(reader As BinaryReader)
             Try
                 Dim offset As Integer = 0
                 Do
                     Dim item As ItemID = New ItemID(Nothing)
                     Dim shitemReader As New ItemIDReader(item)
-                    shitemReader.ReadFrom(shell)
+                    shitemReader.ReadFrom(reader)
                     ' A terminator has no Data but still uses 2 bytes. For example, items of 22
                     ' and 30 bytes plus the terminator need a declared length of at least 54.
                     offset = offset + If(item.Data Is Nothing, 2, item.Length)

@@ -61,11 +61,11 @@ Namespace Shell
         End Function
 
         Public Function ResolveShellParsingName(ByVal list As IIDList) As String
-            Dim pPath As IntPtr = ToPIDLPointer(list)
+            Dim pidl As IntPtr = ToPIDLPointer(list)
             Try
                 Dim ppsz As IntPtr = IntPtr.Zero
                 ' Zero is S_OK. ppsz is shell-allocated memory that this code must free.
-                If (SHGetNameFromIDList(pPath, SIGDN.DESKTOPABSOLUTEPARSING, ppsz) = 0) Then
+                If (SHGetNameFromIDList(pidl, SIGDN.DESKTOPABSOLUTEPARSING, ppsz) = 0) Then
                     If (ppsz <> IntPtr.Zero) Then
                         Dim ShellParsingName As String = Marshal.PtrToStringUni(ppsz)
                         ' Freed only after the text has been copied into a managed string.
@@ -79,22 +79,22 @@ Namespace Shell
                 Return Nothing
             Finally
                 ' The list buffer is freed on every path. The returned name does not depend on it.
-                Marshal.FreeCoTaskMem(pPath)
+                Marshal.FreeCoTaskMem(pidl)
             End Try
         End Function
 
 #Region "Native Methods"
 
         <DllImport("shell32.dll", CharSet:=CharSet.Unicode)>
-        Private Function SHGetPathFromIDListW(ByVal p0 As IntPtr, <Out()> ByVal p1 As StringBuilder) As Boolean
+        Private Function SHGetPathFromIDListW(ByVal pidl As IntPtr, <Out()> ByVal pszPath As StringBuilder) As Boolean
         End Function
 
         <DllImport("shell32.dll", CharSet:=CharSet.Unicode)>
-        Private Function SHGetNameFromIDList(ByVal p0 As IntPtr, ByVal p1 As SIGDN, ByRef p2 As IntPtr) As Integer
+        Private Function SHGetNameFromIDList(ByVal pidl As IntPtr, ByVal sigdnName As SIGDN, ByRef ppszName As IntPtr) As Integer
         End Function
 
         <DllImport("ole32.dll")>
-        Private Sub CoTaskMemFree(ByVal p0 As IntPtr)
+        Private Sub CoTaskMemFree(ByVal pv As IntPtr)
         End Sub
 
 #End Region

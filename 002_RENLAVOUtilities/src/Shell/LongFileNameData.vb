@@ -82,7 +82,7 @@ Public Class LongFileNameData
 
         Try
             reader.BaseStream.Position = _offset
-            _version = CType(reader.ReadInt16, Integer)
+            _version = reader.ReadInt16
 
             ' &HBEEF0004 is a negative Integer literal in VB, so it matches the signed ReadInt32
             ' result. Reading the value as UInt32 would widen both sides and never compare equal.
@@ -96,8 +96,8 @@ Public Class LongFileNameData
 
             ' This 16-bit value is counted from two bytes before the block start. For example,
             ' offset 20 and value 46 put the name at 20 - 2 + 46 = 64.
-            Dim id = reader.ReadInt16
-            reader.BaseStream.Position = _offset - 2 + id
+            Dim nameOffset = reader.ReadInt16
+            reader.BaseStream.Position = _offset - 2 + nameOffset
             _name = reader.ReadNullTerminatedUnicodeString
 
             Return True

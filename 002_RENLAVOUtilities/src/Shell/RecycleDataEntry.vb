@@ -152,9 +152,9 @@ Namespace Shell
             Dim pos As Integer
             Dim buffer As Byte()
             Dim chunk As Byte()
-            Dim strA As String
+            Dim filePath As String
 
-            strA = Nothing
+            filePath = Nothing
 
             buffer = New Byte(0) {}
 
@@ -162,10 +162,10 @@ Namespace Shell
             pos = chunk.IndexOf(buffer)
             ' A position of zero or less gives Nothing rather than an empty string.
             If pos > 0 Then
-                strA = encoding.GetString(chunk, 0, pos)
+                filePath = encoding.GetString(chunk, 0, pos)
             End If
 
-            Return strA
+            Return filePath
         End Function
 
     End Class

@@ -95,13 +95,13 @@ Namespace Shell
         Public Sub ProcessItemIdList(ByVal shellItems As List(Of ItemID)) Implements IShellItem.ProcessItemIdList
             Dim i As ItemID
             Dim type As ItemIDType
-            Dim flags As Integer
+            Dim typeCode As Integer
 
             For Each i In shellItems
                 ' Clearing the top bit lets type codes with and without it match the same enum
                 ' value. For example, &HC3 And &H7F gives &H43.
-                flags = CType(i.Type, Byte) And &H7F
-                type = CType(CType(flags, Byte), ItemIDType)
+                typeCode = CType(i.Type, Byte) And &H7F
+                type = CType(CType(typeCode, Byte), ItemIDType)
 
                 ' Below &H20 only virtual and root entries are acted on. Other low codes, and
                 ' unlisted high ones, are ignored.
