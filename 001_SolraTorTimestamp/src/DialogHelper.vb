@@ -9,8 +9,8 @@ Friend NotInheritable Class DialogHelper
 	Friend Shared Function ShowExceptionDialog(ByVal ex As Exception, ByVal message As String) As Boolean
 		Dim dialog As New ExceptionDialog()
 		Try
-			dialog.aew(ex.ToString())
-			dialog.aey(message)
+			dialog.SetDetails(ex.ToString())
+			dialog.SetMessage(message)
 			' This returns True only when the dialog closes with Abort. Finally disposes the
 			' dialog on every path, including an exception.
 			Return dialog.ShowDialog() = DialogResult.Abort

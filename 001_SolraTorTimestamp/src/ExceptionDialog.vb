@@ -66,14 +66,14 @@ Friend NotInheritable Class ExceptionDialog
     ''' <summary>
     ''' Shows the exception details (the exception's full text).
     ''' </summary>
-    Friend Sub aew(ByVal details As String)
+    Friend Sub SetDetails(ByVal details As String)
         Me.DetailsMemo.Text = details
     End Sub
 
     ''' <summary>
     ''' Shows the message above the details.
     ''' </summary>
-    Friend Sub aey(ByVal message As String)
+    Friend Sub SetMessage(ByVal message As String)
         Me.MessageMemo.Text = message
     End Sub
 
