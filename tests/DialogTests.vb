@@ -75,7 +75,7 @@ Public Class DialogTests
             Using form As New TimeZoneForm()
                 form.Show()
                 Dim root = form.lstCarga.Nodes.Single()
-                Assert.Equal(ResourceStrings2.ResourceText12(), root.GetValue(form.colHdItem))
+                Assert.Equal(TimeZoneStrings.UtcDisplayName(), root.GetValue(form.colHdItem))
                 Assert.Equal(TimeSpan.Zero, root.Nodes.First().GetValue(form.colHdColumn))
             End Using
         Finally

@@ -75,20 +75,20 @@ Partial Friend Class TimeZoneForm
                 ' nodoPrinicpal is still Nothing here, so this node is added at the root and all
                 ' other rows hang under it.
                 nodoPrinicpal = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoPrinicpal.SetValue(colHdItem, ResourceStrings2.ResourceText12())
+                nodoPrinicpal.SetValue(colHdItem, TimeZoneStrings.UtcDisplayName())
                 nodoPrinicpal.StateImageIndex = 4
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText01())
+                nodoHijo1.SetValue(colHdItem, TimeZoneStrings.UtcOffsetLabel())
                 nodoHijo1.SetValue(colHdColumn, TimeSpan.Zero)
                 nodoHijo1.StateImageIndex = 1
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText07())
-                nodoHijo1.SetValue(colHdColumn, ResourceStrings2.ResourceText12())
+                nodoHijo1.SetValue(colHdItem, TimeZoneStrings.DisplayNameLabel())
+                nodoHijo1.SetValue(colHdColumn, TimeZoneStrings.UtcDisplayName())
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText10())
+                nodoHijo1.SetValue(colHdItem, TimeZoneStrings.SupportsDaylightSavingLabel())
                 nodoHijo1.SetValue(colHdColumn, CStr(False))
                 nodoHijo1.StateImageIndex = 3
 
@@ -103,26 +103,26 @@ Partial Friend Class TimeZoneForm
                 nodoPrinicpal.StateImageIndex = 0
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText01())
+                nodoHijo1.SetValue(colHdItem, TimeZoneStrings.UtcOffsetLabel())
                 ' BaseUtcOffset excludes daylight saving, so a zone at -06:00 shows -06:00 all
                 ' year.
                 nodoHijo1.SetValue(colHdColumn, tz.BaseUtcOffset)
                 nodoHijo1.StateImageIndex = 1
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText07())
+                nodoHijo1.SetValue(colHdItem, TimeZoneStrings.DisplayNameLabel())
                 nodoHijo1.SetValue(colHdColumn, tz.DisplayName)
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText13())
+                nodoHijo1.SetValue(colHdItem, TimeZoneStrings.StandardNameLabel())
                 nodoHijo1.SetValue(colHdColumn, tz.StandardName)
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText04())
+                nodoHijo1.SetValue(colHdItem, TimeZoneStrings.DaylightNameLabel())
                 nodoHijo1.SetValue(colHdColumn, tz.DaylightName)
 
                 nodoHijo1 = lstCarga.AppendNode(Nothing, nodoPrinicpal)
-                nodoHijo1.SetValue(colHdItem, ResourceStrings2.ResourceText10())
+                nodoHijo1.SetValue(colHdItem, TimeZoneStrings.SupportsDaylightSavingLabel())
                 ' Every adjustment rule below is appended under this row, because nodoHijo1 still
                 ' holds it when the loop runs. A zone without rules leaves it as a leaf.
                 nodoHijo1.SetValue(colHdColumn, tz.SupportsDaylightSavingTime)
@@ -143,7 +143,7 @@ Partial Friend Class TimeZoneForm
                     Else
 
                         nodoHijo = lstCarga.AppendNode(Nothing, nodoHijo1)
-                        nodoHijo.SetValue(colHdItem, String.Format(ResourceStrings2.ResourceText14(), adjustmentRule.DateStart.ToString("yyyy"), adjustmentRule.DateEnd.ToString("yyyy")))
+                        nodoHijo.SetValue(colHdItem, String.Format(TimeZoneStrings.DateRangeFormat(), adjustmentRule.DateStart.ToString("yyyy"), adjustmentRule.DateEnd.ToString("yyyy")))
                         nodoHijo.StateImageIndex = 2
                     End If
 
@@ -151,7 +151,7 @@ Partial Friend Class TimeZoneForm
                     Dim ending As TimeZoneInfo.TransitionTime = adjustmentRule.DaylightTransitionEnd
 
                     Dim nodoRegla As DevExpress.XtraTreeList.Nodes.TreeListNode = lstCarga.AppendNode(Nothing, nodoHijo)
-                    nodoRegla.SetValue(colHdItem, ResourceStrings2.ResourceText03())
+                    nodoRegla.SetValue(colHdItem, TimeZoneStrings.DaylightDeltaLabel())
                     ' DaylightDelta is the shift added while the rule is in effect, typically
                     ' 01:00.
                     nodoRegla.SetValue(colHdColumn, adjustmentRule.DaylightDelta)
@@ -162,22 +162,22 @@ Partial Friend Class TimeZoneForm
                     If Not starting.IsFixedDateRule Then
 
                         Dim nodoRuleInicio As DevExpress.XtraTreeList.Nodes.TreeListNode = lstCarga.AppendNode(Nothing, nodoHijo)
-                        nodoRuleInicio.SetValue(colHdItem, ResourceStrings2.ResourceText09())
-                        nodoRuleInicio.SetValue(colHdColumn, String.Format(ResourceStrings2.ResourceText06(), starting.TimeOfDay, starting.DayOfWeek, starting.Week, MonthName(starting.Month, False)))
+                        nodoRuleInicio.SetValue(colHdItem, TimeZoneStrings.TransitionStartLabel())
+                        nodoRuleInicio.SetValue(colHdColumn, String.Format(TimeZoneStrings.FloatingTransitionFormat(), starting.TimeOfDay, starting.DayOfWeek, starting.Week, MonthName(starting.Month, False)))
 
                         Dim nodoRuleFin As DevExpress.XtraTreeList.Nodes.TreeListNode = lstCarga.AppendNode(Nothing, nodoHijo)
-                        nodoRuleFin.SetValue(colHdItem, ResourceStrings2.ResourceText08())
-                        nodoRuleFin.SetValue(colHdColumn, String.Format(ResourceStrings2.ResourceText06(), ending.TimeOfDay, ending.DayOfWeek, ending.Week, MonthName(ending.Month, False)))
+                        nodoRuleFin.SetValue(colHdItem, TimeZoneStrings.TransitionEndLabel())
+                        nodoRuleFin.SetValue(colHdColumn, String.Format(TimeZoneStrings.FloatingTransitionFormat(), ending.TimeOfDay, ending.DayOfWeek, ending.Week, MonthName(ending.Month, False)))
 
                     Else
 
                         Dim nodoRuleInicio As DevExpress.XtraTreeList.Nodes.TreeListNode = lstCarga.AppendNode(Nothing, nodoHijo)
-                        nodoRuleInicio.SetValue(colHdItem, ResourceStrings2.ResourceText09())
-                        nodoRuleInicio.SetValue(colHdColumn, String.Format(ResourceStrings2.ResourceText05(), starting.TimeOfDay, starting.Day, MonthName(starting.Month, False)))
+                        nodoRuleInicio.SetValue(colHdItem, TimeZoneStrings.TransitionStartLabel())
+                        nodoRuleInicio.SetValue(colHdColumn, String.Format(TimeZoneStrings.FixedTransitionFormat(), starting.TimeOfDay, starting.Day, MonthName(starting.Month, False)))
 
                         Dim nodoRuleFin As DevExpress.XtraTreeList.Nodes.TreeListNode = lstCarga.AppendNode(Nothing, nodoHijo)
-                        nodoRuleFin.SetValue(colHdItem, ResourceStrings2.ResourceText08())
-                        nodoRuleFin.SetValue(colHdColumn, String.Format(ResourceStrings2.ResourceText05(), ending.TimeOfDay, ending.Day, MonthName(ending.Month, False)))
+                        nodoRuleFin.SetValue(colHdItem, TimeZoneStrings.TransitionEndLabel())
+                        nodoRuleFin.SetValue(colHdColumn, String.Format(TimeZoneStrings.FixedTransitionFormat(), ending.TimeOfDay, ending.Day, MonthName(ending.Month, False)))
                     End If
                 Next
 

@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         ' The extra row is appended after all system zones. When its id also matches the stored
         ' id, it replaces any earlier preselection.
         Me.nlLocalNode = Me.TimeZoneTree.AppendNode(Nothing, nlGroupNode)
-        Me.nlLocalNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText11())
+        Me.nlLocalNode.SetValue(Me.NameColumn, TimeZoneStrings.UtcZoneName())
         Me.nlLocalNode.Tag = StringDecoder.GetString(705279213)
         Me.nlLocalNode.StateImageIndex = 4
 
@@ -160,16 +160,16 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         ' FindSystemTimeZoneById is not called for it.
         If String.Equals(strTimeZoneId, StringDecoder.GetString(705279213)) Then
             Dim nlNDateRuleNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-            nlNDateRuleNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText01())
+            nlNDateRuleNode.SetValue(Me.NameColumn, TimeZoneStrings.UtcOffsetLabel())
             nlNDateRuleNode.SetValue(Me.OffsetColumn, TimeSpan.Zero)
             nlNDateRuleNode.StateImageIndex = 1
 
             Dim nlStandardNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-            nlStandardNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText07())
-            nlStandardNode.SetValue(Me.OffsetColumn, ResourceStrings2.ResourceText12())
+            nlStandardNode.SetValue(Me.NameColumn, TimeZoneStrings.DisplayNameLabel())
+            nlStandardNode.SetValue(Me.OffsetColumn, TimeZoneStrings.UtcDisplayName())
 
             Dim nlSupportsDstNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-            nlSupportsDstNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText10())
+            nlSupportsDstNode.SetValue(Me.NameColumn, TimeZoneStrings.SupportsDaylightSavingLabel())
             nlSupportsDstNode.SetValue(Me.OffsetColumn, CStr(False))
             nlSupportsDstNode.StateImageIndex = 3
 
@@ -180,24 +180,24 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         Dim objAdjustmentRules As TimeZoneInfo.AdjustmentRule() = objTimeZoneInfo.GetAdjustmentRules()
 
         Dim nlIdNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-        nlIdNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText01())
+        nlIdNode.SetValue(Me.NameColumn, TimeZoneStrings.UtcOffsetLabel())
         nlIdNode.SetValue(Me.OffsetColumn, objTimeZoneInfo.BaseUtcOffset)
         nlIdNode.StateImageIndex = 1
 
         Dim nlDisplayNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-        nlDisplayNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText07())
+        nlDisplayNode.SetValue(Me.NameColumn, TimeZoneStrings.DisplayNameLabel())
         nlDisplayNode.SetValue(Me.OffsetColumn, objTimeZoneInfo.DisplayName)
 
         Dim nlStandardNameNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-        nlStandardNameNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText13())
+        nlStandardNameNode.SetValue(Me.NameColumn, TimeZoneStrings.StandardNameLabel())
         nlStandardNameNode.SetValue(Me.OffsetColumn, objTimeZoneInfo.StandardName)
 
         Dim nlDaylightNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-        nlDaylightNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText04())
+        nlDaylightNode.SetValue(Me.NameColumn, TimeZoneStrings.DaylightNameLabel())
         nlDaylightNode.SetValue(Me.OffsetColumn, objTimeZoneInfo.DaylightName)
 
         Dim nlDstNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-        nlDstNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText10())
+        nlDstNode.SetValue(Me.NameColumn, TimeZoneStrings.SupportsDaylightSavingLabel())
         nlDstNode.SetValue(Me.OffsetColumn, objTimeZoneInfo.SupportsDaylightSavingTime)
         nlDstNode.StateImageIndex = 3
 
@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class TimeZonePickerForm
                 Me.TimeZoneTree.AppendNode(Nothing, nlNewNode)
             Else
                 nlNewNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-                nlNewNode.SetValue(Me.NameColumn, String.Format(ResourceStrings2.ResourceText14(), dtFirstDate.ToString(StringDecoder.GetString(705278013)), dtSecondDate.ToString(StringDecoder.GetString(705278013))))
+                nlNewNode.SetValue(Me.NameColumn, String.Format(TimeZoneStrings.DateRangeFormat(), dtFirstDate.ToString(StringDecoder.GetString(705278013)), dtSecondDate.ToString(StringDecoder.GetString(705278013))))
                 nlNewNode.Tag = dtDateStart
                 nlNewNode.StateImageIndex = 2
                 Me.TimeZoneTree.AppendNode(Nothing, nlNewNode)
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         Dim objDaylightTransitionEnd As TimeZoneInfo.TransitionTime = objAdjustmentRule.DaylightTransitionEnd
 
         Dim nlDeltaNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-        nlDeltaNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText03())
+        nlDeltaNode.SetValue(Me.NameColumn, TimeZoneStrings.DaylightDeltaLabel())
         nlDeltaNode.SetValue(Me.OffsetColumn, objAdjustmentRule.DaylightDelta)
 
         ' Floating rules give the transition as a weekday, a week of the month and a month; in
@@ -250,20 +250,20 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         ' instead, so they use a different format.
         If Not objDaylightTransitionStart.IsFixedDateRule Then
             Dim nlStartFromNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-            nlStartFromNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText09())
-            nlStartFromNode.SetValue(Me.OffsetColumn, String.Format(ResourceStrings2.ResourceText06(), objDaylightTransitionStart.TimeOfDay, objDaylightTransitionStart.DayOfWeek, objDaylightTransitionStart.Week, MonthName(objDaylightTransitionStart.Month)))
+            nlStartFromNode.SetValue(Me.NameColumn, TimeZoneStrings.TransitionStartLabel())
+            nlStartFromNode.SetValue(Me.OffsetColumn, String.Format(TimeZoneStrings.FloatingTransitionFormat(), objDaylightTransitionStart.TimeOfDay, objDaylightTransitionStart.DayOfWeek, objDaylightTransitionStart.Week, MonthName(objDaylightTransitionStart.Month)))
 
             Dim nlEndToNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-            nlEndToNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText08())
-            nlEndToNode.SetValue(Me.OffsetColumn, String.Format(ResourceStrings2.ResourceText06(), objDaylightTransitionEnd.TimeOfDay, objDaylightTransitionEnd.DayOfWeek, objDaylightTransitionEnd.Week, MonthName(objDaylightTransitionEnd.Month)))
+            nlEndToNode.SetValue(Me.NameColumn, TimeZoneStrings.TransitionEndLabel())
+            nlEndToNode.SetValue(Me.OffsetColumn, String.Format(TimeZoneStrings.FloatingTransitionFormat(), objDaylightTransitionEnd.TimeOfDay, objDaylightTransitionEnd.DayOfWeek, objDaylightTransitionEnd.Week, MonthName(objDaylightTransitionEnd.Month)))
         Else
             Dim nlStartFromNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-            nlStartFromNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText09())
-            nlStartFromNode.SetValue(Me.OffsetColumn, String.Format(ResourceStrings2.ResourceText05(), objDaylightTransitionStart.TimeOfDay, objDaylightTransitionStart.Day, MonthName(objDaylightTransitionStart.Month)))
+            nlStartFromNode.SetValue(Me.NameColumn, TimeZoneStrings.TransitionStartLabel())
+            nlStartFromNode.SetValue(Me.OffsetColumn, String.Format(TimeZoneStrings.FixedTransitionFormat(), objDaylightTransitionStart.TimeOfDay, objDaylightTransitionStart.Day, MonthName(objDaylightTransitionStart.Month)))
 
             Dim nlEndToNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-            nlEndToNode.SetValue(Me.NameColumn, ResourceStrings2.ResourceText08())
-            nlEndToNode.SetValue(Me.OffsetColumn, String.Format(ResourceStrings2.ResourceText05(), objDaylightTransitionEnd.TimeOfDay, objDaylightTransitionEnd.Day, MonthName(objDaylightTransitionEnd.Month)))
+            nlEndToNode.SetValue(Me.NameColumn, TimeZoneStrings.TransitionEndLabel())
+            nlEndToNode.SetValue(Me.OffsetColumn, String.Format(TimeZoneStrings.FixedTransitionFormat(), objDaylightTransitionEnd.TimeOfDay, objDaylightTransitionEnd.Day, MonthName(objDaylightTransitionEnd.Month)))
         End If
     End Sub
 

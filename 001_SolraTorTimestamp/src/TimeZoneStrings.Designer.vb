@@ -3,7 +3,7 @@
 '''</summary>
 <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "17.0.0.0"), _
  Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
-Friend NotInheritable Class ResourceStrings2
+Friend NotInheritable Class TimeZoneStrings
 
     Private Shared resourceMan As Global.System.Resources.ResourceManager
 
@@ -14,7 +14,7 @@ Friend NotInheritable Class ResourceStrings2
     '''</summary>
     Friend Shared Function ResourceManager() As Global.System.Resources.ResourceManager
         If Object.ReferenceEquals(resourceMan, Nothing) Then
-            Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager(StringDecoder.GetString(705272042), GetType(ResourceStrings2).Assembly)
+            Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager(StringDecoder.GetString(705272042), GetType(TimeZoneStrings).Assembly)
             resourceMan = temp
         End If
         Return resourceMan
@@ -28,7 +28,7 @@ Friend NotInheritable Class ResourceStrings2
         resourceCulture = value
     End Sub
 
-    Friend Shared Function ResourceText01() As String
+    Friend Shared Function UtcOffsetLabel() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705271957), resourceCulture)
     End Function
 
@@ -36,51 +36,51 @@ Friend NotInheritable Class ResourceStrings2
         Return ResourceManager().GetString(StringDecoder.GetString(705271945), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText03() As String
+    Friend Shared Function DaylightDeltaLabel() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705271971), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText04() As String
+    Friend Shared Function DaylightNameLabel() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705271894), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText05() As String
+    Friend Shared Function FixedTransitionFormat() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705271881), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText06() As String
+    Friend Shared Function FloatingTransitionFormat() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705271917), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText07() As String
+    Friend Shared Function DisplayNameLabel() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705278600), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText08() As String
+    Friend Shared Function TransitionEndLabel() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705271860), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText09() As String
+    Friend Shared Function TransitionStartLabel() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705271841), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText10() As String
+    Friend Shared Function SupportsDaylightSavingLabel() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705272272), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText11() As String
+    Friend Shared Function UtcZoneName() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705272264), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText12() As String
+    Friend Shared Function UtcDisplayName() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705272294), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText13() As String
+    Friend Shared Function StandardNameLabel() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705272193), resourceCulture)
     End Function
 
-    Friend Shared Function ResourceText14() As String
+    Friend Shared Function DateRangeFormat() As String
         Return ResourceManager().GetString(StringDecoder.GetString(705272244), resourceCulture)
     End Function
 End Class
