@@ -63,10 +63,10 @@ Public Class DialogTests
             settings.SetTimeZoneId(zone.Id)
             Using form As New TimeZoneForm()
                 form.Show()
-                Dim root = form.lstCarga.Nodes.Single()
-                Assert.Equal(zone.DisplayName, root.GetValue(form.colHdItem))
+                Dim root = form.TimeZoneTree.Nodes.Single()
+                Assert.Equal(zone.DisplayName, root.GetValue(form.NameColumn))
                 Dim rows = root.Nodes.ToList()
-                Assert.Equal(zone.BaseUtcOffset, rows(0).GetValue(form.colHdColumn))
+                Assert.Equal(zone.BaseUtcOffset, rows(0).GetValue(form.ValueColumn))
                 ' One row per adjustment rule, under the daylight-saving row.
                 Assert.Equal(zone.GetAdjustmentRules().Length, rows.Last().Nodes.Count())
             End Using
@@ -74,9 +74,9 @@ Public Class DialogTests
             settings.SetTimeZoneId(StringDecoder.GetString(705279213))
             Using form As New TimeZoneForm()
                 form.Show()
-                Dim root = form.lstCarga.Nodes.Single()
-                Assert.Equal(TimeZoneStrings.UtcDisplayName(), root.GetValue(form.colHdItem))
-                Assert.Equal(TimeSpan.Zero, root.Nodes.First().GetValue(form.colHdColumn))
+                Dim root = form.TimeZoneTree.Nodes.Single()
+                Assert.Equal(TimeZoneStrings.UtcDisplayName(), root.GetValue(form.NameColumn))
+                Assert.Equal(TimeSpan.Zero, root.Nodes.First().GetValue(form.ValueColumn))
             End Using
         Finally
             settings.SetTimeZoneId(TimeZoneInfo.Local.Id)

@@ -2,34 +2,34 @@
 Partial Friend NotInheritable Class TimeZoneForm
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private damComponentes As System.ComponentModel.IContainer
+    Private components As System.ComponentModel.IContainer
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
 
-        Me.damComponentes = New System.ComponentModel.Container()
+        Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(TimeZoneForm))
         Me.LayoutControl1 = New DevExpress.XtraLayout.LayoutControl()
-        Me.lstCarga = New DevExpress.XtraTreeList.TreeList()
-        Me.colHdColumn = New DevExpress.XtraTreeList.Columns.TreeListColumn()
-        Me.colHdItem = New DevExpress.XtraTreeList.Columns.TreeListColumn()
-        Me.svgImageCollection2 = New DevExpress.Utils.SvgImageCollection(Me.damComponentes)
-        Me.BtnNull = New DevExpress.XtraEditors.SimpleButton()
-        Me.grupInforHoraSerevi = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.TimeZoneTree = New DevExpress.XtraTreeList.TreeList()
+        Me.ValueColumn = New DevExpress.XtraTreeList.Columns.TreeListColumn()
+        Me.NameColumn = New DevExpress.XtraTreeList.Columns.TreeListColumn()
+        Me.svgImageCollection2 = New DevExpress.Utils.SvgImageCollection(Me.components)
+        Me.CloseButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.RootGroup = New DevExpress.XtraLayout.LayoutControlGroup()
         Me.LayoutControlItem3 = New DevExpress.XtraLayout.LayoutControlItem()
         Me.LayoutControlItem2 = New DevExpress.XtraLayout.LayoutControlItem()
         Me.EmptySpaceItem4 = New DevExpress.XtraLayout.EmptySpaceItem()
         Me.EmptySpaceItem3 = New DevExpress.XtraLayout.EmptySpaceItem()
-        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.damComponentes)
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
         Me.BarDockControl8 = New DevExpress.XtraBars.BarDockControl()
         Me.BarDockControl11 = New DevExpress.XtraBars.BarDockControl()
         Me.BarDockControl3 = New DevExpress.XtraBars.BarDockControl()
         Me.BarDockControl4 = New DevExpress.XtraBars.BarDockControl()
         CType(Me.LayoutControl1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.LayoutControl1.SuspendLayout()
-        CType(Me.lstCarga, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TimeZoneTree, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.svgImageCollection2, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.grupInforHoraSerevi, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.RootGroup, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.LayoutControlItem3, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.LayoutControlItem2, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.EmptySpaceItem4, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -39,62 +39,62 @@ Partial Friend NotInheritable Class TimeZoneForm
         '
         'LayoutControl1
         '
-        Me.LayoutControl1.Controls.Add(Me.lstCarga)
-        Me.LayoutControl1.Controls.Add(Me.BtnNull)
+        Me.LayoutControl1.Controls.Add(Me.TimeZoneTree)
+        Me.LayoutControl1.Controls.Add(Me.CloseButton)
         Me.LayoutControl1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.LayoutControl1.Location = New System.Drawing.Point(0, 0)
         Me.LayoutControl1.Name = "LayoutControl1"
-        Me.LayoutControl1.Root = Me.grupInforHoraSerevi
+        Me.LayoutControl1.Root = Me.RootGroup
         Me.LayoutControl1.Size = New System.Drawing.Size(820, 510)
         Me.LayoutControl1.TabIndex = 10
         Me.LayoutControl1.Text = "LayoutControl1"
         '
-        'lstCarga
+        'TimeZoneTree
         '
-        Me.lstCarga.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+        Me.TimeZoneTree.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.lstCarga.ColumnPanelRowHeight = 22
-        Me.lstCarga.Columns.AddRange(New DevExpress.XtraTreeList.Columns.TreeListColumn() {Me.colHdColumn, Me.colHdItem})
-        Me.lstCarga.Cursor = System.Windows.Forms.Cursors.Default
-        Me.lstCarga.Location = New System.Drawing.Point(12, 12)
-        Me.lstCarga.MenuManager = Me.BarManager1
-        Me.lstCarga.Name = "lstCarga"
-        Me.lstCarga.OptionsBehavior.PopulateServiceColumns = True
-        Me.lstCarga.OptionsView.ShowFilterPanelMode = DevExpress.XtraTreeList.ShowFilterPanelMode.Never
-        Me.lstCarga.OptionsView.ShowIndentAsRowStyle = True
-        Me.lstCarga.OptionsView.ShowIndicator = False
-        Me.lstCarga.OptionsView.ShowVertLines = False
-        Me.lstCarga.PreviewFieldName = "Delta"
-        Me.lstCarga.RowHeight = 22
-        Me.lstCarga.Size = New System.Drawing.Size(796, 448)
-        Me.lstCarga.StateImageList = Me.svgImageCollection2
-        Me.lstCarga.TabIndex = 10
+        Me.TimeZoneTree.ColumnPanelRowHeight = 22
+        Me.TimeZoneTree.Columns.AddRange(New DevExpress.XtraTreeList.Columns.TreeListColumn() {Me.ValueColumn, Me.NameColumn})
+        Me.TimeZoneTree.Cursor = System.Windows.Forms.Cursors.Default
+        Me.TimeZoneTree.Location = New System.Drawing.Point(12, 12)
+        Me.TimeZoneTree.MenuManager = Me.BarManager1
+        Me.TimeZoneTree.Name = "TimeZoneTree"
+        Me.TimeZoneTree.OptionsBehavior.PopulateServiceColumns = True
+        Me.TimeZoneTree.OptionsView.ShowFilterPanelMode = DevExpress.XtraTreeList.ShowFilterPanelMode.Never
+        Me.TimeZoneTree.OptionsView.ShowIndentAsRowStyle = True
+        Me.TimeZoneTree.OptionsView.ShowIndicator = False
+        Me.TimeZoneTree.OptionsView.ShowVertLines = False
+        Me.TimeZoneTree.PreviewFieldName = "Delta"
+        Me.TimeZoneTree.RowHeight = 22
+        Me.TimeZoneTree.Size = New System.Drawing.Size(796, 448)
+        Me.TimeZoneTree.StateImageList = Me.svgImageCollection2
+        Me.TimeZoneTree.TabIndex = 10
         '
-        'colHdColumn
+        'ValueColumn
         '
-        Me.colHdColumn.Caption = "Descripcion"
-        Me.colHdColumn.FieldName = "Valor"
-        Me.colHdColumn.Name = "Column1"
-        Me.colHdColumn.OptionsColumn.AllowEdit = False
-        Me.colHdColumn.OptionsColumn.AllowMove = False
-        Me.colHdColumn.OptionsColumn.AllowSort = False
-        Me.colHdColumn.Visible = True
-        Me.colHdColumn.VisibleIndex = 1
-        Me.colHdColumn.Width = 355
+        Me.ValueColumn.Caption = "Descripcion"
+        Me.ValueColumn.FieldName = "Valor"
+        Me.ValueColumn.Name = "Column1"
+        Me.ValueColumn.OptionsColumn.AllowEdit = False
+        Me.ValueColumn.OptionsColumn.AllowMove = False
+        Me.ValueColumn.OptionsColumn.AllowSort = False
+        Me.ValueColumn.Visible = True
+        Me.ValueColumn.VisibleIndex = 1
+        Me.ValueColumn.Width = 355
         '
-        'colHdItem
+        'NameColumn
         '
-        Me.colHdItem.Caption = "Item"
-        Me.colHdItem.FieldName = "Id"
-        Me.colHdItem.MinWidth = 200
-        Me.colHdItem.Name = "colHdItem"
-        Me.colHdItem.OptionsColumn.AllowEdit = False
-        Me.colHdItem.OptionsColumn.AllowMove = False
-        Me.colHdItem.OptionsColumn.AllowSort = False
-        Me.colHdItem.Visible = True
-        Me.colHdItem.VisibleIndex = 0
-        Me.colHdItem.Width = 323
+        Me.NameColumn.Caption = "Item"
+        Me.NameColumn.FieldName = "Id"
+        Me.NameColumn.MinWidth = 200
+        Me.NameColumn.Name = "NameColumn"
+        Me.NameColumn.OptionsColumn.AllowEdit = False
+        Me.NameColumn.OptionsColumn.AllowMove = False
+        Me.NameColumn.OptionsColumn.AllowSort = False
+        Me.NameColumn.Visible = True
+        Me.NameColumn.VisibleIndex = 0
+        Me.NameColumn.Width = 323
         '
         'svgImageCollection2
         '
@@ -108,28 +108,28 @@ Partial Friend NotInheritable Class TimeZoneForm
         Me.svgImageCollection2.Add("icons8-more-details", CType(resources.GetObject("svgImageCollection2.Images7"), DevExpress.Utils.Svg.SvgImage))
         Me.svgImageCollection2.Add("icons8-movie-24", CType(resources.GetObject("svgImageCollection2.Images8"), DevExpress.Utils.Svg.SvgImage))
         '
-        'BtnNull
+        'CloseButton
         '
-        Me.BtnNull.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.BtnNull.Location = New System.Drawing.Point(712, 472)
-        Me.BtnNull.Name = "BtnNull"
-        Me.BtnNull.Size = New System.Drawing.Size(96, 26)
-        Me.BtnNull.StyleController = Me.LayoutControl1
-        Me.BtnNull.TabIndex = 11
-        Me.BtnNull.Text = "Cerrar"
+        Me.CloseButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.CloseButton.Location = New System.Drawing.Point(712, 472)
+        Me.CloseButton.Name = "CloseButton"
+        Me.CloseButton.Size = New System.Drawing.Size(96, 26)
+        Me.CloseButton.StyleController = Me.LayoutControl1
+        Me.CloseButton.TabIndex = 11
+        Me.CloseButton.Text = "Cerrar"
         '
-        'grupInforHoraSerevi
+        'RootGroup
         '
-        Me.grupInforHoraSerevi.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
-        Me.grupInforHoraSerevi.GroupBordersVisible = False
-        Me.grupInforHoraSerevi.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem3, Me.LayoutControlItem2, Me.EmptySpaceItem4, Me.EmptySpaceItem3})
-        Me.grupInforHoraSerevi.Name = "Root"
-        Me.grupInforHoraSerevi.Size = New System.Drawing.Size(820, 510)
-        Me.grupInforHoraSerevi.TextVisible = False
+        Me.RootGroup.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.RootGroup.GroupBordersVisible = False
+        Me.RootGroup.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem3, Me.LayoutControlItem2, Me.EmptySpaceItem4, Me.EmptySpaceItem3})
+        Me.RootGroup.Name = "Root"
+        Me.RootGroup.Size = New System.Drawing.Size(820, 510)
+        Me.RootGroup.TextVisible = False
         '
         'LayoutControlItem3
         '
-        Me.LayoutControlItem3.Control = Me.lstCarga
+        Me.LayoutControlItem3.Control = Me.TimeZoneTree
         Me.LayoutControlItem3.Location = New System.Drawing.Point(0, 0)
         Me.LayoutControlItem3.Name = "GridControlCancelaciones"
         Me.LayoutControlItem3.Size = New System.Drawing.Size(800, 452)
@@ -138,7 +138,7 @@ Partial Friend NotInheritable Class TimeZoneForm
         '
         'LayoutControlItem2
         '
-        Me.LayoutControlItem2.Control = Me.BtnNull
+        Me.LayoutControlItem2.Control = Me.CloseButton
         Me.LayoutControlItem2.Location = New System.Drawing.Point(700, 460)
         Me.LayoutControlItem2.MaxSize = New System.Drawing.Size(100, 30)
         Me.LayoutControlItem2.MinSize = New System.Drawing.Size(100, 30)
@@ -209,11 +209,11 @@ Partial Friend NotInheritable Class TimeZoneForm
         '
         'TimeZoneForm
         '
-        Me.AcceptButton = Me.BtnNull
+        Me.AcceptButton = Me.CloseButton
         Me.Appearance.Options.UseFont = True
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.CancelButton = Me.BtnNull
+        Me.CancelButton = Me.CloseButton
         Me.ClientSize = New System.Drawing.Size(820, 510)
         Me.Controls.Add(Me.LayoutControl1)
         Me.Controls.Add(Me.BarDockControl3)
@@ -230,9 +230,9 @@ Partial Friend NotInheritable Class TimeZoneForm
         Me.Text = "Información del Serivodr"
         CType(Me.LayoutControl1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.LayoutControl1.ResumeLayout(False)
-        CType(Me.lstCarga, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TimeZoneTree, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.svgImageCollection2, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.grupInforHoraSerevi, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.RootGroup, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.LayoutControlItem3, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.LayoutControlItem2, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.EmptySpaceItem4, System.ComponentModel.ISupportInitialize).EndInit()
@@ -244,11 +244,11 @@ Partial Friend NotInheritable Class TimeZoneForm
     End Sub
 
     Friend WithEvents LayoutControl1 As DevExpress.XtraLayout.LayoutControl
-    Friend WithEvents lstCarga As DevExpress.XtraTreeList.TreeList
-    Friend WithEvents colHdColumn As DevExpress.XtraTreeList.Columns.TreeListColumn
-    Friend WithEvents colHdItem As DevExpress.XtraTreeList.Columns.TreeListColumn
-    Friend WithEvents BtnNull As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents grupInforHoraSerevi As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents TimeZoneTree As DevExpress.XtraTreeList.TreeList
+    Friend WithEvents ValueColumn As DevExpress.XtraTreeList.Columns.TreeListColumn
+    Friend WithEvents NameColumn As DevExpress.XtraTreeList.Columns.TreeListColumn
+    Friend WithEvents CloseButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents RootGroup As DevExpress.XtraLayout.LayoutControlGroup
     Friend WithEvents LayoutControlItem3 As DevExpress.XtraLayout.LayoutControlItem
     Friend WithEvents EmptySpaceItem3 As DevExpress.XtraLayout.EmptySpaceItem
     Friend WithEvents EmptySpaceItem4 As DevExpress.XtraLayout.EmptySpaceItem
