@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(TimeZonePickerForm))
         Me.LayoutControl = New DevExpress.XtraLayout.LayoutControl()
         Me.TimeZoneTree = New DevExpress.XtraTreeList.TreeList()
-        Me.OffsetColumn = New DevExpress.XtraTreeList.Columns.TreeListColumn()
+        Me.ValueColumn = New DevExpress.XtraTreeList.Columns.TreeListColumn()
         Me.NameColumn = New DevExpress.XtraTreeList.Columns.TreeListColumn()
         Me.StateImages = New DevExpress.Utils.SvgImageCollection(Me.components)
         Me.CancelDialogButton = New DevExpress.XtraEditors.SimpleButton()
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class TimeZonePickerForm
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TimeZoneTree.ColumnPanelRowHeight = 22
-        Me.TimeZoneTree.Columns.AddRange(New DevExpress.XtraTreeList.Columns.TreeListColumn() {Me.OffsetColumn, Me.NameColumn})
+        Me.TimeZoneTree.Columns.AddRange(New DevExpress.XtraTreeList.Columns.TreeListColumn() {Me.ValueColumn, Me.NameColumn})
         Me.TimeZoneTree.Location = New System.Drawing.Point(12, 12)
         Me.TimeZoneTree.MenuManager = Me.DockManager
         Me.TimeZoneTree.Name = "macsList"
@@ -98,17 +98,17 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         Me.TimeZoneTree.StateImageList = Me.StateImages
         Me.TimeZoneTree.TabIndex = 49
         '
-        'OffsetColumn
+        'ValueColumn
         '
-        Me.OffsetColumn.Caption = "Label"
-        Me.OffsetColumn.FieldName = "Label"
-        Me.OffsetColumn.Name = "treeListColumn7"
-        Me.OffsetColumn.OptionsColumn.AllowEdit = False
-        Me.OffsetColumn.OptionsColumn.AllowMove = False
-        Me.OffsetColumn.OptionsColumn.AllowSort = False
-        Me.OffsetColumn.Visible = True
-        Me.OffsetColumn.VisibleIndex = 1
-        Me.OffsetColumn.Width = 402
+        Me.ValueColumn.Caption = "Label"
+        Me.ValueColumn.FieldName = "Label"
+        Me.ValueColumn.Name = "treeListColumn7"
+        Me.ValueColumn.OptionsColumn.AllowEdit = False
+        Me.ValueColumn.OptionsColumn.AllowMove = False
+        Me.ValueColumn.OptionsColumn.AllowSort = False
+        Me.ValueColumn.Visible = True
+        Me.ValueColumn.VisibleIndex = 1
+        Me.ValueColumn.Width = 402
         '
         'NameColumn
         '
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class TimeZonePickerForm
     Friend WithEvents LayoutControl As DevExpress.XtraLayout.LayoutControl
     Friend WithEvents RootGroup As DevExpress.XtraLayout.LayoutControlGroup
     Friend WithEvents TimeZoneTree As DevExpress.XtraTreeList.TreeList
-    Friend WithEvents OffsetColumn As DevExpress.XtraTreeList.Columns.TreeListColumn
+    Friend WithEvents ValueColumn As DevExpress.XtraTreeList.Columns.TreeListColumn
     Friend WithEvents NameColumn As DevExpress.XtraTreeList.Columns.TreeListColumn
     Friend WithEvents TreeItem As DevExpress.XtraLayout.LayoutControlItem
     Friend WithEvents CancelDialogButton As DevExpress.XtraEditors.SimpleButton

@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class TimeZonePickerForm
             Me.NameColumn.OptionsColumn.FixedWidth = True
             Me.TimeZoneTree.OptionsBehavior.ReadOnly = True
             Me.TimeZoneTree.OptionsView.ShowFilterPanelMode = ShowFilterPanelMode.Never
-            Me.OffsetColumn.OptionsFilter.AllowFilter = False
+            Me.ValueColumn.OptionsFilter.AllowFilter = False
             Me.TimeZoneTree.OptionsView.FocusRectStyle = DrawFocusRectStyle.None
             Me.TimeZoneTree.OptionsSelection.EnableAppearanceFocusedCell = False
             Me.TimeZoneTree.OptionsView.ShowHorzLines = False
@@ -129,16 +129,16 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         Next
         ' The extra row is appended after all system zones. When its id also matches the stored
         ' id, it replaces any earlier preselection.
-        Me.nlLocalNode = Me.TimeZoneTree.AppendNode(Nothing, nlGroupNode)
-        Me.nlLocalNode.SetValue(Me.NameColumn, TimeZoneStrings.UtcZoneName())
-        Me.nlLocalNode.Tag = StringDecoder.GetString(705279213)
-        Me.nlLocalNode.StateImageIndex = 4
+        Me.nlUtcNode = Me.TimeZoneTree.AppendNode(Nothing, nlGroupNode)
+        Me.nlUtcNode.SetValue(Me.NameColumn, TimeZoneStrings.UtcZoneName())
+        Me.nlUtcNode.Tag = StringDecoder.GetString(705279213)
+        Me.nlUtcNode.StateImageIndex = 4
 
         If Me.mAppChoiceTimeZoneValue = StringDecoder.GetString(705279213) Then
-            Me.nlToSelect = Me.nlLocalNode
+            Me.nlToSelect = Me.nlUtcNode
         End If
 
-        Me.TimeZoneTree.AppendNode(Nothing, Me.nlLocalNode)
+        Me.TimeZoneTree.AppendNode(Nothing, Me.nlUtcNode)
     End Sub
 
     Private Sub ApplySelection()
@@ -159,18 +159,18 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         ' This id gets fixed rows (zero offset, no daylight saving) and returns early, so
         ' FindSystemTimeZoneById is not called for it.
         If String.Equals(strTimeZoneId, StringDecoder.GetString(705279213)) Then
-            Dim nlNDateRuleNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-            nlNDateRuleNode.SetValue(Me.NameColumn, TimeZoneStrings.UtcOffsetLabel())
-            nlNDateRuleNode.SetValue(Me.OffsetColumn, TimeSpan.Zero)
-            nlNDateRuleNode.StateImageIndex = 1
+            Dim nlZeroOffsetNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
+            nlZeroOffsetNode.SetValue(Me.NameColumn, TimeZoneStrings.UtcOffsetLabel())
+            nlZeroOffsetNode.SetValue(Me.ValueColumn, TimeSpan.Zero)
+            nlZeroOffsetNode.StateImageIndex = 1
 
-            Dim nlStandardNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-            nlStandardNode.SetValue(Me.NameColumn, TimeZoneStrings.DisplayNameLabel())
-            nlStandardNode.SetValue(Me.OffsetColumn, TimeZoneStrings.UtcDisplayName())
+            Dim nlUtcDisplayNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
+            nlUtcDisplayNode.SetValue(Me.NameColumn, TimeZoneStrings.DisplayNameLabel())
+            nlUtcDisplayNode.SetValue(Me.ValueColumn, TimeZoneStrings.UtcDisplayName())
 
             Dim nlSupportsDstNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
             nlSupportsDstNode.SetValue(Me.NameColumn, TimeZoneStrings.SupportsDaylightSavingLabel())
-            nlSupportsDstNode.SetValue(Me.OffsetColumn, CStr(False))
+            nlSupportsDstNode.SetValue(Me.ValueColumn, CStr(False))
             nlSupportsDstNode.StateImageIndex = 3
 
             Return
@@ -179,26 +179,26 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         Dim objTimeZoneInfo As TimeZoneInfo = TimeZoneInfo.FindSystemTimeZoneById(strTimeZoneId)
         Dim objAdjustmentRules As TimeZoneInfo.AdjustmentRule() = objTimeZoneInfo.GetAdjustmentRules()
 
-        Dim nlIdNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
-        nlIdNode.SetValue(Me.NameColumn, TimeZoneStrings.UtcOffsetLabel())
-        nlIdNode.SetValue(Me.OffsetColumn, objTimeZoneInfo.BaseUtcOffset)
-        nlIdNode.StateImageIndex = 1
+        Dim nlOffsetNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
+        nlOffsetNode.SetValue(Me.NameColumn, TimeZoneStrings.UtcOffsetLabel())
+        nlOffsetNode.SetValue(Me.ValueColumn, objTimeZoneInfo.BaseUtcOffset)
+        nlOffsetNode.StateImageIndex = 1
 
         Dim nlDisplayNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
         nlDisplayNode.SetValue(Me.NameColumn, TimeZoneStrings.DisplayNameLabel())
-        nlDisplayNode.SetValue(Me.OffsetColumn, objTimeZoneInfo.DisplayName)
+        nlDisplayNode.SetValue(Me.ValueColumn, objTimeZoneInfo.DisplayName)
 
         Dim nlStandardNameNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
         nlStandardNameNode.SetValue(Me.NameColumn, TimeZoneStrings.StandardNameLabel())
-        nlStandardNameNode.SetValue(Me.OffsetColumn, objTimeZoneInfo.StandardName)
+        nlStandardNameNode.SetValue(Me.ValueColumn, objTimeZoneInfo.StandardName)
 
         Dim nlDaylightNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
         nlDaylightNode.SetValue(Me.NameColumn, TimeZoneStrings.DaylightNameLabel())
-        nlDaylightNode.SetValue(Me.OffsetColumn, objTimeZoneInfo.DaylightName)
+        nlDaylightNode.SetValue(Me.ValueColumn, objTimeZoneInfo.DaylightName)
 
         Dim nlDstNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
         nlDstNode.SetValue(Me.NameColumn, TimeZoneStrings.SupportsDaylightSavingLabel())
-        nlDstNode.SetValue(Me.OffsetColumn, objTimeZoneInfo.SupportsDaylightSavingTime)
+        nlDstNode.SetValue(Me.ValueColumn, objTimeZoneInfo.SupportsDaylightSavingTime)
         nlDstNode.StateImageIndex = 3
 
         For Each objNodeAdjustmentRule As TimeZoneInfo.AdjustmentRule In objAdjustmentRules
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class TimeZonePickerForm
 
         Dim nlDeltaNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
         nlDeltaNode.SetValue(Me.NameColumn, TimeZoneStrings.DaylightDeltaLabel())
-        nlDeltaNode.SetValue(Me.OffsetColumn, objAdjustmentRule.DaylightDelta)
+        nlDeltaNode.SetValue(Me.ValueColumn, objAdjustmentRule.DaylightDelta)
 
         ' Floating rules give the transition as a weekday, a week of the month and a month; in
         ' TransitionTime, Week 5 means the last such weekday. Fixed rules give a day of the month
@@ -251,19 +251,19 @@ Partial Friend NotInheritable Class TimeZonePickerForm
         If Not objDaylightTransitionStart.IsFixedDateRule Then
             Dim nlStartFromNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
             nlStartFromNode.SetValue(Me.NameColumn, TimeZoneStrings.TransitionStartLabel())
-            nlStartFromNode.SetValue(Me.OffsetColumn, String.Format(TimeZoneStrings.FloatingTransitionFormat(), objDaylightTransitionStart.TimeOfDay, objDaylightTransitionStart.DayOfWeek, objDaylightTransitionStart.Week, MonthName(objDaylightTransitionStart.Month)))
+            nlStartFromNode.SetValue(Me.ValueColumn, String.Format(TimeZoneStrings.FloatingTransitionFormat(), objDaylightTransitionStart.TimeOfDay, objDaylightTransitionStart.DayOfWeek, objDaylightTransitionStart.Week, MonthName(objDaylightTransitionStart.Month)))
 
             Dim nlEndToNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
             nlEndToNode.SetValue(Me.NameColumn, TimeZoneStrings.TransitionEndLabel())
-            nlEndToNode.SetValue(Me.OffsetColumn, String.Format(TimeZoneStrings.FloatingTransitionFormat(), objDaylightTransitionEnd.TimeOfDay, objDaylightTransitionEnd.DayOfWeek, objDaylightTransitionEnd.Week, MonthName(objDaylightTransitionEnd.Month)))
+            nlEndToNode.SetValue(Me.ValueColumn, String.Format(TimeZoneStrings.FloatingTransitionFormat(), objDaylightTransitionEnd.TimeOfDay, objDaylightTransitionEnd.DayOfWeek, objDaylightTransitionEnd.Week, MonthName(objDaylightTransitionEnd.Month)))
         Else
             Dim nlStartFromNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
             nlStartFromNode.SetValue(Me.NameColumn, TimeZoneStrings.TransitionStartLabel())
-            nlStartFromNode.SetValue(Me.OffsetColumn, String.Format(TimeZoneStrings.FixedTransitionFormat(), objDaylightTransitionStart.TimeOfDay, objDaylightTransitionStart.Day, MonthName(objDaylightTransitionStart.Month)))
+            nlStartFromNode.SetValue(Me.ValueColumn, String.Format(TimeZoneStrings.FixedTransitionFormat(), objDaylightTransitionStart.TimeOfDay, objDaylightTransitionStart.Day, MonthName(objDaylightTransitionStart.Month)))
 
             Dim nlEndToNode As TreeListNode = Me.TimeZoneTree.AppendNode(Nothing, objDefinedNode)
             nlEndToNode.SetValue(Me.NameColumn, TimeZoneStrings.TransitionEndLabel())
-            nlEndToNode.SetValue(Me.OffsetColumn, String.Format(TimeZoneStrings.FixedTransitionFormat(), objDaylightTransitionEnd.TimeOfDay, objDaylightTransitionEnd.Day, MonthName(objDaylightTransitionEnd.Month)))
+            nlEndToNode.SetValue(Me.ValueColumn, String.Format(TimeZoneStrings.FixedTransitionFormat(), objDaylightTransitionEnd.TimeOfDay, objDaylightTransitionEnd.Day, MonthName(objDaylightTransitionEnd.Month)))
         End If
     End Sub
 
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class TimeZonePickerForm
 
     Private nlToSelect As TreeListNode
 
-    Private nlLocalNode As TreeListNode
+    Private nlUtcNode As TreeListNode
 
     Private mAppChoiceTimeZoneLabel As String = String.Empty
 
