@@ -3,7 +3,7 @@
 ''' </summary>
 Friend NotInheritable Class TimeZoneWrapper
 
-    Private ReadOnly ft As TimeZoneInfo
+    Private ReadOnly zone As TimeZoneInfo
 
     Private ReadOnly regionSupported As Boolean = True
     ''' <summary>
@@ -15,37 +15,37 @@ Friend NotInheritable Class TimeZoneWrapper
         ' system lookup. It is the only case where regionSupported becomes false.
         If id = StringDecoder.GetString(705279213) Then
             regionSupported = False
-            ft = TimeZoneInfo.CreateCustomTimeZone(StringDecoder.GetString(705279213), New TimeSpan(0, 0, 0), "UTC/GMT", "UTC/GMT")
+            zone = TimeZoneInfo.CreateCustomTimeZone(StringDecoder.GetString(705279213), New TimeSpan(0, 0, 0), "UTC/GMT", "UTC/GMT")
         Else
             Try
-                ft = TimeZoneInfo.FindSystemTimeZoneById(id)
+                zone = TimeZoneInfo.FindSystemTimeZoneById(id)
             Catch ex As TimeZoneNotFoundException
                 ' Only an unknown id falls back to the local zone, so GetId then returns the local
                 ' id rather than the requested one. Other exceptions from the lookup propagate.
-                ft = TimeZoneInfo.Local
+                zone = TimeZoneInfo.Local
             End Try
         End If
     End Sub
 
 
     Public Function GetDaylightName() As String
-        Return ft.DaylightName
+        Return zone.DaylightName
     End Function
 
 
     Public Function GetDisplayName() As String
-        If ft.DisplayName = "<Crb/>" Then Return "(GMT+00:00) UTC"
-        Return ft.DisplayName
+        If zone.DisplayName = "<Crb/>" Then Return "(GMT+00:00) UTC"
+        Return zone.DisplayName
     End Function
 
 
     Public Function GetId() As String
-        Return ft.Id
+        Return zone.Id
     End Function
 
 
     Public Function GetStandardName() As String
-        Return ft.StandardName
+        Return zone.StandardName
     End Function
 
     ''' <summary>
@@ -53,20 +53,20 @@ Friend NotInheritable Class TimeZoneWrapper
     ''' </summary>
     ''' <returns>true if this timezone supports daylight saving time otherwise, false.</returns>
     Public Function SupportsDaylightSaving() As Boolean
-        Return ft.SupportsDaylightSavingTime
+        Return zone.SupportsDaylightSavingTime
     End Function
 
     ''' <summary>
     ''' Gets if region usage is supported. For the built-in UTC timezone there is no region usage support.
     ''' </summary>
     ''' <returns>false for the built-in UTC timezone otherwise, true.</returns>
-    Public Function IsCustomZone() As Boolean
+    Public Function IsRegionSupported() As Boolean
         Return regionSupported
     End Function
 
 
     Public Function GetTimeZoneInfo() As TimeZoneInfo
-        Return ft
+        Return zone
     End Function
 
     ''' <summary>
@@ -89,17 +89,17 @@ Friend NotInheritable Class TimeZoneWrapper
 
     Public Function ConvertToZone(input As Date) As Date
         ' ConvertTime treats an input of Unspecified kind as local time.
-        Return TimeZoneInfo.ConvertTime(input, ft)
+        Return TimeZoneInfo.ConvertTime(input, zone)
     End Function
 
     Public Function ConvertToUtc(input As Date) As Date
         ' An input of Local kind throws ArgumentException unless this zone is the local zone.
-        Dim ret As Date = TimeZoneInfo.ConvertTimeToUtc(input, ft)
+        Dim ret As Date = TimeZoneInfo.ConvertTimeToUtc(input, zone)
         Return New Date(ret.Ticks, DateTimeKind.Utc)
     End Function
 
     Public Function IsDaylightSavingTime(input As Date) As Boolean
-        Return ft.IsDaylightSavingTime(input)
+        Return zone.IsDaylightSavingTime(input)
     End Function
 
     ''' <summary>
@@ -109,7 +109,7 @@ Friend NotInheritable Class TimeZoneWrapper
     ''' A <see cref="System.String" /> that represents this instance.
     ''' </returns>
     Public Overrides Function ToString() As String
-        Return ft.DisplayName
+        Return zone.DisplayName
     End Function
 
     ''' <summary>
@@ -121,7 +121,7 @@ Friend NotInheritable Class TimeZoneWrapper
     Public Function OffsetMatches(currentDate As Date, input As Date) As Boolean
         ' The offset is taken at currentDate, not at input. With a +01:00 zone, 12:00 and 11:00
         ' give 60 minutes on both sides and match.
-        Dim currentTimespan As TimeSpan = ft.GetUtcOffset(currentDate)
+        Dim currentTimespan As TimeSpan = zone.GetUtcOffset(currentDate)
         Dim inputTimespan As TimeSpan = currentDate.Subtract(input)
         Dim currentMinutes As Integer = CInt(currentTimespan.TotalMinutes)
         Dim inputMinutes As Integer = CInt(inputTimespan.TotalMinutes)
