@@ -15,7 +15,7 @@ Friend NotInheritable Class TimeZoneWrapper
         ' system lookup. It is the only case where regionSupported becomes false.
         If id = StringDecoder.GetString(705279213) Then
             regionSupported = False
-            zone = TimeZoneInfo.CreateCustomTimeZone(StringDecoder.GetString(705279213), New TimeSpan(0, 0, 0), "UTC/GMT", "UTC/GMT")
+            zone = TimeZoneInfo.CreateCustomTimeZone(StringDecoder.GetString(705279213), TimeSpan.Zero, "UTC/GMT", "UTC/GMT")
         Else
             Try
                 zone = TimeZoneInfo.FindSystemTimeZoneById(id)
