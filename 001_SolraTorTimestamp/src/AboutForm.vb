@@ -42,16 +42,16 @@ Partial Friend NotInheritable Class AboutForm
         BarManager.AllowCustomization = False
         BarManager.AllowQuickCustomization = False
 
-        Dim q As New System.Text.StringBuilder()
-        q.AppendLine(LocalizedMessages.GetMessage38())
-        q.AppendLine(LocalizedMessages.GetMessage20())
+        Dim memoText As New System.Text.StringBuilder()
+        memoText.AppendLine(LocalizedMessages.GetMessage38())
+        memoText.AppendLine(LocalizedMessages.GetMessage20())
         ' HH gives a zero-padded 24-hour clock.
-        q.AppendFormat(LocalizedMessages.GetMessage05(), DateTime.Now.ToString("yyyy年MM月dd日 HH时mm分ss秒"))
-        Me.InfoMemo.Text = q.ToString()
+        memoText.AppendFormat(LocalizedMessages.GetMessage05(), DateTime.Now.ToString("yyyy年MM月dd日 HH时mm分ss秒"))
+        Me.InfoMemo.Text = memoText.ToString()
 
         ' This runs before the tree is filled, so the columns and state image list are set before
         ' any node is added.
-        _setTheme()
+        _setupTree()
         _loadTree()
     End Sub
 
@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class AboutForm
         Cursor = Cursors.Default
     End Sub
 
-    Private Sub _setTheme()
+    Private Sub _setupTree()
         Try
             ' EndUpdate sits in Finally so the tree resumes painting even if a setting throws.
             Me.InfoTreeList.BeginUpdate()
