@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class AboutForm
     End Sub   '   OkButton_Click
     Private Sub AboutForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         CenterToParent()
-        Text = String.Format(LocalizedMessages.GetMessage01(), Me.ProductName)
+        Text = String.Format(LocalizedMessages.GetAboutTitleFormat(), Me.ProductName)
         LayoutControl.AllowCustomization = False
         BarManager.AllowCustomization = False
         BarManager.AllowQuickCustomization = False
@@ -108,17 +108,17 @@ Partial Friend NotInheritable Class AboutForm
         nodeTemp.SetValue(Me.ValueColumn, AppInfo.GetTitle())
 
         nodeTemp = Me.InfoTreeList.AppendNode(Nothing, nodeBasic)
-        nodeTemp.SetValue(Me.NameColumn, LocalizedMessages.GetMessage02())
+        nodeTemp.SetValue(Me.NameColumn, LocalizedMessages.GetVersionLabel())
         nodeTemp.SetValue(Me.ValueColumn, Application.ProductVersion)
 
         nodeTemp = Me.InfoTreeList.AppendNode(Nothing, nodeBasic)
-        nodeTemp.SetValue(Me.NameColumn, LocalizedMessages.GetMessage35())
+        nodeTemp.SetValue(Me.NameColumn, LocalizedMessages.GetOsLabel())
         nodeTemp.SetValue(Me.ValueColumn, String.Format("{0}({1})", My.Computer.Info.OSFullName.Trim(), EnvironmentHelper.GetArchitectureInfo()))
         nodeTemp.StateImageIndex = 1
 
         ' The OS version is a child of the OS name node.
         Dim nodeOs As TreeListNode = Me.InfoTreeList.AppendNode(Nothing, nodeTemp)
-        nodeOs.SetValue(Me.NameColumn, LocalizedMessages.GetMessage53())
+        nodeOs.SetValue(Me.NameColumn, LocalizedMessages.GetOsVersionLabel())
         nodeOs.SetValue(Me.ValueColumn, My.Computer.Info.OSVersion.ToString())
 
         ' Expanding all nodes shows every level without extra clicks.

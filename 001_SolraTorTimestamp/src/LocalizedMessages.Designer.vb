@@ -32,11 +32,11 @@ Friend NotInheritable Class LocalizedMessages
         resourceCulture = value
     End Sub
 
-    Friend Shared Function GetMessage01() As String
+    Friend Shared Function GetAboutTitleFormat() As String
         Return GetResourceManager().GetString(StringDecoder.GetString(705278001), resourceCulture)
     End Function
 
-    Friend Shared Function GetMessage02() As String
+    Friend Shared Function GetVersionLabel() As String
         Return GetResourceManager().GetString(StringDecoder.GetString(705270485), resourceCulture)
     End Function
 
@@ -168,7 +168,7 @@ Friend NotInheritable Class LocalizedMessages
         Return GetResourceManager().GetString(StringDecoder.GetString(705272839), resourceCulture)
     End Function
 
-    Friend Shared Function GetMessage35() As String
+    Friend Shared Function GetOsLabel() As String
         Return GetResourceManager().GetString(StringDecoder.GetString(705272872), resourceCulture)
     End Function
 
@@ -240,7 +240,7 @@ Friend NotInheritable Class LocalizedMessages
         Return GetResourceManager().GetString(StringDecoder.GetString(705273484), resourceCulture)
     End Function
 
-    Friend Shared Function GetMessage53() As String
+    Friend Shared Function GetOsVersionLabel() As String
         Return GetResourceManager().GetString(StringDecoder.GetString(705273532), resourceCulture)
     End Function
 
