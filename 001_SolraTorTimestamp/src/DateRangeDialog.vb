@@ -31,7 +31,7 @@ Friend NotInheritable Class DateRangeDialog
         ' every check passes.
         If Me.IsValidInputs() Then
 
-            Me.PrepareEntity()
+            Me.SaveDates()
 
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
@@ -58,7 +58,7 @@ Friend NotInheritable Class DateRangeDialog
 
     End Sub
 
-    Private Sub PrepareEntity()
+    Private Sub SaveDates()
 
         ' Both dates are stored as "dd.MM.yyyy" text, so any time of day is dropped and the saved
         ' values match the format the reset writes.
