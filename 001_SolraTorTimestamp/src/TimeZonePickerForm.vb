@@ -32,11 +32,11 @@ Partial Friend NotInheritable Class TimeZonePickerForm
     End Property
 
     Private Sub OnFormHandleCreated(ByVal objSender As Object, ByVal evtArguments As EventArgs) Handles MyBase.HandleCreated
-        Dim rectWorkingArea As New Rectangle()
-        rectWorkingArea = Screen.PrimaryScreen.Bounds
+        Dim rectScreenBounds As New Rectangle()
+        rectScreenBounds = Screen.PrimaryScreen.Bounds
         ' Size is the primary screen bounds divided by 2.2 and rounded by CInt. For example,
         ' 1920x1080 gives 873x491.
-        MyBase.Size = New System.Drawing.Size(CInt(rectWorkingArea.Width / 2.2), CInt(rectWorkingArea.Height / 2.2))
+        MyBase.Size = New System.Drawing.Size(CInt(rectScreenBounds.Width / 2.2), CInt(rectScreenBounds.Height / 2.2))
         MyBase.CenterToParent()
     End Sub
 
