@@ -55,7 +55,7 @@ Friend NotInheritable Class CompactTimestampRecord
         Me.SetBytes(DirectCast(oValue, Byte()))
     End Sub
 
-    Public Sub EncodeTimestamp(dtValue As Date, oConverter As TimeConverter) Implements ITimestampCodec.__n9dbbef9718067b431daed9c6
+    Public Sub EncodeTimestamp(dtValue As Date, oConverter As TimeConverter) Implements ITimestampCodec.AssignDate
         Me.RawValue = Me.BytesFromDate(dtValue, oConverter)
     End Sub
 

@@ -57,7 +57,7 @@ Friend NotInheritable Class EpochSecondsRecord
         Me.SetSeconds(CDbl(oValue))
     End Sub
 
-    Public Sub EncodeTimestamp(dtValue As Date, oConverter As TimeConverter) Implements ITimestampCodec.__n9dbbef9718067b431daed9c6
+    Public Sub EncodeTimestamp(dtValue As Date, oConverter As TimeConverter) Implements ITimestampCodec.AssignDate
         Me.RawValue = Me.SecondsFromDate(dtValue, oConverter)
     End Sub
 

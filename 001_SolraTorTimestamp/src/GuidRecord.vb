@@ -68,7 +68,7 @@ Friend NotInheritable Class GuidRecord
 
     End Sub
 
-    Public Sub EncodeTimestamp(dtValue As Date, oConverter As TimeConverter) Implements ITimestampCodec.__n9dbbef9718067b431daed9c6
+    Public Sub EncodeTimestamp(dtValue As Date, oConverter As TimeConverter) Implements ITimestampCodec.AssignDate
 
         Select Case Me.Kind
             Case ValueFormat.GuidBytes

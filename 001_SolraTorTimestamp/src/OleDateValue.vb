@@ -69,7 +69,7 @@ Friend NotInheritable Class OleDateValue
     ''' <summary>
     ''' Stores the date as the number of seconds since the epoch.
     ''' </summary>
-    Public Sub AssignDate(value As Date, originalTimeZone As TimeConverter) Implements ITimestampCodec.__n9dbbef9718067b431daed9c6
+    Public Sub AssignDate(value As Date, originalTimeZone As TimeConverter) Implements ITimestampCodec.AssignDate
         ' Only RawValue is set here, and Timestamp is left unchanged.
         Me.RawValue = Me.DateToNumericType(value, originalTimeZone)
     End Sub

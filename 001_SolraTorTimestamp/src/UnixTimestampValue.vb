@@ -14,7 +14,7 @@ Friend NotInheritable Class UnixTimestampValue
         Decode(CDbl(value))
     End Sub
 
-    Public Sub AssignTimestamp(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) Implements ITimestampCodec.__n9dbbef9718067b431daed9c6
+    Public Sub AssignTimestamp(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) Implements ITimestampCodec.AssignDate
         RawValue = DecodeValue(inputDateTime, zoneUtility)
     End Sub
 

@@ -54,7 +54,7 @@ Friend NotInheritable Class ZipTimestampConverter
 		' Values other than a Byte() throw here, outside any Try.
 		Me.Set(DirectCast(value, Byte()))
 	End Sub
-	Public Sub [Set](ByVal dateTime As DateTime, ByVal converter As TimeConverter) Implements ITimestampCodec.__n9dbbef9718067b431daed9c6
+	Public Sub [Set](ByVal dateTime As DateTime, ByVal converter As TimeConverter) Implements ITimestampCodec.AssignDate
 
 		Select Case (Me.Kind)
 			Case ValueFormat.dosDate
