@@ -93,7 +93,7 @@ Friend NotInheritable Class CompactTimestampRecord
         Dim abData(6) As Byte
 
         Try
-            dtValue = oConverter.ts(dtValue)
+            dtValue = oConverter.Apply(dtValue)
             abYear = System.BitConverter.GetBytes(CShort(dtValue.Year))
 
             ' The high byte goes first, so 2024 (0x07E8) is stored as 07 E8.

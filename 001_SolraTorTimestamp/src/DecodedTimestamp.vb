@@ -91,12 +91,12 @@ Friend NotInheritable Class DecodedTimestamp
                     _kind = DateTimeKind.Unspecified
 
                     Try
-                        Dim ts As Date = _formatIndicator.tr(_decoder.Timestamp)
+                        Dim ts As Date = _formatIndicator.ConvertToZone(_decoder.Timestamp)
                         ' The offset is taken at the original UTC instant, so daylight saving
                         ' follows that moment. The constructor throws if ts is Utc-kind with a
                         ' nonzero offset or the offset is not whole minutes, and the catch then
                         ' reports Unknown.
-                        Dim dto As New DateTimeOffset(ts, _formatIndicator.tp().GetUtcOffset(_decoder.Timestamp))
+                        Dim dto As New DateTimeOffset(ts, _formatIndicator.GetTimeZoneInfo().GetUtcOffset(_decoder.Timestamp))
                         _formattedValue = dto.ToString(_format)
                         ' DateTime drops the offset and has Kind Unspecified.
                         _value = dto.DateTime
@@ -114,11 +114,11 @@ Friend NotInheritable Class DecodedTimestamp
                         ' sits outside any Try, so a mismatch propagates out of the constructor.
                         Dim offsetSource As OffsetTimestampSource = DirectCast(_decoder, OffsetTimestampSource)
 
-                        If offsetSource.afo() Then
+                        If offsetSource.GetHasUtcOffset() Then
                             _kind = DateTimeKind.Unspecified
 
                             Try
-                                Dim dto As New DateTimeOffset(offsetSource.Timestamp, offsetSource.afm())
+                                Dim dto As New DateTimeOffset(offsetSource.Timestamp, offsetSource.GetUtcOffset())
                                 _formattedValue = dto.ToString(_format)
                                 _value = dto.DateTime
                             Catch

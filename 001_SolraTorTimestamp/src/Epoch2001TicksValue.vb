@@ -79,7 +79,7 @@ Friend NotInheritable Class Epoch2001TicksValue
         Dim baseDate = New Date(2001, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
         Try
-            Dim converted = converter.ts(value)
+            Dim converted = converter.Apply(value)
             Dim span = converted - baseDate
             ' A Long holds about 292 years of nanoseconds, so only dates within that span of 2001
             ' give a valid raw value.

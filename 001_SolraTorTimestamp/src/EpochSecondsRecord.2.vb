@@ -83,7 +83,7 @@ Friend NotInheritable Class EpochSecondsRecord
         Dim sorigin As New Date(2001, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
         Try
-            dtValue = oConverter.ts(dtValue)
+            dtValue = oConverter.Apply(dtValue)
             ' Subtraction ignores DateTimeKind, so the converter's output is treated as UTC. For
             ' example, 1 January 2001 01:00 gives 3600. On failure 0 is returned, which is also
             ' the origin's own value, so check State.

@@ -36,7 +36,7 @@ Friend NotInheritable Class FileTimeValue
         Dim epoch As New Date(1601, 01, 01, 0, 0, 0, DateTimeKind.Utc)
 
         Try
-            inputDateTime = zoneUtility.ts(inputDateTime)
+            inputDateTime = zoneUtility.Apply(inputDateTime)
             Dim span As TimeSpan = inputDateTime - epoch
 
             State = ConversionStatus.Success

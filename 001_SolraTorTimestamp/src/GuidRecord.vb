@@ -116,7 +116,7 @@ Friend NotInheritable Class GuidRecord
 
         Try
             ' The converter runs before generation, so the GUID carries the converted time.
-            dtValue = oConverter.ts(dtValue)
+            dtValue = oConverter.Apply(dtValue)
             sResult = oGenerator.GenerateTimeBasedGuid(dtValue).ToString
             Me.m_eState = ConversionStatus.UTCTime
         Catch ex As Exception
@@ -131,7 +131,7 @@ Friend NotInheritable Class GuidRecord
         Dim oGenerator As New GuidGenerator
 
         Try
-            dtValue = oConverter.ts(dtValue)
+            dtValue = oConverter.Apply(dtValue)
             ' ToByteArray stores the first three GUID fields little-endian, so this byte order
             ' differs from the order in the ToString text.
             abGuid = oGenerator.GenerateTimeBasedGuid(dtValue).ToByteArray

@@ -98,7 +98,7 @@ Friend NotInheritable Class OleDateValue
         Try
             ' Any exception in this block, including one from a null originalTimeZone, is caught.
             ' RawValue then receives 0 and State is Invalid.
-            value = originalTimeZone.ts(value)
+            value = originalTimeZone.Apply(value)
             ' Date subtraction ignores Kind, so value must already be on the UTC clock after the
             ' conversion above.
             tspValue = (value - dtmEpoch)

@@ -36,7 +36,7 @@ Friend NotInheritable Class UnixTimestampValue
         Dim epoch As New Date(1970, 01, 01, 0, 0, 0, DateTimeKind.Utc)
 
         Try
-            inputDateTime = zoneUtility.ts(inputDateTime)
+            inputDateTime = zoneUtility.Apply(inputDateTime)
 
             Dim span As TimeSpan = inputDateTime - epoch
 

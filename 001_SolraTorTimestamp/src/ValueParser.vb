@@ -224,7 +224,7 @@ Friend NotInheritable Class ValueParser
         ' Are you an filename / file path?
         '
         Dim result As ParseResult2 = New ParseResult2()
-        If ParseResult2.adq(value, result) Then Return True
+        If ParseResult2.TryParse(value, result) Then Return True
 
         '
         ' Do you contain an Email address?

@@ -78,7 +78,7 @@ Friend NotInheritable Class Win1601MillisValue
         Dim baseDate = New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
         Try
-            Dim converted = converter.ts(value)
+            Dim converted = converter.Apply(value)
             ' Subtraction ignores DateTimeKind, so raw ticks are compared against the UTC base.
             ' Example: 1601-01-02 00:00 gives 86,400,000.
             Dim span = converted - baseDate
