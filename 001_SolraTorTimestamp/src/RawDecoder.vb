@@ -2,16 +2,16 @@ Imports System.ComponentModel
 
 ''' <summary>
 ''' This collects one DecodedTimestamp per readable interpretation of a raw value. Each entry
-''' carries the device ID passed to the constructor.
+''' carries the format passed to the constructor.
 ''' </summary>
 Friend NotInheritable Class TimestampDecoder
     Private ReadOnly mEntries As BindingList(Of IDecoderEntry)
     Private ReadOnly mConverter As TimeConverter
-    Private ReadOnly mDevice As String = String.Empty
+    Private ReadOnly mFormat As String = String.Empty
 
-    Public Sub New(ByVal converter As TimeConverter, ByVal deviceID As String)
+    Public Sub New(ByVal converter As TimeConverter, ByVal format As String)
         Me.mConverter = converter
-        Me.mDevice = deviceID
+        Me.mFormat = format
         Me.mEntries = New BindingList(Of IDecoderEntry)
     End Sub
 
@@ -48,11 +48,11 @@ Friend NotInheritable Class TimestampDecoder
         End Select
     End Sub
 
-    Private Sub _set(ByVal record As ITimestampCodec)
+    Private Sub AddEntries(ByVal record As ITimestampCodec)
         ' None marks a codec that could not read this input, so it contributes no entry.
         If record.State = ConversionStatus.None Then Exit Sub
         ' The short format name becomes the label of every entry added for this codec.
-        Dim eDevice As String = FormatNames.GetShortFormatName(record.Kind)
+        Dim formatName As String = FormatNames.GetShortFormatName(record.Kind)
         ' Only Utc and Unspecified timestamps produce entries. A timestamp of Local kind is
         ' dropped silently, whatever its state.
         If record.Timestamp.Kind = DateTimeKind.Utc Then
@@ -61,13 +61,13 @@ Friend NotInheritable Class TimestampDecoder
             If record.State = ConversionStatus.Success Then
                 ' A success adds one entry. Whenever Confmode is anything other than "Sequence", a
                 ' second entry built with the converter follows it.
-                Me.mEntries.Add(New DecodedTimestamp(eDevice, record, Me.mDevice))
+                Me.mEntries.Add(New DecodedTimestamp(formatName, record, Me.mFormat))
                 ' add entry from next line, if in sequence
-                If Me.mConverter.Confmode() <> "Sequence" Then Me.mEntries.Add(New DecodedTimestamp(eDevice, record, Me.mConverter, Me.mDevice))
+                If Me.mConverter.Confmode() <> "Sequence" Then Me.mEntries.Add(New DecodedTimestamp(formatName, record, Me.mConverter, Me.mFormat))
             Else
                 ' Any state other than None or Success still adds a single entry, so failed
                 ' conversions stay visible in the list.
-                Me.mEntries.Add(New DecodedTimestamp(eDevice, record, Me.mDevice))
+                Me.mEntries.Add(New DecodedTimestamp(formatName, record, Me.mFormat))
             End If
 
         End If
@@ -75,9 +75,8 @@ Friend NotInheritable Class TimestampDecoder
         If record.Timestamp.Kind = DateTimeKind.Unspecified Then
             ' The entry is still added after the message, so an Unspecified timestamp is reported
             ' both on the console and in the list.
-            Console.WriteLine(String.Format("ERR: DateTime has unspecified Kind ({0})", eDevice))
-            Dim currentKind As ValueFormat = record.Kind
-            Me.mEntries.Add(New DecodedTimestamp(eDevice, record, Me.mDevice))
+            Console.WriteLine(String.Format("ERR: DateTime has unspecified Kind ({0})", formatName))
+            Me.mEntries.Add(New DecodedTimestamp(formatName, record, Me.mFormat))
         End If
     End Sub
 
@@ -96,7 +95,7 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.LongValue
                     Dim tempLong As Long
                     If ByteReader.TryReadInt64(bb, isle, tempLong) Then
@@ -104,7 +103,7 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.LongValueB
                     Dim tempLong As Long
                     If ByteReader.TryReadInt64(bb, isle, tempLong) Then
@@ -112,7 +111,7 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.LongValueC
                     Dim tempLong As Long
                     If ByteReader.TryReadInt64(bb, isle, tempLong) Then
@@ -120,24 +119,24 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.SixBytes
-                    ' For fixed-length formats, a length mismatch skips _set entirely and leaves
+                    ' For fixed-length formats, a length mismatch skips AddEntries entirely and leaves
                     ' the codec's State as it was. The numeric formats instead set None
                     ' explicitly.
                     If bb.Length = 6 Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.SevenBytes
                     If bb.Length = 7 Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.SixBytesB
                     If bb.Length = 6 Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.LongValueD
                     Dim tempLong As Long
@@ -146,7 +145,7 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.LongValueE
                     Dim tempLong As Long
                     If ByteReader.TryReadInt64(bb, isle, tempLong) Then
@@ -154,7 +153,7 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.IntegerValue
                     Dim tempInteger As Integer
                     Dim tempLong As Long
@@ -167,13 +166,13 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.FourteenBytes
                     ' This format is accepted only in big-endian order. The four-, five- and
                     ' sixteen-byte-B formats further down accept only little-endian input.
                     If bb.Length = 14 AndAlso Not isle Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.IntegerValueB
                     Dim tempInteger As Integer
@@ -185,7 +184,7 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.IntegerValueC
                     Dim tempInteger As Integer
                     Dim tempLong As Long
@@ -196,11 +195,11 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.SevenBytesB
                     If bb.Length = 7 Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.LongValueF
                     Dim tempLong As Long
@@ -209,26 +208,26 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.SixBytesC
                     If bb.Length = 6 Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.FourBytesB
                     If bb.Length = 4 AndAlso isle Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.FiveBytes
                     If bb.Length = 5 AndAlso isle Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.FourBytesC
                     If bb.Length = 4 AndAlso isle Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.IntegerValueD
                     Dim tempInteger As Integer
@@ -240,11 +239,11 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.SevenBytesC
                     If bb.Length = 7 AndAlso Not isle Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.DoubleValueB
                     Dim tempDouble As Double
@@ -253,11 +252,11 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.SixteenBytesB
                     If bb.Length = 16 AndAlso isle Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.LongValueH
                     Dim tempLong As Long
@@ -266,7 +265,7 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.LongValueI
                     Dim tempLong As Long
                     If ByteReader.TryReadInt64(bb, isle, tempLong) Then
@@ -274,7 +273,7 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.IntegerValueE
                     Dim tempInteger As Integer
                     Dim tempLong As Long
@@ -285,7 +284,7 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.DoubleValueC
                     Dim tempDouble As Double
                     If ByteReader.TryReadDouble(bb, isle, tempDouble) Then
@@ -293,21 +292,21 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case ValueFormat.SixteenBytes
                     If bb.Length = 16 Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.FourBytesD
                     If bb.Length = 4 AndAlso isle Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.FourBytes
                     If bb.Length = 4 AndAlso isle Then
                         rec.AssignSeconds(bb)
-                        Me._set(rec)
+                        Me.AddEntries(rec)
                     End If
                 Case ValueFormat.TickValue
                     Dim tempLong As Long
@@ -316,7 +315,7 @@ Friend NotInheritable Class TimestampDecoder
                     Else
                         rec.State = ConversionStatus.None
                     End If
-                    Me._set(rec)
+                    Me.AddEntries(rec)
             End Select
         Next
     End Sub
@@ -328,7 +327,7 @@ Friend NotInheritable Class TimestampDecoder
                 ' so it is never fed from bytes.
                 Case ValueFormat.DoubleValue, ValueFormat.LongValue, ValueFormat.LongValueB, ValueFormat.LongValueC, ValueFormat.LongValueD, ValueFormat.LongValueE, ValueFormat.IntegerValue, ValueFormat.IntegerValueB, ValueFormat.IntegerValueC, ValueFormat.LongValueF, ValueFormat.IntegerValueD, ValueFormat.DoubleValueB, ValueFormat.LongValueG, ValueFormat.LongValueH, ValueFormat.LongValueI, ValueFormat.IntegerValueE, ValueFormat.TickValue
                     rec.AssignSeconds(value)
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case Else
                     Continue For
             End Select
@@ -340,7 +339,7 @@ Friend NotInheritable Class TimestampDecoder
             Select Case rec.Kind
                 Case ValueFormat.GuidValue
                     rec.AssignSeconds(value)
-                    Me._set(rec)
+                    Me.AddEntries(rec)
             End Select
         Next
     End Sub
@@ -353,12 +352,12 @@ Friend NotInheritable Class TimestampDecoder
                 ' doubles.
                 Case ValueFormat.DoubleValue, ValueFormat.LongValueB, ValueFormat.LongValueC, ValueFormat.LongValueE, ValueFormat.IntegerValue, ValueFormat.IntegerValueB, ValueFormat.IntegerValueC
                     rec.AssignSeconds(value)
-                    Me._set(rec)
+                    Me.AddEntries(rec)
                 Case Else
                     Select Case rec.Kind
                         Case ValueFormat.DoubleValueB, ValueFormat.LongValueI, ValueFormat.IntegerValueE, ValueFormat.DoubleValueC
                             rec.AssignSeconds(value)
-                            Me._set(rec)
+                            Me.AddEntries(rec)
                     End Select
             End Select
         Next
@@ -371,7 +370,7 @@ Friend NotInheritable Class TimestampDecoder
                     ' Tick labels reach only the TickValue codec, and only as the raw tick count
                     ' from GetTicks.
                     rec.AssignSeconds(value.GetTicks())
-                    Me._set(rec)
+                    Me.AddEntries(rec)
             End Select
         Next
     End Sub
@@ -383,7 +382,7 @@ Friend NotInheritable Class TimestampDecoder
                 ' itself.
                 Case ValueFormat.ShortText, ValueFormat.LongText, ValueFormat.TextValue
                     rec.AssignSeconds(value)
-                    Me._set(rec)
+                    Me.AddEntries(rec)
             End Select
         Next
     End Sub
@@ -397,9 +396,9 @@ End Class
 Friend NotInheritable Class DecodedEntry
     Implements ITimestampCodec
     Private _raw As Object
-    Private _type As ConversionStatus
-    Private _propery As ValueFormat
-    Private _u As Date
+    Private _state As ConversionStatus
+    Private _kind As ValueFormat
+    Private _timestamp As Date
     Public Sub New()
         ' A new instance reports itself as LongValueH until Kind is reassigned.
         Me.Kind = ValueFormat.LongValueH
@@ -414,27 +413,27 @@ Friend NotInheritable Class DecodedEntry
     End Property
     Public Property State As ConversionStatus Implements ITimestampCodec.State
         Get
-            Return Me._type
+            Return Me._state
         End Get
         Set(ByVal value As ConversionStatus)
-            Me._type = value
+            Me._state = value
         End Set
     End Property
     Public Property Kind As ValueFormat Implements ITimestampCodec.Kind
         Get
-            Return Me._propery
+            Return Me._kind
         End Get
         Set(ByVal value As ValueFormat)
-            Me._propery = value
+            Me._kind = value
         End Set
     End Property
 
     Public Property Timestamp As Date Implements ITimestampCodec.Timestamp
         Get
-            Return Me._u
+            Return Me._timestamp
         End Get
         Set(ByVal value As Date)
-            Me._u = value
+            Me._timestamp = value
         End Set
     End Property
 
@@ -452,28 +451,27 @@ Friend NotInheritable Class DecodedEntry
     ''' <param name="converter"></param>
     ''' <remarks></remarks>
     Public Sub AssignTime(ByVal utc As Date, ByVal converter As TimeConverter) Implements ITimestampCodec.AssignTime
-        Me.RawValue = Me.GetBcdEpoch(utc, converter)
+        Me.RawValue = Me.GetMicroseconds(utc, converter)
     End Sub
 
     Private Sub [set](ByVal value As Long)
         ' The start is built with Utc kind, so a successful result has Kind Utc and passes the Utc
-        ' branch of TimestampDecoder._set.
+        ' branch of TimestampDecoder.AddEntries.
         Dim start As Date = New Date(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
         Try
             ' The value counts microseconds since 1970-01-01 UTC, and one microsecond is 10 ticks.
             ' For example, 1,500,000 becomes 15,000,000 ticks, which is 1970-01-01 00:00:01.5 UTC.
             ' A multiplication overflow or a result outside the Date range lands in the Catch,
             ' which sets the state to None.
-            Dim bcdEpoch As Long = value * 10
-            Me._u = start.AddTicks(bcdEpoch)
-            Me._type = ConversionStatus.Success
+            Me._timestamp = start.AddTicks(value * 10)
+            Me._state = ConversionStatus.Success
         Catch ex As Exception
-            Me._type = ConversionStatus.None
+            Me._state = ConversionStatus.None
             'ignore
         End Try
     End Sub
 
-    Private Function GetBcdEpoch(ByVal value As Date, ByVal converter As TimeConverter) As Long
+    Private Function GetMicroseconds(ByVal value As Date, ByVal converter As TimeConverter) As Long
         Dim start As Date = New Date(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
         ' If ToLocal or the subtraction throws, the state becomes None and the function falls off
         ' the end. It then returns the Long default of 0, so RawValue is set to 0.
@@ -484,11 +482,11 @@ Friend NotInheritable Class DecodedEntry
             Dim offset As TimeSpan = value - start
             ' Integer division drops the sub-microsecond ticks. For example, an offset of
             ' 12,345,678 ticks gives 1,234,567. Negative offsets are truncated toward zero.
-            Dim tt As Long = offset.Ticks \ 10
-            Me._type = ConversionStatus.Success
-            Return tt
+            Dim microseconds As Long = offset.Ticks \ 10
+            Me._state = ConversionStatus.Success
+            Return microseconds
         Catch ex As Exception
-            Me._type = ConversionStatus.None
+            Me._state = ConversionStatus.None
             'ignore
         End Try
     End Function
