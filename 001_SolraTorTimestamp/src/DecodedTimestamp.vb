@@ -10,9 +10,9 @@ Friend NotInheritable Class DecodedTimestamp
 #Region "Private Fields"
     Private ReadOnly _name As String = String.Empty
     Private ReadOnly _format As String = String.Empty
-    Private _backingValue As ConversionStatus = ConversionStatus.Success
+    Private _status As ConversionStatus = ConversionStatus.Success
     Private ReadOnly _decoder As ITimestampCodec
-    Private ReadOnly _formatIndicator As TimeConverter
+    Private ReadOnly _converter As TimeConverter
     Private _formattedValue As String = String.Empty
     Private _value As DateTime
     Private _kind As DateTimeKind = DateTimeKind.Unspecified
@@ -21,7 +21,7 @@ Friend NotInheritable Class DecodedTimestamp
     Public Sub New(ByVal name As String, ByVal codec As ITimestampCodec, ByVal converter As TimeConverter, ByVal format As String)
         _name = name
         _decoder = codec
-        _formatIndicator = converter
+        _converter = converter
         _format = format
 
         SetValue()
@@ -54,7 +54,7 @@ Friend NotInheritable Class DecodedTimestamp
 
     Public ReadOnly Property Status As ConversionStatus Implements Timestamp.IDecoderEntry.Status
         Get
-            Return _backingValue
+            Return _status
         End Get
     End Property
 
@@ -69,9 +69,9 @@ Friend NotInheritable Class DecodedTimestamp
     End Function
 
     Private Sub SetValue()
-        _backingValue = _decoder.State
+        _status = _decoder.State
 
-        If _backingValue = ConversionStatus.Unknown Then
+        If _status = ConversionStatus.Unknown Then
             _formattedValue = String.Empty
             ' Nothing for a Date gives its default value, 0001-01-01 00:00.
             _value = Nothing
@@ -82,7 +82,7 @@ Friend NotInheritable Class DecodedTimestamp
         ' default, while Status keeps the decoder's state.
         Select Case _decoder.Timestamp.Kind
             Case DateTimeKind.Utc
-                If _formatIndicator Is Nothing Then
+                If _converter Is Nothing Then
                     _kind = DateTimeKind.Utc
                     Dim ts As Date = _decoder.Timestamp
                     _formattedValue = ts.ToString(_format)
@@ -91,17 +91,17 @@ Friend NotInheritable Class DecodedTimestamp
                     _kind = DateTimeKind.Unspecified
 
                     Try
-                        Dim ts As Date = _formatIndicator.ConvertToZone(_decoder.Timestamp)
+                        Dim ts As Date = _converter.ConvertToZone(_decoder.Timestamp)
                         ' The offset is taken at the original UTC instant, so daylight saving
                         ' follows that moment. The constructor throws if ts is Utc-kind with a
                         ' nonzero offset or the offset is not whole minutes, and the catch then
                         ' reports Unknown.
-                        Dim dto As New DateTimeOffset(ts, _formatIndicator.GetTimeZoneInfo().GetUtcOffset(_decoder.Timestamp))
+                        Dim dto As New DateTimeOffset(ts, _converter.GetTimeZoneInfo().GetUtcOffset(_decoder.Timestamp))
                         _formattedValue = dto.ToString(_format)
                         ' DateTime drops the offset and has Kind Unspecified.
                         _value = dto.DateTime
                     Catch
-                        _backingValue = ConversionStatus.Unknown
+                        _status = ConversionStatus.Unknown
                         _formattedValue = String.Empty
                         _value = Nothing
                     End Try
@@ -122,7 +122,7 @@ Friend NotInheritable Class DecodedTimestamp
                                 _formattedValue = dto.ToString(_format)
                                 _value = dto.DateTime
                             Catch
-                                _backingValue = ConversionStatus.Unknown
+                                _status = ConversionStatus.Unknown
                                 _formattedValue = String.Empty
                                 _value = Nothing
                             End Try
