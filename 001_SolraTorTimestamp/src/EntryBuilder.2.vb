@@ -8,14 +8,14 @@ Friend NotInheritable Class EntryBuilder
 
     Private ReadOnly encoderEntries As BindingList(Of IEncoderEntry)
     Private ReadOnly defaultFormat As TimestampFormat
-    Private ReadOnly _timeMode As TimeConverter
+    Private ReadOnly _converter As TimeConverter
 
-    Public Sub New(timeMode As TimeConverter, timeDisplay As EncodingInfo)
+    Public Sub New(converter As TimeConverter, outputFormat As EncodingInfo)
 
-        Me._timeMode = timeMode
+        Me._converter = converter
         ' The output format is fixed here for the builder's lifetime. A different choice needs a
         ' new builder.
-        Me.defaultFormat = timeDisplay.GetByteOrder()
+        Me.defaultFormat = outputFormat.GetByteOrder()
 
         ' Nothing in this class clears the list, so each Encode call appends to what is already
         ' there.
@@ -42,11 +42,11 @@ Friend NotInheritable Class EntryBuilder
     ''' Returns False for a None kind, a None preference, Unsupported, and any kind not listed
     ''' below.
     ''' </summary>
-    Private Function CompatibleFormat(dataType As ITimestampCodec, preference As TimestampFormat) As Boolean
+    Private Function CompatibleFormat(codec As ITimestampCodec, preference As TimestampFormat) As Boolean
 
-        If dataType.Kind = ValueFormat.None OrElse preference = TimestampFormat.None Then Return False
+        If codec.Kind = ValueFormat.None OrElse preference = TimestampFormat.None Then Return False
 
-        Select Case dataType.Kind
+        Select Case codec.Kind
 
             Case ValueFormat.UnixSeconds,
                  ValueFormat.MacAbsoluteTime,
@@ -124,8 +124,8 @@ Friend NotInheritable Class EntryBuilder
     Private Sub RefreshEncoderEntries(dateValue As Date)
 
         ' Entries appear in the order the registry returns its codecs.
-        For Each restrictedType As ITimestampCodec In ComponentRegistry.GetComponents()
-            Select Case restrictedType.Kind
+        For Each codec As ITimestampCodec In ComponentRegistry.GetComponents()
+            Select Case codec.Kind
                 Case ValueFormat.None
                     ' A None kind aborts the whole refresh. Entries already added stay in the
                     ' list.
@@ -134,117 +134,117 @@ Friend NotInheritable Class EntryBuilder
                 ' Every plain kind goes through the compatibility check in AddEntry. A kind that
                 ' does not suit defaultFormat adds nothing and raises no error.
                 Case ValueFormat.UnixSeconds
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.MacAbsoluteTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.HfsPlusTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.JavaTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.WindowsFileTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.WindowsSystemTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.DosDateTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.OleAutomationDate
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.WebKitTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.PrTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.GpsTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.Iso8601Text
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.NtpTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.DotNetTicks
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.FatDateTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.UuidTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.SymbianTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.FatTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.BiosTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.CocoaTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.BinaryPlistTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.BlackBerryTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.HfsTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.UnixDecimalTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.HttpDateText
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.ExcelSerialDate
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.ChromeCookieTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.UnixNanoseconds
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.UnixMilliseconds
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.UnixMicroseconds
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.FatDate
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.Rfc1123Text
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.SnowflakeId
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.UefiTime
-                    Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                    Me.AddEntry(codec, dateValue, Me.defaultFormat)
 
                 Case ValueFormat.Encoded
                     ' The writer-based overload skips CompatibleFormat. Each writer gets its own
                     ' entry, and the same codec is given the date again before each one.
                     If Me.defaultFormat = TimestampFormat.Text Then
-                        Me.AddEntry(restrictedType, dateValue, New Encoder1())
-                        Me.AddEntry(restrictedType, dateValue, New Encoder2())
-                        Me.AddEntry(restrictedType, dateValue, New DecoderEntry())
-                        Me.AddEntry(restrictedType, dateValue, New Encoder4())
+                        Me.AddEntry(codec, dateValue, New Encoder1())
+                        Me.AddEntry(codec, dateValue, New Encoder2())
+                        Me.AddEntry(codec, dateValue, New DecoderEntry())
+                        Me.AddEntry(codec, dateValue, New Encoder4())
                     Else
-                        Me.AddEntry(restrictedType, dateValue, Me.defaultFormat)
+                        Me.AddEntry(codec, dateValue, Me.defaultFormat)
                     End If
 
                 ' Unsupported and unknown kinds are skipped without a message.
@@ -261,16 +261,16 @@ Friend NotInheritable Class EntryBuilder
     ''' Adds an entry whose name comes from the writer. There is no format compatibility check on
     ''' this path.
     ''' </summary>
-    Private Sub AddEntry(identityToken As ITimestampCodec, dt As Date, displayType As ITimestampWriter)
+    Private Sub AddEntry(codec As ITimestampCodec, dt As Date, writer As ITimestampWriter)
 
-        identityToken.AssignDate(dt, Me._timeMode)
+        codec.AssignDate(dt, Me._converter)
 
         ' A failed conversion adds no entry and reports nothing.
-        If identityToken.State = ConversionStatus.Success Then
+        If codec.State = ConversionStatus.Success Then
             ' The writer must be filled first, because EncodedEntry reads the writer's name and
             ' value in its constructor.
-            displayType.WriteTo(identityToken)
-            Me.encoderEntries.Add(New EncodedEntry(identityToken, displayType, Me.defaultFormat))
+            writer.WriteTo(codec)
+            Me.encoderEntries.Add(New EncodedEntry(codec, writer, Me.defaultFormat))
         End If
 
     End Sub
@@ -280,12 +280,12 @@ Friend NotInheritable Class EntryBuilder
         If Me.CompatibleFormat(token, preference) Then
 
             ' The name depends only on Kind, so looking it up before the conversion is harmless.
-            Dim type As String = FormatNames.GetLongFormatName(token.Kind)
-            token.AssignDate(encodeDate, Me._timeMode)
+            Dim name As String = FormatNames.GetLongFormatName(token.Kind)
+            token.AssignDate(encodeDate, Me._converter)
             If token.State = ConversionStatus.Success Then
                 ' The entry formats its value at construction, so later changes to the codec do
                 ' not show in it.
-                Me.encoderEntries.Add(New EncodedEntry(type, token, Me.defaultFormat))
+                Me.encoderEntries.Add(New EncodedEntry(name, token, Me.defaultFormat))
             End If
         End If
 
