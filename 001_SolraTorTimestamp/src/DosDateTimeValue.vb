@@ -91,7 +91,7 @@ Friend NotInheritable Class DosDateTimeValue
 
                 Return String.Empty
             End If
-            Dim day = CInt(value.DayOfWeek) << 29 And &HE0000000
+            Dim dayOfWeek = CInt(value.DayOfWeek) << 29 And &HE0000000
             Dim year = (value.Year - 1900) << 20 And &H1FF00000
             Dim month = value.Month << 16 And &HF0000
             Dim dayOfMonth = value.Day << 11 And &HF800
@@ -99,7 +99,7 @@ Friend NotInheritable Class DosDateTimeValue
             Dim minute = value.Minute And &H3F
 
             ' Example: Friday 2024-03-15 14:30 packs to &HA7C37B9E.
-            Dim bits = day Or year Or month Or dayOfMonth Or hour Or minute
+            Dim bits = dayOfWeek Or year Or month Or dayOfMonth Or hour Or minute
             ' GetBytes uses the same byte order that DecodeBits reads, so the two round-trip apart
             ' from seconds.
             Dim bytes = BitConverter.GetBytes(bits)

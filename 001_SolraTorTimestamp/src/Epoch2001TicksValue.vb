@@ -53,14 +53,14 @@ Friend NotInheritable Class Epoch2001TicksValue
     Public Sub AssignSeconds(ByVal value As Object) Implements ITimestampCodec.AssignSeconds
         ' The cast is outside the Try, so non-integer input throws to the caller with State
         ' unchanged.
-        FromTicks(CLng(value))
+        FromNanoseconds(CLng(value))
     End Sub
 
     Public Sub FromDateTime(ByVal value As Date, ByVal converter As TimeConverter) Implements ITimestampCodec.FromDateTime
-        RawValue = ToTicks(value, converter)
+        RawValue = ToNanoseconds(value, converter)
     End Sub
 
-    Private Sub FromTicks(ByVal value As Long)
+    Private Sub FromNanoseconds(ByVal value As Long)
         Dim baseDate = New Date(2001, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
         Try
@@ -75,7 +75,7 @@ Friend NotInheritable Class Epoch2001TicksValue
         End Try
     End Sub
 
-    Private Function ToTicks(ByVal value As Date, ByVal converter As TimeConverter) As Long
+    Private Function ToNanoseconds(ByVal value As Date, ByVal converter As TimeConverter) As Long
         Dim baseDate = New Date(2001, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
         Try
@@ -83,10 +83,10 @@ Friend NotInheritable Class Epoch2001TicksValue
             Dim span = converted - baseDate
             ' A Long holds about 292 years of nanoseconds, so only dates within that span of 2001
             ' give a valid raw value.
-            Dim timeInTicks = span.Ticks * 100
+            Dim nanoseconds = span.Ticks * 100
             _state = ConversionStatus.Success
 
-            Return timeInTicks
+            Return nanoseconds
         Catch ex As Exception
             _state = ConversionStatus.Failed
         End Try

@@ -15,7 +15,7 @@ Friend NotInheritable Class FileTimeValue
     End Sub
 
     Public Sub AssignTimestamp(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) Implements ITimestampCodec.AssignDate
-        RawValue = DecodeValue(inputDateTime, zoneUtility)
+        RawValue = Encode(inputDateTime, zoneUtility)
     End Sub
 
     Private Sub Decode(ByVal value As Long)
@@ -32,7 +32,7 @@ Friend NotInheritable Class FileTimeValue
         End Try
     End Sub
 
-    Private Function DecodeValue(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) As Long
+    Private Function Encode(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) As Long
         Dim epoch As New Date(1601, 01, 01, 0, 0, 0, DateTimeKind.Utc)
 
         Try

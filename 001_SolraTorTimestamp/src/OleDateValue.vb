@@ -5,8 +5,8 @@ Friend NotInheritable Class OleDateValue
     Implements ITimestampCodec
 
     Private objValue As Object
-    Private uhrStatusMessage As ConversionStatus
-    Private uhrValueType As ValueFormat
+    Private stateValue As ConversionStatus
+    Private kindValue As ValueFormat
     Private dtmValue As Date
 
 
@@ -23,19 +23,19 @@ Friend NotInheritable Class OleDateValue
 
     Public Property State As ConversionStatus Implements ITimestampCodec.State
         Get
-            Return Me.uhrStatusMessage
+            Return Me.stateValue
         End Get
         Set(value As ConversionStatus)
-            Me.uhrStatusMessage = value
+            Me.stateValue = value
         End Set
     End Property
 
     Public Property Kind As ValueFormat Implements ITimestampCodec.Kind
         Get
-            Return Me.uhrValueType
+            Return Me.kindValue
         End Get
         Set(value As ValueFormat)
-            Me.uhrValueType = value
+            Me.kindValue = value
         End Set
     End Property
 

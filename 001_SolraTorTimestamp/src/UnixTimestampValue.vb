@@ -15,7 +15,7 @@ Friend NotInheritable Class UnixTimestampValue
     End Sub
 
     Public Sub AssignTimestamp(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) Implements ITimestampCodec.AssignDate
-        RawValue = DecodeValue(inputDateTime, zoneUtility)
+        RawValue = Encode(inputDateTime, zoneUtility)
     End Sub
 
     Private Sub Decode(ByVal value As Double)
@@ -32,7 +32,7 @@ Friend NotInheritable Class UnixTimestampValue
         End Try
     End Sub
 
-    Private Function DecodeValue(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) As Object
+    Private Function Encode(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) As Object
         Dim epoch As New Date(1970, 01, 01, 0, 0, 0, DateTimeKind.Utc)
 
         Try

@@ -70,19 +70,15 @@ Friend NotInheritable Class ZipTimestampConverter
 	Private Sub [Set](ByVal buffer As Byte())
 		Dim [date] As UInt16
 		Dim time As UInt16
-		Dim mileseconds As Byte
-		Dim objectFormat As ValueFormat
+		Dim milliseconds As Byte
 
 		Try
 
-			Dim i As Int32 = 0
 			' Only the five-byte layout has an extra byte, so the four-byte layouts decode with no
 			' sub-two-second part.
-			mileseconds = CByte(i)
+			milliseconds = 0
 
-			objectFormat = Me.Kind
-
-			Select Case (objectFormat)
+			Select Case (Me.Kind)
 				Case ValueFormat.dosDate
 
 					[date] = BitConverter.ToUInt16(buffer, 0)
@@ -91,7 +87,7 @@ Friend NotInheritable Class ZipTimestampConverter
 				Case ValueFormat.dosDateBigEndian
 
 					' Five bytes: the extra byte, then time, then date.
-					mileseconds = buffer(0)
+					milliseconds = buffer(0)
 					time = BitConverter.ToUInt16(buffer, 1)
 					[date] = BitConverter.ToUInt16(buffer, 3)
 
@@ -105,7 +101,7 @@ Friend NotInheritable Class ZipTimestampConverter
 			' This is set before decoding, so a short buffer or a bad date overwrites it with
 			' Invalid.
 			Me._state = ConversionStatus.Valid
-			Me._timestamp = Me.ToDateTime([date], time, mileseconds)
+			Me._timestamp = Me.ToDateTime([date], time, milliseconds)
 		Catch
 			Me._state = ConversionStatus.Invalid
 		End Try
