@@ -13,14 +13,14 @@ Friend NotInheritable Class AppSettings
 
     Private _startDate As String
     Private _endDate As String
-    Private _quality As Integer
-    Private _label As String
-    Private _limit As Integer
-    Private _prefix As String
+    Private _decoderFormatIndex As Integer
+    Private _datePattern As String
+    Private _encoderFormatIndex As Integer
+    Private _dateFormat As String
     Private _storagePath As String
-    Private _desktopFolder As String
+    Private _exportFolder As String
     Private _location As String
-    Private _owner As String
+    Private _theme As String
     Private _timeZoneId As String
 
 
@@ -32,14 +32,14 @@ Friend NotInheritable Class AppSettings
         ' initialize defaults
         _startDate = Date.Now.AddYears(-10).ToString(StringDecoder.GetString(705277634))
         _endDate = Date.Now.AddYears(10).ToString(StringDecoder.GetString(705277634))
-        _quality = 0
-        _label = StringDecoder.GetString(705276952)
-        _limit = 0
-        _prefix = StringDecoder.GetString(705277533)
+        _decoderFormatIndex = 0
+        _datePattern = StringDecoder.GetString(705276952)
+        _encoderFormatIndex = 0
+        _dateFormat = StringDecoder.GetString(705277533)
         _storagePath = String.Empty
-        _desktopFolder = Coding.Utilities.EnvironmentHelper.GetDesktopFolder()
+        _exportFolder = Coding.Utilities.EnvironmentHelper.GetDesktopFolder()
         _location = StringDecoder.GetString(705270187)
-        _owner = StringDecoder.GetString(705265859)
+        _theme = StringDecoder.GetString(705265859)
         _timeZoneId = TimeZoneInfo.Local.Id
 
         ' load xml config
@@ -71,68 +71,68 @@ Friend NotInheritable Class AppSettings
         _config.SetValue(StringDecoder.GetString(705265889), value)
     End Sub
 
-    Public Function GetQuality() As Integer
-        Return _quality
+    Public Function GetDecoderFormatIndex() As Integer
+        Return _decoderFormatIndex
     End Function
 
-    Public Sub SetQuality(ByVal value As Integer)
-        _quality = value
+    Public Sub SetDecoderFormatIndex(ByVal value As Integer)
+        _decoderFormatIndex = value
 
         _config.SetValue(StringDecoder.GetString(705265903), value)
     End Sub
 
-    Public Function GetLabel() As String
-        Return _label
+    Public Function GetDatePattern() As String
+        Return _datePattern
     End Function
 
-    Public Sub SetLabel(ByVal value As String)
-        _label = value
+    Public Sub SetDatePattern(ByVal value As String)
+        _datePattern = value
 
-        _config.SetValue(StringDecoder.GetString(705265802), _label)
+        _config.SetValue(StringDecoder.GetString(705265802), _datePattern)
     End Sub
 
-    Public Function GetLimit() As Integer
-        Return _limit
+    Public Function GetEncoderFormatIndex() As Integer
+        Return _encoderFormatIndex
     End Function
 
-    Public Sub SetLimit(ByVal value As Integer)
-        _limit = value
+    Public Sub SetEncoderFormatIndex(ByVal value As Integer)
+        _encoderFormatIndex = value
 
         _config.SetValue(StringDecoder.GetString(705265833), value)
     End Sub
 
-    Public Function GetPrefix() As String
-        Return _prefix
+    Public Function GetDateFormat() As String
+        Return _dateFormat
     End Function
 
-    Public Sub SetPrefix(ByVal value As String)
-        _prefix = value
+    Public Sub SetDateFormat(ByVal value As String)
+        _dateFormat = value
 
-        _config.SetValue(StringDecoder.GetString(705265732), _prefix)
+        _config.SetValue(StringDecoder.GetString(705265732), _dateFormat)
     End Sub
 
     Public Function GetStoragePath() As String
         Return _storagePath
     End Function
 
-    Public Function GetDesktopFolder() As String
-        Return _desktopFolder
+    Public Function GetExportFolder() As String
+        Return _exportFolder
     End Function
 
-    Public Sub SetDesktopFolder(ByVal value As String)
-        _desktopFolder = value
+    Public Sub SetExportFolder(ByVal value As String)
+        _exportFolder = value
 
-        _config.SetValue(StringDecoder.GetString(705265763), _desktopFolder)
+        _config.SetValue(StringDecoder.GetString(705265763), _exportFolder)
     End Sub
 
-    Public Function GetOwner() As String
-        Return _owner
+    Public Function GetTheme() As String
+        Return _theme
     End Function
 
-    Public Sub SetOwner(ByVal value As String)
-        _owner = value
+    Public Sub SetTheme(ByVal value As String)
+        _theme = value
 
-        _config.SetValue(StringDecoder.GetString(705265690), _owner)
+        _config.SetValue(StringDecoder.GetString(705265690), _theme)
     End Sub
 
     Public Function GetTimeZoneId() As String
@@ -155,13 +155,13 @@ Friend NotInheritable Class AppSettings
         _endDate = _config.GetString(StringDecoder.GetString(705265889), _endDate)
 
         _location = _config.GetString(StringDecoder.GetString(705266128), _location)
-        _owner = _config.GetString(StringDecoder.GetString(705265690), _owner)
-        _label = _config.GetString(StringDecoder.GetString(705265802), _label)
-        _desktopFolder = _config.GetString(StringDecoder.GetString(705265763), _desktopFolder)
+        _theme = _config.GetString(StringDecoder.GetString(705265690), _theme)
+        _datePattern = _config.GetString(StringDecoder.GetString(705265802), _datePattern)
+        _exportFolder = _config.GetString(StringDecoder.GetString(705265763), _exportFolder)
         _timeZoneId = _config.GetString(StringDecoder.GetString(705265712), _timeZoneId)
 
-        _quality = _config.GetInt32(StringDecoder.GetString(705265903), _quality)
-        _limit = _config.GetInt32(StringDecoder.GetString(705265833), _limit)
-        _prefix = _config.GetString(StringDecoder.GetString(705265732), _prefix)
+        _decoderFormatIndex = _config.GetInt32(StringDecoder.GetString(705265903), _decoderFormatIndex)
+        _encoderFormatIndex = _config.GetInt32(StringDecoder.GetString(705265833), _encoderFormatIndex)
+        _dateFormat = _config.GetString(StringDecoder.GetString(705265732), _dateFormat)
     End Sub
 End Class

@@ -10,7 +10,7 @@ Partial Friend Class DesktopApplication
     Private Sub DesktopApplication_Startup(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
 
         ' Set the default skin and palette.
-        UserLookAndFeel.Default.SetSkinStyle(StringDecoder.GetString(705270187), SingletonBase(Of AppSettings).Instance.GetOwner())
+        UserLookAndFeel.Default.SetSkinStyle(StringDecoder.GetString(705270187), SingletonBase(Of AppSettings).Instance.GetTheme())
 
         ' Enable advanced text editing.
         WindowsFormsSettings.UseAdvancedTextEdit = DefaultBoolean.True

@@ -17,9 +17,9 @@ Partial Friend NotInheritable Class MainForm
         Dim dt As DateTime
         ' The prefix is stored before parsing so that the reformat below uses the value just
         ' typed. Text that does not parse as a date is left unchanged.
-        SingletonBase(Of AppSettings).Instance.SetPrefix(Me._text_prefix.Text)
+        SingletonBase(Of AppSettings).Instance.SetDateFormat(Me._text_prefix.Text)
         If DateTime.TryParse(Me._text_date_time.Text, dt) Then
-            Me._text_date_time.Text = dt.ToString(SingletonBase(Of AppSettings).Instance.GetPrefix())
+            Me._text_date_time.Text = dt.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
         End If
     End Sub
 
@@ -181,12 +181,12 @@ Partial Friend NotInheritable Class MainForm
             Using save_file_dialog As SaveFileDialog = New SaveFileDialog()
                 save_file_dialog.Reset()
                 save_file_dialog.Filter = ResourceStrings.GetSecondString()
-                save_file_dialog.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetDesktopFolder()
+                save_file_dialog.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetExportFolder()
                 save_file_dialog.OverwritePrompt = True
                 If (save_file_dialog.ShowDialog() = DialogResult.OK) Then
                     ' The folder is remembered before the export runs, so it becomes the next
                     ' starting folder even if the export fails.
-                    SingletonBase(Of AppSettings).Instance.SetDesktopFolder(Path.GetDirectoryName(save_file_dialog.FileName))
+                    SingletonBase(Of AppSettings).Instance.SetExportFolder(Path.GetDirectoryName(save_file_dialog.FileName))
                     ' The extension is lowercased, so letter case does not matter. A match exports
                     ' with ExportToXlsx; any other extension, including none, goes to ExportToXls.
                     If Path.GetExtension(save_file_dialog.FileName).ToLowerInvariant = StringDecoder.GetString(705277370) Then
@@ -214,10 +214,10 @@ Partial Friend NotInheritable Class MainForm
             Using save_file_dialog As SaveFileDialog = New SaveFileDialog()
                 save_file_dialog.Reset()
                 save_file_dialog.Filter = ResourceStrings.GetFirstString()
-                save_file_dialog.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetDesktopFolder()
+                save_file_dialog.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetExportFolder()
                 save_file_dialog.OverwritePrompt = True
                 If (save_file_dialog.ShowDialog() = DialogResult.OK) Then
-                    SingletonBase(Of AppSettings).Instance.SetDesktopFolder(Path.GetDirectoryName(save_file_dialog.FileName))
+                    SingletonBase(Of AppSettings).Instance.SetExportFolder(Path.GetDirectoryName(save_file_dialog.FileName))
                     ' These options are set on the view itself and stay in effect for later prints
                     ' and exports.
                     current_view.OptionsPrint.PrintDetails = True
@@ -244,10 +244,10 @@ Partial Friend NotInheritable Class MainForm
             Using save_file_dialog As SaveFileDialog = New SaveFileDialog()
                 save_file_dialog.Reset()
                 save_file_dialog.Filter = ResourceStrings.GetThirdString()
-                save_file_dialog.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetDesktopFolder()
+                save_file_dialog.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetExportFolder()
                 save_file_dialog.OverwritePrompt = True
                 If (save_file_dialog.ShowDialog() = DialogResult.OK) Then
-                    SingletonBase(Of AppSettings).Instance.SetDesktopFolder(Path.GetDirectoryName(save_file_dialog.FileName))
+                    SingletonBase(Of AppSettings).Instance.SetExportFolder(Path.GetDirectoryName(save_file_dialog.FileName))
                     current_view.ExportToText(save_file_dialog.FileName)
                 End If
             End Using

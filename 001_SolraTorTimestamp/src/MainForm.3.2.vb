@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class MainForm
 
             ' The pattern comes from the settings saved at the top of this method, so it matches
             ' the pattern box.
-            Dim adecoder As New TimestampDecoder(_settings, Patterns.SingletonBase(Of AppSettings).Instance.GetLabel())
+            Dim adecoder As New TimestampDecoder(_settings, Patterns.SingletonBase(Of AppSettings).Instance.GetDatePattern())
             adecoder.Decode(aoutputstring)
             gridControlDecoder.DataSource = adecoder.Entries()
         End If
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class MainForm
         comboBoxDecoderFormat.Properties.Items.Add(New EncodingInfo(StringDecoder.GetString(705277240), TimestampFormat.HexBigEndian))
         comboBoxDecoderFormat.Properties.Items.Add(New EncodingInfo(StringDecoder.GetString(705277655), TimestampFormat.Text))
 
-        comboBoxDecoderFormat.SelectedIndex = Patterns.SingletonBase(Of AppSettings).Instance.GetQuality()
+        comboBoxDecoderFormat.SelectedIndex = Patterns.SingletonBase(Of AppSettings).Instance.GetDecoderFormatIndex()
         ' Storage Type
         comboBoxEncoderFormat.Properties.Items.Clear()
 
@@ -214,14 +214,14 @@ Partial Friend NotInheritable Class MainForm
         comboBoxEncoderFormat.Properties.Items.Add(New EncodingInfo(StringDecoder.GetString(705277655), TimestampFormat.Text))
 
         ' Uses the same item order as the decoder list, which keeps saved indexes consistent.
-        comboBoxEncoderFormat.SelectedIndex = Patterns.SingletonBase(Of AppSettings).Instance.GetLimit()
+        comboBoxEncoderFormat.SelectedIndex = Patterns.SingletonBase(Of AppSettings).Instance.GetEncoderFormatIndex()
 
         '' Patterns
         comboBoxPattern.Properties.Items.Clear()
         For Each apattern As String In DateTimePatterns.GetAllDateTimePatterns
             comboBoxPattern.Properties.Items.Add(apattern)
         Next
-        comboBoxPattern.Text = Patterns.SingletonBase(Of AppSettings).Instance.GetLabel()
+        comboBoxPattern.Text = Patterns.SingletonBase(Of AppSettings).Instance.GetDatePattern()
 
         '' Prefixes
         comboBoxPrefix.Properties.Items.Clear()
@@ -234,7 +234,7 @@ Partial Friend NotInheritable Class MainForm
         comboBoxPrefix.Properties.Items.Add(StringDecoder.GetString(705277454))
         comboBoxPrefix.Properties.Items.Add(StringDecoder.GetString(705277912))
         comboBoxPrefix.Properties.Items.Add(StringDecoder.GetString(705277923))
-        comboBoxPrefix.Text = Patterns.SingletonBase(Of AppSettings).Instance.GetPrefix()
+        comboBoxPrefix.Text = Patterns.SingletonBase(Of AppSettings).Instance.GetDateFormat()
 
         barItemOptions.Enabled = False
         barTools.OptionsBar.AllowQuickCustomization = False
@@ -244,9 +244,9 @@ Partial Friend NotInheritable Class MainForm
     ''' Stores the current choices. A combo with no selection stores an index of -1.
     ''' </summary>
     Private Sub SaveSettings()
-        Patterns.SingletonBase(Of AppSettings).Instance.SetLabel(comboBoxPattern.Text)
-        Patterns.SingletonBase(Of AppSettings).Instance.SetQuality(comboBoxDecoderFormat.SelectedIndex)
-        Patterns.SingletonBase(Of AppSettings).Instance.SetPrefix(comboBoxPrefix.Text)
-        Patterns.SingletonBase(Of AppSettings).Instance.SetLimit(comboBoxEncoderFormat.SelectedIndex)
+        Patterns.SingletonBase(Of AppSettings).Instance.SetDatePattern(comboBoxPattern.Text)
+        Patterns.SingletonBase(Of AppSettings).Instance.SetDecoderFormatIndex(comboBoxDecoderFormat.SelectedIndex)
+        Patterns.SingletonBase(Of AppSettings).Instance.SetDateFormat(comboBoxPrefix.Text)
+        Patterns.SingletonBase(Of AppSettings).Instance.SetEncoderFormatIndex(comboBoxEncoderFormat.SelectedIndex)
     End Sub
 End Class
