@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class MainForm
             End Select
             Using save_file_dialog As SaveFileDialog = New SaveFileDialog()
                 save_file_dialog.Reset()
-                save_file_dialog.Filter = ResourceStrings.GetSecondString()
+                save_file_dialog.Filter = ResourceStrings.GetExcelFilter()
                 save_file_dialog.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetExportFolder()
                 save_file_dialog.OverwritePrompt = True
                 If (save_file_dialog.ShowDialog() = DialogResult.OK) Then
@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class MainForm
             End Select
             Using save_file_dialog As SaveFileDialog = New SaveFileDialog()
                 save_file_dialog.Reset()
-                save_file_dialog.Filter = ResourceStrings.GetFirstString()
+                save_file_dialog.Filter = ResourceStrings.GetPdfFilter()
                 save_file_dialog.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetExportFolder()
                 save_file_dialog.OverwritePrompt = True
                 If (save_file_dialog.ShowDialog() = DialogResult.OK) Then
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class MainForm
             End Select
             Using save_file_dialog As SaveFileDialog = New SaveFileDialog()
                 save_file_dialog.Reset()
-                save_file_dialog.Filter = ResourceStrings.GetThirdString()
+                save_file_dialog.Filter = ResourceStrings.GetTextFilter()
                 save_file_dialog.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetExportFolder()
                 save_file_dialog.OverwritePrompt = True
                 If (save_file_dialog.ShowDialog() = DialogResult.OK) Then

@@ -27,15 +27,15 @@ Friend NotInheritable Class ResourceStrings
         resourceCulture = value
     End Sub
 
-    Friend Shared Function GetFirstString() As String
+    Friend Shared Function GetPdfFilter() As String
         Return GetResourceManager().GetString(StringDecoder.GetString(705273462), resourceCulture)
     End Function
 
-    Friend Shared Function GetSecondString() As String
+    Friend Shared Function GetExcelFilter() As String
         Return GetResourceManager().GetString(StringDecoder.GetString(705273452), resourceCulture)
     End Function
 
-    Friend Shared Function GetThirdString() As String
+    Friend Shared Function GetTextFilter() As String
         Return GetResourceManager().GetString(StringDecoder.GetString(705273344), resourceCulture)
     End Function
 End Class
