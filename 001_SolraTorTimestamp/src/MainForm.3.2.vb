@@ -4,7 +4,7 @@ Imports Coding.Utilities
 Partial Friend NotInheritable Class MainForm
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private _settings As TimeConverter
+    Private _timeZone As TimeConverter
 
     ''' <summary>
     ''' Copies the whole decoder grid as tab-separated text. The first line holds a label, the
@@ -12,16 +12,16 @@ Partial Friend NotInheritable Class MainForm
     ''' value. Nothing is copied when the grid has no list bound or the list is empty.
     ''' </summary>
     Private Sub CopyDecodedEntriesToClipboard()
-        Dim adataunit As ComponentModel.BindingList(Of IDecoderEntry) = gridControlDecoder.DataSource
+        Dim aentries As ComponentModel.BindingList(Of IDecoderEntry) = gridControlDecoder.DataSource
         Dim sb As New StringBuilder
-        If adataunit IsNot Nothing Then
-            If Not adataunit.Count <= 0 Then
-                ' Character code 9 is a tab, so each field lands in its own column when pasted
-                ' into a spreadsheet.
-                sb.Append(StringDecoder.GetString(705281838)).Append(Convert.ToChar(&H9)).Append((comboBoxDecoderFormat.EditValue).ToString).Append(Convert.ToChar(&H9)).AppendLine(textEditDecoderInput.Text)
+        If aentries IsNot Nothing Then
+            If Not aentries.Count <= 0 Then
+                ' Fields are separated by tabs, so each lands in its own column when pasted into
+                ' a spreadsheet.
+                sb.Append(StringDecoder.GetString(705281838)).Append(ControlChars.Tab).Append((comboBoxDecoderFormat.EditValue).ToString).Append(ControlChars.Tab).AppendLine(textEditDecoderInput.Text)
 
-                For Each adecoderentry In adataunit
-                    sb.Append(adecoderentry.DisplayName).Append(Convert.ToChar(&H9)).AppendLine(adecoderentry.FormattedValue)
+                For Each adecoderentry In aentries
+                    sb.Append(adecoderentry.DisplayName).Append(ControlChars.Tab).AppendLine(adecoderentry.FormattedValue)
                 Next
 
                 Clipboard.SetText(sb.ToString())
@@ -33,14 +33,14 @@ Partial Friend NotInheritable Class MainForm
     ''' the raw value.
     ''' </summary>
     Private Sub CopyEncodedEntriesToClipboard()
-        Dim adataunit As ComponentModel.BindingList(Of IEncoderEntry) = gridControlEncoder.DataSource
+        Dim aentries As ComponentModel.BindingList(Of IEncoderEntry) = gridControlEncoder.DataSource
         Dim sb As New StringBuilder
-        If adataunit IsNot Nothing Then
-            If Not adataunit.Count <= 0 Then
-                sb.Append(StringDecoder.GetString(705274849)).Append(Convert.ToChar(&H9)).AppendLine(textEditEncoderInput.Text)
+        If aentries IsNot Nothing Then
+            If Not aentries.Count <= 0 Then
+                sb.Append(StringDecoder.GetString(705274849)).Append(ControlChars.Tab).AppendLine(textEditEncoderInput.Text)
 
-                For Each aencoderentry In adataunit
-                    sb.Append(aencoderentry.DisplayName).Append(Convert.ToChar(&H9)).AppendLine(aencoderentry.Value)
+                For Each aencoderentry In aentries
+                    sb.Append(aencoderentry.DisplayName).Append(ControlChars.Tab).AppendLine(aencoderentry.Value)
                 Next
 
                 Clipboard.SetText(sb.ToString())
@@ -107,17 +107,17 @@ Partial Friend NotInheritable Class MainForm
         _selectedFormat = comboBoxDecoderFormat.SelectedItem
         ' The parser takes the byte order from the chosen format, so the same hex text gives
         ' different values for little- and big-endian.
-        Dim adataunit As New ValueParser(_selectedFormat.GetByteOrder())
-        If Not adataunit.Validate(textEditDecoderInput.Text) Then
+        Dim aparser As New ValueParser(_selectedFormat.GetByteOrder())
+        If Not aparser.Validate(textEditDecoderInput.Text) Then
             ' When input is rejected, the box gets the parser's value and error, and the grid
             ' keeps its previous rows.
-            textEditDecoderInput.Text = adataunit.GetValue()
+            textEditDecoderInput.Text = aparser.GetValue()
             textEditDecoderInput.SelectAll()
-            textEditDecoderInput.ErrorText = adataunit.GetErrorMessage()
+            textEditDecoderInput.ErrorText = aparser.GetErrorMessage()
         Else
-            textEditDecoderInput.Text = adataunit.GetValue()
-            Dim aoutputstring As New ParseResult(adataunit)
-            If aoutputstring.GetValue() Is Nothing Then
+            textEditDecoderInput.Text = aparser.GetValue()
+            Dim aparseresult As New ParseResult(aparser)
+            If aparseresult.GetValue() Is Nothing Then
                 textEditDecoderInput.SelectAll()
                 textEditDecoderInput.ErrorText =
                     StringDecoder.GetString(705277350)
@@ -125,8 +125,8 @@ Partial Friend NotInheritable Class MainForm
 
             ' The pattern comes from the settings saved at the top of this method, so it matches
             ' the pattern box.
-            Dim adecoder As New TimestampDecoder(_settings, Patterns.SingletonBase(Of AppSettings).Instance.GetDatePattern())
-            adecoder.Decode(aoutputstring)
+            Dim adecoder As New TimestampDecoder(_timeZone, Patterns.SingletonBase(Of AppSettings).Instance.GetDatePattern())
+            adecoder.Decode(aparseresult)
             gridControlDecoder.DataSource = adecoder.Entries()
         End If
     End Sub
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class MainForm
         End If
 
         Dim astoragetype As EncodingInfo = comboBoxEncoderFormat.SelectedItem
-        Dim aencoder As New EntryBuilder(_settings, astoragetype)
+        Dim aencoder As New EntryBuilder(_timeZone, astoragetype)
         aencoder.Encode(adatetimevalue)
         gridControlEncoder.DataSource = aencoder.GetEntries()
     End Sub
@@ -189,10 +189,10 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub InitializeControls()
         ' The converter must exist before its time zone name is shown below.
-        _settings = New TimeConverter(Patterns.SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
+        _timeZone = New TimeConverter(Patterns.SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
 
-        labelDecoderTimeZone.Text = _settings.GetTimeZoneName()
-        labelEncoderTimeZone.Text = _settings.GetTimeZoneName()
+        labelDecoderTimeZone.Text = _timeZone.GetTimeZoneName()
+        labelEncoderTimeZone.Text = _timeZone.GetTimeZoneName()
 
         ' Storage Type
         comboBoxDecoderFormat.Properties.Items.Clear()

@@ -70,11 +70,11 @@ Partial Friend NotInheritable Class MainForm
     Private Overloads Sub OnLoad(sender As Object, e As EventArgs)
         ' The stored zone id is read back from the converter, so the setting and the two captions
         ' come from one source.
-        _settings = New TimeConverter(HelpLinks.GetDefaultTimeZoneId())
-        SingletonBase(Of AppSettings).Instance.SetTimeZoneId(_settings.GetTimeZoneId())
+        _timeZone = New TimeConverter(HelpLinks.GetDefaultTimeZoneId())
+        SingletonBase(Of AppSettings).Instance.SetTimeZoneId(_timeZone.GetTimeZoneId())
         ' Both captions show the same name and must be set together to stay in step.
-        TimeZoneLabel.Text = _settings.GetDisplayName()
-        TimeZoneCaption.Text = _settings.GetDisplayName()
+        TimeZoneLabel.Text = _timeZone.GetDisplayName()
+        TimeZoneCaption.Text = _timeZone.GetDisplayName()
     End Sub
 
     Private Sub OnEditProfileClick(sender As Object, e As EventArgs)
@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class MainForm
                 ' The setting and the converter are both rebuilt from the picked id; updating only
                 ' one would make later conversions disagree with the saved zone.
                 SingletonBase(Of AppSettings).Instance.SetTimeZoneId(picker.GetSelectedId())
-                _settings = New TimeConverter(picker.GetSelectedId())
+                _timeZone = New TimeConverter(picker.GetSelectedId())
             End If
         End Using
     End Sub
