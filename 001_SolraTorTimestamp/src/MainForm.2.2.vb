@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private _selectedFormat As EncodingInfo
 
-    Private Sub OnDateChanged(ByVal a As Object, ByVal e As System.EventArgs)
+    Private Sub OnDateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim dt As DateTime
         ' The prefix is stored before parsing so that the reformat below uses the value just
         ' typed. Text that does not parse as a date is left unchanged.
@@ -23,10 +23,10 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ClearDateError(ByVal a As Object, ByVal e As System.EventArgs)
+    Private Sub ClearDateError(ByVal sender As Object, ByVal e As System.EventArgs)
         Me._panel_criteria_value.ErrorText = String.Empty
     End Sub
-    Private Sub OnFormLoad(ByVal a As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The title shows only the major and minor version numbers, not the build or revision.
         Me.Text = String.Format(StringDecoder.GetString(705277389), Application.ProductName, String.Join(StringDecoder.GetString(705279228), New Object() {My.Application.Info.Version.Major, My.Application.Info.Version.Minor}))
         Me._layout_toolbar_action.AllowCustomization = False
@@ -38,14 +38,14 @@ Partial Friend NotInheritable Class MainForm
         Me.ConfigureEncoderGrid()
         Me._panel_criteria_value.Select()
     End Sub
-    Private Sub SizeFilterForm(ByVal a As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FilterControlEventArgs)
+    Private Sub SizeFilterForm(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FilterControlEventArgs)
         Dim fm_form As DevExpress.XtraEditors.XtraForm = DirectCast(e.FilterBuilder.FindForm, DevExpress.XtraEditors.XtraForm)
         ' Sizes the filter dialog to 40% of the primary screen in each dimension, whichever screen
         ' the form is on. For example, 1920x1080 gives 768x432.
         fm_form.Size = New Size(CInt(Screen.PrimaryScreen.Bounds.Width / 2.5), CInt(Screen.PrimaryScreen.Bounds.Height / 2.5))
     End Sub
-    Private Sub OnGridKeyDown(ByVal a As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        Dim current_view As GridView = DirectCast(a, GridView)
+    Private Sub OnGridKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim current_view As GridView = DirectCast(sender, GridView)
         If (e.Control = True) Then
             If (e.KeyCode = Keys.C) Then
                 If (current_view.GetRowCellValue(current_view.FocusedRowHandle, current_view.FocusedColumn) IsNot Nothing) Then
@@ -60,11 +60,9 @@ Partial Friend NotInheritable Class MainForm
             End If
         End If
     End Sub
-    Private Sub DisableThirdColumnFilter(ByVal a As Object, ByVal e As System.EventArgs)
-        Dim current_view As GridView = DirectCast(a, GridView)
-        Dim current_column As DevExpress.XtraGrid.Columns.GridColumn = Nothing
-        For Each item As DevExpress.XtraGrid.Columns.GridColumn In current_view.Columns
-            current_column = item
+    Private Sub DisableThirdColumnFilter(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim current_view As GridView = DirectCast(sender, GridView)
+        For Each current_column As DevExpress.XtraGrid.Columns.GridColumn In current_view.Columns
             ' AbsoluteIndex counts position in the Columns collection, not display order. Only the
             ' column at index 2 loses its filter, even after the user reorders columns.
             If (current_column.AbsoluteIndex <> 2) Then
@@ -73,8 +71,8 @@ Partial Friend NotInheritable Class MainForm
             current_column.OptionsFilter.AllowFilter = False
         Next
     End Sub
-    Private Sub OnGridPopupMenuShowing(ByVal a As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.PopupMenuShowingEventArgs)
-        Dim current_view As GridView = TryCast(a, GridView)
+    Private Sub OnGridPopupMenuShowing(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.PopupMenuShowingEventArgs)
+        Dim current_view As GridView = TryCast(sender, GridView)
         ' Right-clicks outside a row show no menu. Inside a row, that row is focused and selected
         ' first, so menu commands act on the clicked row.
         If (e.HitInfo.InRow) Then
@@ -86,11 +84,9 @@ Partial Friend NotInheritable Class MainForm
             Me.GetContextMenu.ShowPopup(Me._layout_toolbar_action, current_view.GridControl.PointToScreen(e.Point))
         End If
     End Sub
-    Private Sub DisableThirdColumnFilterOnLoad(ByVal a As Object, ByVal e As System.EventArgs)
-        Dim current_view As GridView = DirectCast(a, GridView)
-        Dim current_column As DevExpress.XtraGrid.Columns.GridColumn = Nothing
-        For Each item As DevExpress.XtraGrid.Columns.GridColumn In current_view.Columns
-            current_column = item
+    Private Sub DisableThirdColumnFilterOnLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim current_view As GridView = DirectCast(sender, GridView)
+        For Each current_column As DevExpress.XtraGrid.Columns.GridColumn In current_view.Columns
             If (current_column.AbsoluteIndex <> 2) Then
                 Continue For
             End If
@@ -98,7 +94,7 @@ Partial Friend NotInheritable Class MainForm
         Next
     End Sub
 
-    Private Sub UpdateBarItemsState(ByVal a As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateBarItemsState(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim current_parent_name As String = String.Empty
         Try
             ' Pages are told apart by the control Name. A page matching neither case, or any
@@ -121,17 +117,17 @@ Partial Friend NotInheritable Class MainForm
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub OnExitClicked(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub OnExitClicked(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Me.Close()
     End Sub
-    Private Sub OnInfoClicked(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub OnInfoClicked(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Using dialog As AboutForm = New AboutForm
             dialog.ShowDialog(Me)
         End Using
     End Sub
 #End Region
 #Region "Toolbar Action Tools "
-    Private Sub UpdateGridBarStates(ByVal a As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateGridBarStates(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim current_parent_name As String = String.Empty
         Try
             current_parent_name = DirectCast(Me._manager_page.SelectedPage, Control).Name
@@ -167,7 +163,7 @@ Partial Friend NotInheritable Class MainForm
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub ExportGridToExcel(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub ExportGridToExcel(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Dim current_view As GridView = Nothing
         Dim current_parent_name As String = String.Empty
         Try
@@ -200,7 +196,7 @@ Partial Friend NotInheritable Class MainForm
             XtraMessageBox.Show(ex.Message, MessageCaptions.GetInformationCaption(), MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
-    Private Sub ExportGridToPdf(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub ExportGridToPdf(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Dim current_view As GridView = Nothing
         Dim current_parent_name As String = String.Empty
         Try
@@ -230,7 +226,7 @@ Partial Friend NotInheritable Class MainForm
             XtraMessageBox.Show(ex.Message, MessageCaptions.GetInformationCaption(), MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
-    Private Sub ExportGridToText(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub ExportGridToText(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Dim current_view As GridView = Nothing
         Dim current_parent_name As String = String.Empty
         Try
@@ -255,28 +251,28 @@ Partial Friend NotInheritable Class MainForm
             XtraMessageBox.Show(ex.Message, MessageCaptions.GetInformationCaption(), MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
-    Private Sub OnSettingsClicked(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub OnSettingsClicked(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Using dialog As QuaternaryForm = New QuaternaryForm
             dialog.ShowDialog()
         End Using
     End Sub
-    Private Sub ClearActiveFilter(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub ClearActiveFilter(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         ' Acts on the query view only, whichever page is selected.
         Me._grid_query_view.ActiveFilter.Clear()
     End Sub
-    Private Sub OnOptionsClicked(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub OnOptionsClicked(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Using dialog As OptionsDialog = New OptionsDialog()
             dialog.ShowDialog()
         End Using
     End Sub
-    Private Sub OnHelpClicked(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub OnHelpClicked(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Try
             ' A failure to open the help address is ignored.
             Process.Start(HelpLinks.GetHelpAddress())
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub UpdateBarItemsOnLoad(ByVal a As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateBarItemsOnLoad(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim current_parent_name As String = String.Empty
         Try
             ' Always enabled here, whereas UpdateBarItemsState disables it when the current grid
@@ -310,7 +306,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 #End Region
 #Region "Toolbar Select Tools"
-    Private Sub OnPrimaryPageClicked(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub OnCopyEntriesClicked(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Dim current_parent_name As String = String.Empty
         Try
             current_parent_name = DirectCast(Me._manager_page.SelectedPage, Control).Name
@@ -323,7 +319,7 @@ Partial Friend NotInheritable Class MainForm
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub OnSecondaryPageClicked(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub OnCopyValueClicked(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Dim current_parent_name As String = String.Empty
         Try
             current_parent_name = DirectCast(Me._manager_page.SelectedPage, Control).Name
@@ -336,23 +332,23 @@ Partial Friend NotInheritable Class MainForm
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub OnRefreshClicked(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub OnCopySelectionClicked(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Me.CopySelectedPageValue()
     End Sub
 #End Region
 #Region "Toolbar Filter Tools"
-    Private Sub ApplyDateRangeFilter(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub ApplyDateRangeFilter(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         ' The range comes from the start and end dates stored in AppSettings and is applied to the
         ' query view only. Any existing filter on that view is replaced.
         Me._grid_query_view.ActiveFilterString = String.Format(StringDecoder.GetString(705277436), SingletonBase(Of AppSettings).Instance.GetStartDate(), SingletonBase(Of AppSettings).Instance.GetEndDate())
     End Sub
-    Private Sub ClearFilterText(ByVal a As Object, ByVal e As ItemClickEventArgs)
+    Private Sub ClearFilterText(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Me._grid_query_view.ActiveFilterString = StringDecoder.GetString(705277312)
     End Sub
 #End Region
 
-    Private Sub OnValueKeyPress(ByVal a As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        Dim current_textbox As TextEdit = DirectCast(a, TextEdit)
+    Private Sub OnValueKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        Dim current_textbox As TextEdit = DirectCast(sender, TextEdit)
         ' Control characters such as Backspace and Ctrl+V always pass through, whatever format is
         ' selected.
         If Not Char.IsControl(e.KeyChar) Then
@@ -382,7 +378,7 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 #Region "GroupBox Data Value Filter subordinate"
-    Private Sub UpdateRequiredFieldState(ByVal a As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateRequiredFieldState(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The error is cleared on every change. Only null or empty text disables the macro
         ' container, so whitespace-only text still enables it.
         Me._text_date_time.ErrorText = String.Empty
