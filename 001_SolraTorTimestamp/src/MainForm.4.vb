@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class MainForm
         End Get
     End Property
 
-    Private Sub OnDefaultAction(sender As Object, e As EventArgs)
+    Private Sub OnDecodeAction(sender As Object, e As EventArgs)
         ApplyDecoderInput()
     End Sub
 
@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class MainForm
         InputEdit.Text = StringDecoder.GetString(705276952)
     End Sub
 
-    Private Sub OnRefreshAction(sender As Object, e As EventArgs)
+    Private Sub OnEncodeAction(sender As Object, e As EventArgs)
         ApplyEncoderInput()
     End Sub
 
@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class MainForm
         TimeZoneCaption.Text = _timeZone.GetDisplayName()
     End Sub
 
-    Private Sub OnEditProfileClick(sender As Object, e As EventArgs)
+    Private Sub OnPickTimeZoneClick(sender As Object, e As EventArgs)
         Using picker As New TimeZonePickerForm()
             ' Preselects the stored zone so the dialog opens on the current choice.
             picker.SetSelectedId(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
