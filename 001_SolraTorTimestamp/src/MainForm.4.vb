@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class MainForm
     Inherits XtraForm
 
     Friend WithEvents MainBar As Bar
-    Friend WithEvents SaveButton As SimpleButton
+    Friend WithEvents ResetPatternButton As SimpleButton
     Friend WithEvents InfoItem As LayoutControlItem
     Friend WithEvents NameItem As LayoutControlItem
     Friend WithEvents PathItem As LayoutControlItem
@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class MainForm
         ApplyDecoderInput()
     End Sub
 
-    Private Sub OnSaveButtonClick(sender As Object, e As EventArgs) Handles SaveButton.Click
+    Private Sub OnResetPatternClick(sender As Object, e As EventArgs) Handles ResetPatternButton.Click
         ' Replaces whatever is in the input with preset text looked up by a numeric key, so
         ' unsaved typing is lost.
         InputEdit.Text = StringDecoder.GetString(705276952)
