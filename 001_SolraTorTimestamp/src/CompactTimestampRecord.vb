@@ -55,7 +55,7 @@ Friend NotInheritable Class CompactTimestampRecord
         Me.SetBytes(DirectCast(oValue, Byte()))
     End Sub
 
-    Public Sub EncodeTimestamp(dtValue As Date, oConverter As TimeConverter) Implements ITimestampCodec.__n9dbbef9718067b431daed9c6
+    Public Sub EncodeTimestamp(dtValue As Date, oConverter As TimeConverter) Implements ITimestampCodec.AssignDate
         Me.RawValue = Me.BytesFromDate(dtValue, oConverter)
     End Sub
 
@@ -93,7 +93,7 @@ Friend NotInheritable Class CompactTimestampRecord
         Dim abData(6) As Byte
 
         Try
-            dtValue = oConverter.ts(dtValue)
+            dtValue = oConverter.Apply(dtValue)
             abYear = System.BitConverter.GetBytes(CShort(dtValue.Year))
 
             ' The high byte goes first, so 2024 (0x07E8) is stored as 07 E8.

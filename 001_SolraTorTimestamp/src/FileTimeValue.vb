@@ -14,8 +14,8 @@ Friend NotInheritable Class FileTimeValue
         Decode(CLng(value))
     End Sub
 
-    Public Sub AssignTimestamp(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) Implements ITimestampCodec.__n9dbbef9718067b431daed9c6
-        RawValue = DecodeValue(inputDateTime, zoneUtility)
+    Public Sub AssignTimestamp(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) Implements ITimestampCodec.AssignDate
+        RawValue = Encode(inputDateTime, zoneUtility)
     End Sub
 
     Private Sub Decode(ByVal value As Long)
@@ -32,11 +32,11 @@ Friend NotInheritable Class FileTimeValue
         End Try
     End Sub
 
-    Private Function DecodeValue(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) As Long
+    Private Function Encode(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) As Long
         Dim epoch As New Date(1601, 01, 01, 0, 0, 0, DateTimeKind.Utc)
 
         Try
-            inputDateTime = zoneUtility.ts(inputDateTime)
+            inputDateTime = zoneUtility.Apply(inputDateTime)
             Dim span As TimeSpan = inputDateTime - epoch
 
             State = ConversionStatus.Success

@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class MainForm
     Inherits XtraForm
 
     Friend WithEvents MainBar As Bar
-    Friend WithEvents SaveButton As SimpleButton
+    Friend WithEvents ResetPatternButton As SimpleButton
     Friend WithEvents InfoItem As LayoutControlItem
     Friend WithEvents NameItem As LayoutControlItem
     Friend WithEvents PathItem As LayoutControlItem
@@ -53,31 +53,31 @@ Partial Friend NotInheritable Class MainForm
         End Get
     End Property
 
-    Private Sub OnDefaultAction(sender As Object, e As EventArgs)
+    Private Sub OnDecodeAction(sender As Object, e As EventArgs)
         ApplyDecoderInput()
     End Sub
 
-    Private Sub OnSaveButtonClick(sender As Object, e As EventArgs) Handles SaveButton.Click
+    Private Sub OnResetPatternClick(sender As Object, e As EventArgs) Handles ResetPatternButton.Click
         ' Replaces whatever is in the input with preset text looked up by a numeric key, so
         ' unsaved typing is lost.
         InputEdit.Text = StringDecoder.GetString(705276952)
     End Sub
 
-    Private Sub OnRefreshAction(sender As Object, e As EventArgs)
+    Private Sub OnEncodeAction(sender As Object, e As EventArgs)
         ApplyEncoderInput()
     End Sub
 
     Private Overloads Sub OnLoad(sender As Object, e As EventArgs)
         ' The stored zone id is read back from the converter, so the setting and the two captions
         ' come from one source.
-        _settings = New TimeConverter(HelpLinks.GetDefaultTimeZoneId())
-        SingletonBase(Of AppSettings).Instance.SetTimeZoneId(_settings.GetTimeZoneId())
+        _timeZone = New TimeConverter(HelpLinks.GetDefaultTimeZoneId())
+        SingletonBase(Of AppSettings).Instance.SetTimeZoneId(_timeZone.GetTimeZoneId())
         ' Both captions show the same name and must be set together to stay in step.
-        TimeZoneLabel.Text = _settings.GetDisplayName()
-        TimeZoneCaption.Text = _settings.GetDisplayName()
+        TimeZoneLabel.Text = _timeZone.GetDisplayName()
+        TimeZoneCaption.Text = _timeZone.GetDisplayName()
     End Sub
 
-    Private Sub OnEditProfileClick(sender As Object, e As EventArgs)
+    Private Sub OnPickTimeZoneClick(sender As Object, e As EventArgs)
         Using picker As New TimeZonePickerForm()
             ' Preselects the stored zone so the dialog opens on the current choice.
             picker.SetSelectedId(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class MainForm
                 ' The setting and the converter are both rebuilt from the picked id; updating only
                 ' one would make later conversions disagree with the saved zone.
                 SingletonBase(Of AppSettings).Instance.SetTimeZoneId(picker.GetSelectedId())
-                _settings = New TimeConverter(picker.GetSelectedId())
+                _timeZone = New TimeConverter(picker.GetSelectedId())
             End If
         End Using
     End Sub

@@ -5,8 +5,8 @@ Friend NotInheritable Class OleDateValue
     Implements ITimestampCodec
 
     Private objValue As Object
-    Private uhrStatusMessage As ConversionStatus
-    Private uhrValueType As ValueFormat
+    Private stateValue As ConversionStatus
+    Private kindValue As ValueFormat
     Private dtmValue As Date
 
 
@@ -23,19 +23,19 @@ Friend NotInheritable Class OleDateValue
 
     Public Property State As ConversionStatus Implements ITimestampCodec.State
         Get
-            Return Me.uhrStatusMessage
+            Return Me.stateValue
         End Get
         Set(value As ConversionStatus)
-            Me.uhrStatusMessage = value
+            Me.stateValue = value
         End Set
     End Property
 
     Public Property Kind As ValueFormat Implements ITimestampCodec.Kind
         Get
-            Return Me.uhrValueType
+            Return Me.kindValue
         End Get
         Set(value As ValueFormat)
-            Me.uhrValueType = value
+            Me.kindValue = value
         End Set
     End Property
 
@@ -69,7 +69,7 @@ Friend NotInheritable Class OleDateValue
     ''' <summary>
     ''' Stores the date as the number of seconds since the epoch.
     ''' </summary>
-    Public Sub AssignDate(value As Date, originalTimeZone As TimeConverter) Implements ITimestampCodec.__n9dbbef9718067b431daed9c6
+    Public Sub AssignDate(value As Date, originalTimeZone As TimeConverter) Implements ITimestampCodec.AssignDate
         ' Only RawValue is set here, and Timestamp is left unchanged.
         Me.RawValue = Me.DateToNumericType(value, originalTimeZone)
     End Sub
@@ -98,7 +98,7 @@ Friend NotInheritable Class OleDateValue
         Try
             ' Any exception in this block, including one from a null originalTimeZone, is caught.
             ' RawValue then receives 0 and State is Invalid.
-            value = originalTimeZone.ts(value)
+            value = originalTimeZone.Apply(value)
             ' Date subtraction ignores Kind, so value must already be on the UTC clock after the
             ' conversion above.
             tspValue = (value - dtmEpoch)

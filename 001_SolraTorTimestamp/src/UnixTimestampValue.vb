@@ -14,8 +14,8 @@ Friend NotInheritable Class UnixTimestampValue
         Decode(CDbl(value))
     End Sub
 
-    Public Sub AssignTimestamp(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) Implements ITimestampCodec.__n9dbbef9718067b431daed9c6
-        RawValue = DecodeValue(inputDateTime, zoneUtility)
+    Public Sub AssignTimestamp(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) Implements ITimestampCodec.AssignDate
+        RawValue = Encode(inputDateTime, zoneUtility)
     End Sub
 
     Private Sub Decode(ByVal value As Double)
@@ -32,11 +32,11 @@ Friend NotInheritable Class UnixTimestampValue
         End Try
     End Sub
 
-    Private Function DecodeValue(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) As Object
+    Private Function Encode(ByVal inputDateTime As Date, ByVal zoneUtility As TimeConverter) As Object
         Dim epoch As New Date(1970, 01, 01, 0, 0, 0, DateTimeKind.Utc)
 
         Try
-            inputDateTime = zoneUtility.ts(inputDateTime)
+            inputDateTime = zoneUtility.Apply(inputDateTime)
 
             Dim span As TimeSpan = inputDateTime - epoch
 
