@@ -4,12 +4,12 @@
 ''' </summary>
 Friend NotInheritable Class ItemRegistry
     Private Shared initialized As Boolean
-    Private Shared ReadOnly packets As New List(Of IRecordEntry)
+    Private Shared ReadOnly items As New List(Of IRecordEntry)
 
     Public Shared Function GetItems() As List(Of IRecordEntry)
         Initialize()
 
-        Return packets
+        Return items
     End Function
 
     ''' <summary>
@@ -17,12 +17,12 @@ Friend NotInheritable Class ItemRegistry
     ''' instances.
     ''' </summary>
     Private Shared Sub Initialize()
-        If [initialized] Then
+        If initialized Then
             Return
         End If
 
         If Not initialized Then
-            InitializerPackets()
+            AddItems()
             initialized = True
         End If
     End Sub
@@ -31,44 +31,44 @@ Friend NotInheritable Class ItemRegistry
     ''' GetItems returns entries in this order. A type added more than once gets one instance per
     ''' ValueKind, so each format decodes on its own.
     ''' </summary>
-    Private Shared Sub InitializerPackets()
-        packets.Add(New TimedValue())
-        packets.Add(New TimestampCell())
-        packets.Add(New MacDateField())
-        packets.Add(New DateCell())
-        packets.Add(New BcdTimestamp(ValueKind.BcdFormat1))
-        packets.Add(New BcdTimestamp(ValueKind.BcdFormat2))
-        packets.Add(New BcdTimestamp(ValueKind.BcdFormat3))
-        packets.Add(New FileTimeField())
-        packets.Add(New MillisecondsSince1601Value())
-        packets.Add(New SecondsSince1601Value())
-        packets.Add(New EpochSecondsRecord())
-        packets.Add(New UnixTimeRecord())
-        packets.Add(New SecondsTimestampValue())
-        packets.Add(New TimestampStringItem())
-        packets.Add(New GpsTimestamp())
-        packets.Add(New EncodedTimestamp())
-        packets.Add(New BcdDateTimeField())
-        packets.Add(New DosPackedField())
-        packets.Add(New TicksTimestampField())
-        packets.Add(New TimestampRecord2())
-        packets.Add(New DosTimestampField(ValueKind.DosFormat3))
-        packets.Add(New DosTimestampField(ValueKind.DosFormat1))
-        packets.Add(New DosTimestampField(ValueKind.DosFormat2))
-        packets.Add(New SecondsSince2050Value())
-        packets.Add(New BinaryDateField())
-        packets.Add(New OleDateField())
-        packets.Add(New LogRecord())
-        packets.Add(New PackedTimestampField())
-        packets.Add(New BinaryTimestampValue())
-        packets.Add(New MicrosecondsTimestampValue())
-        packets.Add(New UnixTimestampField())
-        packets.Add(New UnixSecondsItem(ValueKind.UnixSeconds))
-        packets.Add(New UnixSecondsItem(ValueKind.UnixSecondsDecimal))
-        packets.Add(New UuidRecord(ValueKind.UuidFormat1))
-        packets.Add(New UuidRecord(ValueKind.UuidFormat2))
-        packets.Add(New PackedDateItem())
-        packets.Add(New FileTimeItem())
+    Private Shared Sub AddItems()
+        items.Add(New TimedValue())
+        items.Add(New TimestampCell())
+        items.Add(New MacDateField())
+        items.Add(New DateCell())
+        items.Add(New BcdTimestamp(ValueKind.BcdFormat1))
+        items.Add(New BcdTimestamp(ValueKind.BcdFormat2))
+        items.Add(New BcdTimestamp(ValueKind.BcdFormat3))
+        items.Add(New FileTimeField())
+        items.Add(New MillisecondsSince1601Value())
+        items.Add(New SecondsSince1601Value())
+        items.Add(New EpochSecondsRecord())
+        items.Add(New UnixTimeRecord())
+        items.Add(New SecondsTimestampValue())
+        items.Add(New TimestampStringItem())
+        items.Add(New GpsTimestamp())
+        items.Add(New EncodedTimestamp())
+        items.Add(New BcdDateTimeField())
+        items.Add(New DosPackedField())
+        items.Add(New TicksTimestampField())
+        items.Add(New TimestampRecord2())
+        items.Add(New DosTimestampField(ValueKind.DosFormat3))
+        items.Add(New DosTimestampField(ValueKind.DosFormat1))
+        items.Add(New DosTimestampField(ValueKind.DosFormat2))
+        items.Add(New SecondsSince2050Value())
+        items.Add(New BinaryDateField())
+        items.Add(New OleDateField())
+        items.Add(New LogRecord())
+        items.Add(New PackedTimestampField())
+        items.Add(New BinaryTimestampValue())
+        items.Add(New MicrosecondsTimestampValue())
+        items.Add(New UnixTimestampField())
+        items.Add(New UnixSecondsItem(ValueKind.UnixSeconds))
+        items.Add(New UnixSecondsItem(ValueKind.UnixSecondsDecimal))
+        items.Add(New UuidRecord(ValueKind.UuidFormat1))
+        items.Add(New UuidRecord(ValueKind.UuidFormat2))
+        items.Add(New PackedDateItem())
+        items.Add(New FileTimeItem())
     End Sub
 
 End Class
