@@ -51,7 +51,7 @@ Friend NotInheritable Class ItemRegistry
         items.Add(New BcdDateTimeField())
         items.Add(New DosPackedField())
         items.Add(New TicksTimestampField())
-        items.Add(New TimestampRecord2())
+        items.Add(New ByteTimestampRecord())
         items.Add(New DosTimestampField(ValueKind.DosFormat3))
         items.Add(New DosTimestampField(ValueKind.DosFormat1))
         items.Add(New DosTimestampField(ValueKind.DosFormat2))

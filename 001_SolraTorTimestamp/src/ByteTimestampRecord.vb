@@ -1,4 +1,4 @@
-Friend NotInheritable Class TimestampRecord2
+Friend NotInheritable Class ByteTimestampRecord
   Implements IRecordEntry
 
   Private payload As Object
@@ -66,8 +66,8 @@ Friend NotInheritable Class TimestampRecord2
     Call ParseBytes(DirectCast(value, Byte()))
   End Sub
 
-  Public Sub Record(ByVal value As DateTime, ByVal format As TimeZoneWrapper) Implements IRecordEntry.Record
-    Call SetPayload(FormatBytes(value, format))
+  Public Sub Record(ByVal value As DateTime, ByVal timeZone As TimeZoneWrapper) Implements IRecordEntry.Record
+    Call SetPayload(FormatBytes(value, timeZone))
   End Sub
 
   Private Sub ParseBytes(ByVal value As Byte())
@@ -89,7 +89,7 @@ Friend NotInheritable Class TimestampRecord2
     End Try
   End Sub
 
-  Private Function FormatBytes(ByVal value As DateTime, ByVal format As TimeZoneWrapper) As String
+  Private Function FormatBytes(ByVal value As DateTime, ByVal timeZone As TimeZoneWrapper) As String
     ' Upper bound 5 gives six bytes.
     Dim val As Byte() = New Byte(5) {}
 
