@@ -10,13 +10,13 @@ Friend NotInheritable Class MetricsMessage
     Implements IMessage(Of MetricsMessage)
 
 #Region "Fields"
-    Private _firstNumber As Long?
-    Private _secondNumber As Long?
-    Private _thirdNumber As Long?
-    Private _fourthNumber As Long?
-    Private _fifthNumber As Long?
-    Private _firstMessage As PayloadMessage
-    Private _secondMessage As RangeMessage
+    Private _seconds As Long?
+    Private _descriptor As Long?
+    Private _offset As Long?
+    Private _length As Long?
+    Private _padding As Long?
+    Private _payload As PayloadMessage
+    Private _range As RangeMessage
     ''' <summary>
     ''' Shared by all callers. Each parse creates a new instance through the factory.
     ''' </summary>
@@ -29,60 +29,60 @@ Friend NotInheritable Class MetricsMessage
 #End Region
 
 #Region "Properties"
-    Public Function GetFirstNumber() As Long?
-        Return _firstNumber
+    Public Function GetSeconds() As Long?
+        Return _seconds
     End Function
 
-    Public Sub SetFirstNumber(value As Long?)
-        _firstNumber = value
+    Public Sub SetSeconds(value As Long?)
+        _seconds = value
     End Sub
 
-    Public Function GetSecondNumber() As Long?
-        Return _secondNumber
+    Public Function GetDescriptor() As Long?
+        Return _descriptor
     End Function
 
-    Public Sub SetSecondNumber(value As Long?)
-        _secondNumber = value
+    Public Sub SetDescriptor(value As Long?)
+        _descriptor = value
     End Sub
 
-    Public Function GetThirdNumber() As Long?
-        Return _thirdNumber
+    Public Function GetOffset() As Long?
+        Return _offset
     End Function
 
-    Public Sub SetThirdNumber(value As Long?)
-        _thirdNumber = value
+    Public Sub SetOffset(value As Long?)
+        _offset = value
     End Sub
 
-    Public Function GetFourthNumber() As Long?
-        Return _fourthNumber
+    Public Function GetLength() As Long?
+        Return _length
     End Function
 
-    Public Sub SetFourthNumber(value As Long?)
-        _fourthNumber = value
+    Public Sub SetLength(value As Long?)
+        _length = value
     End Sub
 
-    Public Function GetFifthNumber() As Long?
-        Return _fifthNumber
+    Public Function GetPadding() As Long?
+        Return _padding
     End Function
 
-    Public Sub SetFifthNumber(value As Long?)
-        _fifthNumber = value
+    Public Sub SetPadding(value As Long?)
+        _padding = value
     End Sub
 
-    Public Function GetFirstMessage() As PayloadMessage
-        Return _firstMessage
+    Public Function GetPayload() As PayloadMessage
+        Return _payload
     End Function
 
-    Public Sub SetFirstMessage(value As PayloadMessage)
-        _firstMessage = value
+    Public Sub SetPayload(value As PayloadMessage)
+        _payload = value
     End Sub
 
-    Public Function GetSecondMessage() As RangeMessage
-        Return _secondMessage
+    Public Function GetRange() As RangeMessage
+        Return _range
     End Function
 
-    Public Sub SetSecondMessage(value As RangeMessage)
-        _secondMessage = value
+    Public Sub SetRange(value As RangeMessage)
+        _range = value
     End Sub
 #End Region
 
@@ -146,28 +146,28 @@ Friend NotInheritable Class MetricsMessage
                     Case 1
                         ' Fields 1, 2, 5, 6 and 7 are read as varint int64. A negative value takes
                         ' ten bytes on the wire.
-                        SetFirstNumber(input.ReadInt64())
+                        SetSeconds(input.ReadInt64())
                         Exit Select
                     Case 2
-                        SetSecondNumber(input.ReadInt64())
+                        SetDescriptor(input.ReadInt64())
                         Exit Select
                     Case 5
-                        SetThirdNumber(input.ReadInt64())
+                        SetOffset(input.ReadInt64())
                         Exit Select
                     Case 6
-                        SetFourthNumber(input.ReadInt64())
+                        SetLength(input.ReadInt64())
                         Exit Select
                     Case 7
-                        SetFifthNumber(input.ReadInt64())
+                        SetPadding(input.ReadInt64())
                         Exit Select
                     ' A nested message arrives as a length-delimited block and is parsed
                     ' separately, so a malformed block throws from ParseFrom and aborts the whole
                     ' read.
                     Case 13
-                        SetFirstMessage(PayloadMessage.GetParser().ParseFrom(input.ReadBytes()))
+                        SetPayload(PayloadMessage.GetParser().ParseFrom(input.ReadBytes()))
                         Exit Select
                     Case 15
-                        SetSecondMessage(RangeMessage.GetParser().ParseFrom(input.ReadBytes()))
+                        SetRange(RangeMessage.GetParser().ParseFrom(input.ReadBytes()))
                         Exit Select
                     Case Else
                         ' Any field number not listed here, such as 3, 4, 8–12 or 14, stops the

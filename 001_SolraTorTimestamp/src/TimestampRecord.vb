@@ -119,20 +119,20 @@ Public NotInheritable Class TimestampRecord
 	Private Sub ApplyMessage(message As MetricsMessage)
 		' Only fields present in the message are overwritten, so later merges keep the earlier
 		' values of absent fields.
-		If message.GetFirstNumber().HasValue Then SetSeconds(message.GetFirstNumber())
+		If message.GetSeconds().HasValue Then SetSeconds(message.GetSeconds())
 
 		' The cast to the enum does not check that the number is a defined member.
-		If message.GetSecondNumber().HasValue Then SetDescriptor(CType(CInt(message.GetSecondNumber().Value), TimeDescriptor))
+		If message.GetDescriptor().HasValue Then SetDescriptor(CType(CInt(message.GetDescriptor().Value), TimeDescriptor))
 
-		If message.GetThirdNumber().HasValue Then SetOffset(message.GetThirdNumber())
+		If message.GetOffset().HasValue Then SetOffset(message.GetOffset())
 
-		If message.GetFourthNumber().HasValue Then SetLength(message.GetFourthNumber())
+		If message.GetLength().HasValue Then SetLength(message.GetLength())
 
-		If message.GetFifthNumber().HasValue Then SetPadding(message.GetFifthNumber())
+		If message.GetPadding().HasValue Then SetPadding(message.GetPadding())
 
-		If message.GetFirstMessage() IsNot Nothing Then ApplyPayload(message.GetFirstMessage())
+		If message.GetPayload() IsNot Nothing Then ApplyPayload(message.GetPayload())
 
-		If message.GetSecondMessage() IsNot Nothing Then ApplyRange(message.GetSecondMessage())
+		If message.GetRange() IsNot Nothing Then ApplyRange(message.GetRange())
 	End Sub
 
 	Private Sub ApplyRange(range As RangeMessage)
