@@ -13,7 +13,7 @@ Friend NotInheritable Class LogRecord
     ''' SetInfo after construction.
     ''' </summary>
     Public Sub New()
-        Me.SetInfo(CType(29, ValueKind))
+        Me.SetInfo(ValueKind.milliseconds_625)
     End Sub
 
 #Region " Public Accessors "
@@ -88,9 +88,9 @@ Friend NotInheritable Class LogRecord
             ' Moment and status change only after both calls succeed; on failure the previous
             ' moment is kept and only the status is reset.
             Me._Moment = bld.GetWeekDate()
-            Me._Status = CType(1, ParseStatus)
+            Me._Status = ParseStatus.Valid
         Catch
-            Me._Status = CType(0, ParseStatus)
+            Me._Status = ParseStatus.Failed
         End Try
     End Sub
 
@@ -101,9 +101,9 @@ Friend NotInheritable Class LogRecord
             ' The status records whether formatting succeeded; GetSource is returned either way,
             ' so callers must check the status before trusting the payload.
             bld.FormatLabel(data)
-            Me._Status = CType(1, ParseStatus)
+            Me._Status = ParseStatus.Valid
         Catch
-            Me._Status = CType(0, ParseStatus)
+            Me._Status = ParseStatus.Failed
         End Try
 
         Return bld.GetSource()
