@@ -10,7 +10,7 @@ Friend NotInheritable Class EncodedEntry
     ReadOnly _displayName As String = String.Empty
     Private _value As String = String.Empty
     Private _displayValue As String
-    ReadOnly _text As IEntryWriter
+    ReadOnly _writer As IEntryWriter
 #Region "Constructor"
 
     ''' <summary>
@@ -38,9 +38,9 @@ Friend NotInheritable Class EncodedEntry
         _displayName = entry.DisplayName
         _encoder = encoder
         _format = format
-        ' _text is read only for Text format in ToEpoch64Value; the other constructor leaves it
+        ' _writer is read only for Text format in ToEpoch64Value; the other constructor leaves it
         ' Nothing.
-        _text = entry
+        _writer = entry
 
         SetValues()
     End Sub
@@ -92,7 +92,7 @@ Friend NotInheritable Class EncodedEntry
         ' name has no suffix.
         Select Case typ
             Case GetType(Double)
-                _value = FromObject(_format)
+                _value = ToDoubleValue(_format)
                 _displayValue = GetDisplayName(_encoder.GetPayload(), typ, _format)
             Case GetType(Int64)
                 _value = ToEpoch64Value(_format)
@@ -122,7 +122,7 @@ Friend NotInheritable Class EncodedEntry
             Case EntryFormat.HexBigEndian
                 res = "HEX"
             Case EntryFormat.Numeric
-                res = GetDialType(val, typ)
+                res = GetNumericTypeLabel(val, typ)
             Case EntryFormat.Text
                 ' Empty makes DisplayName drop the brackets.
                 res = String.Empty
@@ -137,16 +137,16 @@ Friend NotInheritable Class EncodedEntry
     ''' <param name="val"></param>
     ''' <param name="typ"></param>
     ''' <returns></returns>
-    Private Function GetDialType(val As Object, typ As Type) As String
+    Private Function GetNumericTypeLabel(val As Object, typ As Type) As String
         Select Case typ.Name
 
             Case DataTypeConstants.iSByte
                 Return typ.Name
             Case DataTypeConstants.iInt64
 
-                ' Int64 values that FitsInt32 accepts are labelled with DataTypeConstants.iBool.
+                ' Int64 values that FitsInt32 accepts are labelled with DataTypeConstants.iInt32.
                 If ValueConverter.FitsInt32(val) Then
-                    Return DataTypeConstants.iBool
+                    Return DataTypeConstants.iInt32
                 End If
 
                 Return DataTypeConstants.iInt64
@@ -198,7 +198,7 @@ Friend NotInheritable Class EncodedEntry
                 ' Only this encoder type has a text form. Its text comes from the IEntryWriter
                 ' given to the second constructor.
                 If TypeOf _encoder Is FileTimeItem Then
-                    epoch = _text.Value
+                    epoch = _writer.Value
                 Else
                     Throw New NotImplementedException
                 End If
@@ -210,9 +210,9 @@ Friend NotInheritable Class EncodedEntry
         Return epoch
     End Function
 
-    Private Function FromObject(value As EntryFormat) As String
+    Private Function ToDoubleValue(format As EntryFormat) As String
         Dim res As String
-        Select Case value
+        Select Case format
 
             Case EntryFormat.HexLittleEndian
                 ' The bytes are left to right

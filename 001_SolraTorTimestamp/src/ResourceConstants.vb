@@ -19,5 +19,5 @@ End Class
 Friend NotInheritable Class DataTypeConstants
     Friend Const iSByte As String = "SByte"
     Friend Const iInt64 As String = "Int64"
-    Friend Const iBool As String = "Int32"
+    Friend Const iInt32 As String = "Int32"
 End Class
