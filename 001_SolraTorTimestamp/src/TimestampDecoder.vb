@@ -11,18 +11,18 @@ Friend NotInheritable Class TimestampDecoder
     Private ReadOnly _timeZone As TimeZoneWrapper
 
     ''' <summary>
-    ''' The String.Empty initializer is always replaced by the constructor argument. The stored name
-    ''' is passed unchanged into every row.
+    ''' The String.Empty initializer is always replaced by the constructor argument. The stored
+    ''' pattern is passed unchanged into every row.
     ''' </summary>
-    Private ReadOnly _sourceName As String = String.Empty
+    Private ReadOnly _pattern As String = String.Empty
 
     Sub New(
           timeZone As TimeZoneWrapper,
-          sourceName As String)
+          pattern As String)
         ' The time zone is fixed for the life of the decoder. Changing it needs a new instance and
         ' a new list.
         _timeZone = timeZone
-        _sourceName = sourceName
+        _pattern = pattern
         _entries = New BindingList(Of SolraTor.Timestamp.IDecoderEntry)
     End Sub
 
@@ -94,32 +94,31 @@ Friend NotInheritable Class TimestampDecoder
             ' the chosen time zone. Invalid readings get only the single row, which carries their
             ' status.
             If sourceProperty.GetStatus() = ParseStatus.Valid Then
-                _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, Nothing, _sourceName))
+                _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, Nothing, _pattern))
                 ' The time zone whose id is "STAM" gets no adjusted copy. Only one row is listed
                 ' for it.
                 If _timeZone.GetId() <> "STAM" Then
-                    _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, _timeZone, _sourceName))
+                    _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, _timeZone, _pattern))
                 End If
             Else
-                _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, Nothing, _sourceName))
+                _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, Nothing, _pattern))
             End If
         End If
         ' A reading with no Kind is still listed so the investigator sees it. It never gets a
         ' time-zone copy, because no source zone is known.
         If sourceProperty.GetMoment().Kind = DateTimeKind.Unspecified Then
             Console.WriteLine("Invalid DateTime detected: {0}", displayName)
-            sourceProperty.GetInfo()
-            _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, Nothing, _sourceName))
+            _entries.Add(New TimestampDecoderEntry(displayName, sourceProperty, Nothing, _pattern))
         End If
     End Sub
 
     Private Sub Decode(
           binaryData() As Byte,
-          property1 As RawValueSource)
+          source As RawValueSource)
 
         ' Only HexLittleEndian counts as little-endian. Every other EntryFormat is read as
         ' big-endian.
-        Dim littleEndian = (property1.GetFormat() = EntryFormat.HexLittleEndian)
+        Dim littleEndian = (source.GetFormat() = EntryFormat.HexLittleEndian)
         Dim sourceProperty As IRecordEntry
         Dim propId As ValueKind
 
