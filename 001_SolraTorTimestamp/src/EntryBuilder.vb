@@ -10,8 +10,8 @@ Friend NotInheritable Class EntryBuilder
     ''' <summary>
     ''' The display format is read once here, so showing another format needs a new builder.
     ''' </summary>
-    Public Sub New(ByVal features As TimeZoneWrapper, ByVal target As NameTargetPair)
-        Me.m_features = features
+    Public Sub New(ByVal timeZone As TimeZoneWrapper, ByVal target As NameTargetPair)
+        Me.m_timeZone = timeZone
         Me.m_displayFormat = target.GetTarget()
         Me.m_values = New BindingList(Of IEncoderEntry)
     End Sub
@@ -30,7 +30,7 @@ Friend NotInheritable Class EntryBuilder
     End Sub
     Private ReadOnly m_values As BindingList(Of IEncoderEntry)
     Private ReadOnly m_displayFormat As EntryFormat
-    Private ReadOnly m_features As TimeZoneWrapper
+    Private ReadOnly m_timeZone As TimeZoneWrapper
     ''' <summary>
     ''' Checks whether the current timeformat can be converted into a requested format or not
     ''' </summary>
@@ -191,7 +191,7 @@ Friend NotInheritable Class EntryBuilder
     ''' encoded once per writer for the same value.
     ''' </summary>
     Private Sub Add(ByVal timestamp As IRecordEntry, ByVal value As Date, ByVal writer As IEntryWriter)
-        timestamp.Record(value, m_features)
+        timestamp.Record(value, m_timeZone)
 
         If timestamp.GetStatus() = ParseStatus.Valid Then
             ' WriteTo is called only after a Valid status, so writers never see a failed encoding.
@@ -205,13 +205,13 @@ Friend NotInheritable Class EntryBuilder
     Private Sub Add(ByVal timestamp As IRecordEntry, ByVal value As Date, ByVal displayFormat As EntryFormat)
         If IsAvailable(timestamp, displayFormat) Then
             ' The label depends only on the kind, so it can be fetched before recording.
-            Dim _target As String = TypeDescriptions.GetTypeLabel(timestamp.GetInfo())
-            timestamp.Record(value, m_features)
+            Dim label As String = TypeDescriptions.GetTypeLabel(timestamp.GetInfo())
+            timestamp.Record(value, m_timeZone)
 
             ' A failed encoding, such as a moment before that format's epoch, drops the format
             ' from the list without any message.
             If timestamp.GetStatus() = ParseStatus.Valid Then
-                m_values.Add(New EncodedEntry(_target, timestamp, m_displayFormat))
+                m_values.Add(New EncodedEntry(label, timestamp, m_displayFormat))
             End If
         End If
     End Sub
