@@ -40,7 +40,7 @@ End Interface
 Friend Interface IEntryWriter
     Inherits SolraTor.Timestamp.IEncoderEntry
 
-    Sub WriteTo(clone As IRecordEntry)
+    Sub WriteTo(entry As IRecordEntry)
 End Interface
 
 Friend Interface ICursorProvider
@@ -74,7 +74,7 @@ Friend Interface IRecordEntry
 
     Sub SetValue(value As Object)
 
-    Sub Record(time As Date, last_status As TimeZoneWrapper)
+    Sub Record(time As Date, timeZone As TimeZoneWrapper)
 End Interface
 
 Friend Interface IFlushable

@@ -32,13 +32,13 @@ Friend NotInheritable Class LongPairDisplay
 
 #Region "Converter Interface Methods"
 
-    Public Sub WriteTo(baseConverter As IRecordEntry) Implements IEntryWriter.WriteTo
+    Public Sub WriteTo(entry As IRecordEntry) Implements IEntryWriter.WriteTo
 
         Dim bi As RENLAVO.Utilities.Converters.Int64Converter
         ' A failed conversion leaves _value as it was, which stays empty until the first
         ' successful write.
-        If baseConverter.GetStatus() <> ParseStatus.Failed Then
-            bi.Int64 = CType(baseConverter.GetPayload(), Int64)
+        If entry.GetStatus() <> ParseStatus.Failed Then
+            bi.Int64 = CType(entry.GetPayload(), Int64)
             _value = String.Format("{0}_{1}", bi.UInt32High, bi.UInt32Low)
         End If
 
