@@ -61,49 +61,49 @@ Friend NotInheritable Class DateCell
         _moment = value
     End Sub
 
-    Public Sub SetUnixTime(unixTime As Object) Implements IRecordEntry.SetValue
+    Public Sub SetSeconds(seconds As Object) Implements IRecordEntry.SetValue
         ' CDbl runs before the private overload's Try, so a non-numeric argument throws here
         ' instead of setting Failed.
-        SetUnixTime(CDbl(unixTime))
+        SetSeconds(CDbl(seconds))
     End Sub
 
     ''' <summary>
-    ''' Stores the Unix time of a date time as payload.
+    ''' Stores the seconds since 1904 of a date time as payload.
     ''' </summary>
     ''' <param name="dateTime">Date time.</param>
     ''' <param name="timeZone">Time zone data.</param>
     Public Sub Record(dateTime As Date, timeZone As TimeZoneWrapper) Implements IRecordEntry.Record
-        ' GetUnixTime also overwrites _status, so after this call the status reflects this
+        ' GetSeconds also overwrites _status, so after this call the status reflects this
         ' conversion.
-        SetPayload(GetUnixTime(dateTime, timeZone))
+        SetPayload(GetSeconds(dateTime, timeZone))
     End Sub
 
     ''' <summary>
-    ''' Sets unix time.
+    ''' Sets the moment from seconds since 1904.
     ''' </summary>
-    ''' <param name="unixTime">Unix time in [s].</param>
-    Private Sub SetUnixTime(unixTime As Double)
-        ' The same 1904 UTC epoch as GetUnixTime. For example, 86400 gives 1904-01-02 00:00 UTC.
+    ''' <param name="seconds">Seconds since 1904.</param>
+    Private Sub SetSeconds(seconds As Double)
+        ' The same 1904 UTC epoch as GetSeconds. For example, 86400 gives 1904-01-02 00:00 UTC.
         Dim zero As New DateTime(1904, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
         Try
             ' Succeeded is set first. If AddSeconds throws (out of range or NaN), it flips to
             ' Failed and _moment keeps its previous value.
             _status = ParseStatus.Succeeded
-            _moment = zero.AddSeconds(unixTime)
+            _moment = zero.AddSeconds(seconds)
         Catch
             _status = ParseStatus.Failed
         End Try
     End Sub
 
     ''' <summary>
-    ''' Gets Unix time from date time.
+    ''' Gets the seconds since 1904 from date time.
     ''' </summary>
     ''' <param name="dateTime">Date time.</param>
     ''' <param name="timeZone">Time zone data.</param>
-    ''' <returns>Unix time in [s].</returns>
-    Private Function GetUnixTime(dateTime As Date, timeZone As TimeZoneWrapper) As Long
-        Dim unixTime As Long
+    ''' <returns>Seconds since 1904.</returns>
+    Private Function GetSeconds(dateTime As Date, timeZone As TimeZoneWrapper) As Long
+        Dim seconds As Long
         Dim zero = New Date(1904, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
         Try
@@ -113,14 +113,14 @@ Friend NotInheritable Class DateCell
             Dim s = d - zero
             ' CLng rounds to the nearest whole second. For example, 1904-01-02 00:00 UTC gives
             ' 86400.
-            unixTime = CLng(s.TotalSeconds)
+            seconds = CLng(s.TotalSeconds)
             _status = ParseStatus.Succeeded
         Catch
             _status = ParseStatus.Failed
         End Try
 
         ' On failure the result is 0, which is the epoch itself, so callers must check the status.
-        Return unixTime
+        Return seconds
     End Function
 
 End Class
