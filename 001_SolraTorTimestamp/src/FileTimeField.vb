@@ -54,9 +54,9 @@ Friend NotInheritable Class FileTimeField
     ''' <summary>
     ''' Converts the microsecond count to Date
     ''' </summary>
-    ''' <param name="text"></param>
-    Public Sub ToValue(text As Object) Implements IRecordEntry.SetValue
-        ToUnixEpoch(CLng(text))
+    ''' <param name="microseconds"></param>
+    Public Sub ToValue(microseconds As Object) Implements IRecordEntry.SetValue
+        MicrosecondsToValue(CLng(microseconds))
     End Sub
 
     ''' <summary>
@@ -64,7 +64,7 @@ Friend NotInheritable Class FileTimeField
     ''' </summary>
     ''' <param name="value"></param>
     Public Sub Record(value As Date, timeZone As TimeZoneWrapper) Implements IRecordEntry.Record
-        SetPayload(FromUnixEpochtoText(value, timeZone))
+        SetPayload(FromDateToMicroseconds(value, timeZone))
     End Sub
 #End Region
 
@@ -73,18 +73,18 @@ Friend NotInheritable Class FileTimeField
     ''' <summary>
     ''' Convert a count of microseconds since 1601 to a date
     ''' </summary>
-    ''' <param name="text"></param>
-    Private Sub ToUnixEpoch(text As Int64)
+    ''' <param name="microseconds"></param>
+    Private Sub MicrosecondsToValue(microseconds As Int64)
         Dim epoch As Date = New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
         ' Example: 1,000,000 µs times 10 gives 10,000,000 ticks of 100 ns, which is one second
         ' after the epoch.
         Try
             'Convert microseconds to ticks and add to the epoch
-            Dim dt As Int64 = (text * 10)
+            Dim ticks As Int64 = (microseconds * 10)
             _status = ParseStatus.Success
             ' A result outside the Date range makes AddTicks throw. The Catch then replaces the
             ' Success set above with Failed, and _moment keeps its old value.
-            _moment = epoch.AddTicks(dt)
+            _moment = epoch.AddTicks(ticks)
         Catch
             _status = ParseStatus.Failed
         End Try
@@ -96,7 +96,7 @@ Friend NotInheritable Class FileTimeField
     ''' </summary>
     ''' <param name="value"></param>
     ''' <returns></returns>
-    Private Function FromUnixEpochtoText(value As Date, timeZone As TimeZoneWrapper) As Int64
+    Private Function FromDateToMicroseconds(value As Date, timeZone As TimeZoneWrapper) As Int64
         Dim value64 As Int64
         Dim ts As TimeSpan
         Dim epoch As Date = New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
