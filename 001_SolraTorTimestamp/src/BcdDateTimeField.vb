@@ -70,9 +70,9 @@ Friend NotInheritable Class BcdDateTimeField
     ''' <summary>
     ''' Converts a BCD 7 byte array to Date
     ''' </summary>
-    ''' <param name="text"></param>
-    Public Sub ToValue(text As Object) Implements IRecordEntry.SetValue
-        ToDateTime(CType(text, Byte()))
+    ''' <param name="bytes"></param>
+    Public Sub ToValue(bytes As Object) Implements IRecordEntry.SetValue
+        ToDateTime(CType(bytes, Byte()))
     End Sub
 
     ''' <summary>
@@ -90,29 +90,29 @@ Friend NotInheritable Class BcdDateTimeField
     ''' <summary>
     ''' Convert a BCD 7 byte array to a date
     ''' </summary>
-    ''' <param name="text"></param>
-    Private Sub ToDateTime(text As Byte())
+    ''' <param name="bytes"></param>
+    Private Sub ToDateTime(bytes As Byte())
         Try
-            Dim year As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(text(0), True)
+            Dim year As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(bytes(0), True)
             ' Two-digit years 00–90 become 2000–2090, and 91–99 become 1991–1999.
             If year < 91 Then
                 year += 2000
             Else
                 year += 1900
             End If
-            Dim month As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(text(1), True)
-            Dim day As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(text(2), True)
-            Dim hour As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(text(3), True)
-            Dim minute As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(text(4), True)
-            Dim second As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(text(5), True)
+            Dim month As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(bytes(1), True)
+            Dim day As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(bytes(2), True)
+            Dim hour As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(bytes(3), True)
+            Dim minute As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(bytes(4), True)
+            Dim second As Integer = RENLAVO.Utilities.BinaryCodedDecimal.GetValue(bytes(5), True)
 
             ' With 255, _utcOffset keeps whatever value it held before, so only _hasUtcOffset
             ' tells whether it applies.
-            If text(6) = 255 Then  ' Sometimes this is blank, no time zone offset
+            If bytes(6) = 255 Then  ' Sometimes this is blank, no time zone offset
                 SetHasUtcOffset(False)
             Else
                 SetHasUtcOffset(True)
-                SetUtcOffset(RENLAVO.Utilities.BinaryCodedDecimal.GetTimeZoneOffset(text(6), True))
+                SetUtcOffset(RENLAVO.Utilities.BinaryCodedDecimal.GetTimeZoneOffset(bytes(6), True))
             End If
 
             ' The offset is stored separately and is not applied here; the moment holds the

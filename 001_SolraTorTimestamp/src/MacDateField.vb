@@ -51,8 +51,8 @@ Friend NotInheritable Class MacDateField
 #End Region
 
 #Region "Encoder/Decoder"
-    Public Sub ToValue(text As Object) Implements IRecordEntry.SetValue
-        SecondsToValue(CType(text, Double))
+    Public Sub ToValue(seconds As Object) Implements IRecordEntry.SetValue
+        SecondsToValue(CType(seconds, Double))
     End Sub
 
     Public Sub Record(value As Date, timeZone As TimeZoneWrapper) Implements IRecordEntry.Record
@@ -61,13 +61,13 @@ Friend NotInheritable Class MacDateField
 #End Region
 
 #Region "Translators"
-    Private Sub SecondsToValue(text As Double)
+    Private Sub SecondsToValue(seconds As Double)
         Dim epoch As Date = New Date(1904, 1, 1, 0, 0, 0)
         Try
             _status = ParseStatus.Success
             ' Example: 86,400 gives 1904-01-02 00:00. Counts outside the Date range make
             ' AddSeconds throw and set Failed.
-            _moment = epoch.AddSeconds(text)
+            _moment = epoch.AddSeconds(seconds)
         Catch
             _status = ParseStatus.Failed
         End Try

@@ -50,21 +50,21 @@ Friend NotInheritable Class OleDateField
 #End Region
 
 #Region "Encoder/Decoder"
-    Public Sub ToValue(text As Object) Implements IRecordEntry.SetValue
-        OADateToValue(CType(text, Double))
+    Public Sub ToValue(oaDate As Object) Implements IRecordEntry.SetValue
+        OADateToValue(CType(oaDate, Double))
     End Sub
 
     Public Sub Record(value As Date, timeZone As TimeZoneWrapper) Implements IRecordEntry.Record
-        SetPayload(FromOADateToBytes(value, timeZone))
+        SetPayload(FromDateToOADate(value, timeZone))
     End Sub
 #End Region
 
 #Region "OADate Translators"
-    Private Sub OADateToValue(text As Double)
+    Private Sub OADateToValue(oaDate As Double)
         Try
             ' -657434 is the day count for 1 January 100, matching _minimumDate. Earlier values
             ' fail without calling FromOADate.
-            If (text < -657434) Then
+            If (oaDate < -657434) Then
                 _status = ParseStatus.Failed
                 Exit Sub
             End If
@@ -72,14 +72,14 @@ Friend NotInheritable Class OleDateField
             _status = ParseStatus.Success
             ' Values beyond the upper OLE range make FromOADate throw and set Failed. The result
             ' has unspecified kind, and no time zone is applied when decoding.
-            _moment = Date.FromOADate(text)
+            _moment = Date.FromOADate(oaDate)
         Catch
             _status = ParseStatus.Failed
         End Try
 
     End Sub
 
-    Private Function FromOADateToBytes(value As Date, timeZone As TimeZoneWrapper) As Double
+    Private Function FromDateToOADate(value As Date, timeZone As TimeZoneWrapper) As Double
         Dim oaDate As Double
         ' The minimum is checked after the UTC conversion, so the zone offset decides whether a
         ' date near 1 January 100 passes.
