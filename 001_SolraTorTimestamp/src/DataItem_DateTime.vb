@@ -131,13 +131,13 @@ Friend NotInheritable Class BcdTimestamp
   End Sub
 
   Private Sub SetDateFromFlashBytes(ByVal value As Byte())
-    Dim ts_flash As Integer
+    Dim ts_year As Integer
     Dim ts_month As Integer
     Dim ts_day As Integer
     Try
       ' The flash year is four BCD digits in two bytes, high pair first. ToInt16 reads
       ' little-endian, so the swap restores that order: bytes 0x20, 0x24 give 2024.
-      ts_flash = BinaryCodedDecimal.GetValue(RENLAVO.Utilities.BitConverter.SwapEndian(System.BitConverter.ToInt16(value, 0)))
+      ts_year = BinaryCodedDecimal.GetValue(RENLAVO.Utilities.BitConverter.SwapEndian(System.BitConverter.ToInt16(value, 0)))
 
       ' month, day, hours, minutes, seconds
       ts_month = BinaryCodedDecimal.GetValue(value(2), False)
@@ -146,7 +146,7 @@ Friend NotInheritable Class BcdTimestamp
       Dim ts_minutes As Integer = BinaryCodedDecimal.GetValue(value(5), False)
       Dim ts_seconds As Integer = BinaryCodedDecimal.GetValue(value(6), False)
 
-      Dim timeStamp As New DateTime(ts_flash, ts_month, ts_day, ts_hours, ts_minutes, ts_seconds)
+      Dim timeStamp As New DateTime(ts_year, ts_month, ts_day, ts_hours, ts_minutes, ts_seconds)
 
       Me.m_status = ParseStatus.Valid
       Me.m_moment = timeStamp

@@ -46,21 +46,21 @@ Friend NotInheritable Class EpochSecondsRecord
 	End Sub
 
 	Public Sub Load(value As Object) Implements IRecordEntry.SetValue
-		FetchUnixDate(CDbl(value))
+		FetchDate(CDbl(value))
 	End Sub
 
 	Public Sub Record(dt As DateTime, zone As TimeZoneWrapper) Implements IRecordEntry.Record
 		SetPayload(FormatDate(dt, zone))
 	End Sub
 
-	Private Sub FetchUnixDate(seconds As Double)
-		Dim u As New DateTime(1989, 12, 31, 0, 0, 0, DateTimeKind.Utc)
+	Private Sub FetchDate(seconds As Double)
+		Dim epoch As New DateTime(1989, 12, 31, 0, 0, 0, DateTimeKind.Utc)
 
 		Try
 			' Valid is set first so that the catch can overwrite it if AddSeconds goes past the
 			' DateTime range. On that failure the moment keeps its old value.
 			_status = ParseStatus.Valid
-			_dt = u.AddSeconds(seconds)
+			_dt = epoch.AddSeconds(seconds)
 		Catch ex As Exception
 			_status = ParseStatus.Empty
 		End Try
@@ -68,9 +68,9 @@ Friend NotInheritable Class EpochSecondsRecord
 
 	Private Function FormatDate(dt As DateTime, zone As TimeZoneWrapper) As Object
 		Try
-			Dim u As New DateTime(1989, 12, 31, 0, 0, 0, DateTimeKind.Utc)
+			Dim epoch As New DateTime(1989, 12, 31, 0, 0, 0, DateTimeKind.Utc)
 			dt = zone.ConvertToUtc(dt)
-			Dim d As TimeSpan = dt - u
+			Dim d As TimeSpan = dt - epoch
 
 			_status = ParseStatus.Valid
 			' CLng rounds fractional seconds to the nearest whole second. One day after the epoch

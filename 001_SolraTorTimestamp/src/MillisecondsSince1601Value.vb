@@ -57,12 +57,12 @@ Friend NotInheritable Class MillisecondsSince1601Value
 	End Sub
 
 	Private Sub LoadValue(ByVal n As Double)
-		Dim value1 As New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
+		Dim epoch As New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 		Try
 			Me.mStatus = ParseStatus.ValueOK
 			' A result outside the Date range throws, and the status set just before is replaced
 			' with KO.
-			Me.mMoment = value1.AddMilliseconds(n)
+			Me.mMoment = epoch.AddMilliseconds(n)
 		Catch
 			Me.mStatus = ParseStatus.KO
 		End Try
@@ -71,12 +71,12 @@ Friend NotInheritable Class MillisecondsSince1601Value
 	Private Function SaveValue(ByVal moment As Date, ByVal zone As TimeZoneWrapper) As Long
 		Dim num As Long
 		Dim elapsed As TimeSpan
-		Dim value1 As New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
+		Dim epoch As New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 		Try
 			' Local/Zulu Time
 			moment = zone.ConvertToUtc(moment)
 			' time elapsed [January 1, 1601 (midnight UTC/GMT)]
-			elapsed = moment - value1
+			elapsed = moment - epoch
 			' Elapsed Time
 			num = CLng(elapsed.TotalMilliseconds)
 			' For example, 1601-01-01 00:00:01.5 UTC gives 1500.

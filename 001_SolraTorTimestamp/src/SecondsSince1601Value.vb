@@ -57,11 +57,11 @@ Friend NotInheritable Class SecondsSince1601Value
 	End Sub
 
 	Private Sub LoadValue(ByVal nSeconds As Double)
-		Dim value1 As New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
+		Dim epoch As New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 		Try
 			Me.mStatus = ParseStatus.ValueOK
 			' A result past year 9999 throws and sets KO; mMoment keeps its previous value.
-			Me.mMoment = value1.AddSeconds(nSeconds)
+			Me.mMoment = epoch.AddSeconds(nSeconds)
 		Catch
 			Me.mStatus = ParseStatus.KO
 		End Try
@@ -70,12 +70,12 @@ Friend NotInheritable Class SecondsSince1601Value
 	Private Function SaveValue(ByVal moment As Date, ByVal zone As TimeZoneWrapper) As Long
 		Dim num As Long
 		Dim elapsed As TimeSpan
-		Dim value1 As New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
+		Dim epoch As New Date(1601, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 		Try
 			' Local/Zulu Time
 			moment = zone.ConvertToUtc(moment)
 			' time elapsed [January 1, 1601 (midnight UTC/GMT)]
-			elapsed = moment - value1
+			elapsed = moment - epoch
 			' Elapsed Time
 			num = CLng(elapsed.TotalSeconds)
 			' For example, 1601-01-02 00:00 UTC gives 86400. CLng rounds to the nearest second,

@@ -57,12 +57,12 @@ Friend NotInheritable Class SecondsSince2050Value
 	End Sub
 
 	Private Sub LoadValue(ByVal nSeconds As Long)
-		Dim value1 As New Date(2050, 1, 1, 0, 0, 0, DateTimeKind.Utc)
+		Dim epoch As New Date(2050, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 		Try
 			' OK is set before the add, so an out-of-range result replaces it with KO and leaves
 			' mMoment unchanged.
 			Me.mStatus = ParseStatus.ValueOK
-			Me.mMoment = value1.AddSeconds(nSeconds)
+			Me.mMoment = epoch.AddSeconds(nSeconds)
 		Catch
 			Me.mStatus = ParseStatus.KO
 		End Try
@@ -71,12 +71,12 @@ Friend NotInheritable Class SecondsSince2050Value
 	Private Function SaveValue(ByVal moment As Date, ByVal zone As TimeZoneWrapper) As Long
 		Dim num As Long
 		Dim elapsed As TimeSpan
-		Dim value1 As New Date(2050, 1, 1, 0, 0, 0, DateTimeKind.Utc)
+		Dim epoch As New Date(2050, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 		Try
 			' Local/Zulu Time
 			moment = zone.ConvertToUtc(moment)
 			' time elapsed [January 01, 2050]
-			elapsed = moment - value1
+			elapsed = moment - epoch
 			' Elapsed Time
 			num = CLng(elapsed.TotalSeconds)
 			Me.mStatus = ParseStatus.ValueOK

@@ -54,8 +54,8 @@ Friend NotInheritable Class TimedValue
         Me.[Set](CDbl(value))
     End Sub
 
-    Public Sub Record([date] As DateTime, unit As TimeZoneWrapper) Implements IRecordEntry.Record
-        Me.SetPayload(Me.[Get]([date], unit))
+    Public Sub Record([date] As DateTime, timeZone As TimeZoneWrapper) Implements IRecordEntry.Record
+        Me.SetPayload(Me.[Get]([date], timeZone))
     End Sub
 
     ''' <summary>
@@ -77,18 +77,18 @@ Friend NotInheritable Class TimedValue
     ''' negative. For example, one hour after the epoch gives 3600. On failure it returns 0 with
     ''' status Invalid.
     ''' </summary>
-    Private Function [Get]([date] As DateTime, unit As TimeZoneWrapper) As Double
-        Dim ticks As Double
+    Private Function [Get]([date] As DateTime, timeZone As TimeZoneWrapper) As Double
+        Dim seconds As Double
         Dim ts As TimeSpan
         Dim t As DateTime = New DateTime(2001, 1, 1, 0, 0, 0, DateTimeKind.Utc)
         Try
-            [date] = unit.ConvertToUtc([date])
+            [date] = timeZone.ConvertToUtc([date])
             ts = [date] - t
-            ticks = ts.TotalSeconds
+            seconds = ts.TotalSeconds
             Me.ts_status = ParseStatus.Valid
         Catch ex As Exception
             Me.ts_status = ParseStatus.Invalid
         End Try
-        Return ticks
+        Return seconds
     End Function
 End Class

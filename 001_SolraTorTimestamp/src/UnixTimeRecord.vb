@@ -67,12 +67,12 @@ Friend NotInheritable Class UnixTimeRecord
 		buffer(0) = value(8)
 		If buffer(6) >= &H80 Then buffer(7) = &HFF
 		Dim micros As Long = System.BitConverter.ToInt64(buffer, 0)
-		Dim u As New DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
+		Dim epoch As New DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
 		Try
 			' The result cannot overflow a Long. AddTicks past year 9999 throws, which sets Empty.
 			Dim ticks As Long = micros * 10
-			_dt = u.AddTicks(ticks)
+			_dt = epoch.AddTicks(ticks)
 			_status = ParseStatus.Valid
 		Catch ex As Exception
 			_status = ParseStatus.Empty
@@ -81,11 +81,11 @@ Friend NotInheritable Class UnixTimeRecord
 
 	Private Function FormatBytes(dt As DateTime, zone As TimeZoneWrapper) As String
 		Dim bytes(13) As Byte
-		Dim u As New DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
+		Dim epoch As New DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
 		Try
 			dt = zone.ConvertToUtc(dt)
-			Dim d As TimeSpan = dt - u
+			Dim d As TimeSpan = dt - epoch
 			' Integer division drops sub-microsecond ticks. micros(7) is never stored; it is only the
 			' sign of micros(6).
 			Dim micros As Byte() = System.BitConverter.GetBytes(d.Ticks \ 10)
