@@ -10,9 +10,6 @@ Imports DevExpress.XtraGrid.Views.Grid
 Partial Friend NotInheritable Class MainForm
 	Inherits XtraForm
 
-#Region "Private Variables"
-#End Region
-
 #Region "Private Subs"
 	''' <summary>
 	''' The search button stays disabled while the input is empty, so a conversion never starts
@@ -82,11 +79,11 @@ Partial Friend NotInheritable Class MainForm
 
 		' The header row holds the header text, the selected format and the input, separated by
 		' tabs (character 9), so a paste fills spreadsheet columns.
-		sb.Append(My.Resources.EncoderAspects_Header).Append(Convert.ToChar(9)).Append(GetTypeCombo().EditValue.ToString()).Append(Convert.ToChar(9)).AppendLine(GetDateTextEdit().Text)
+		sb.Append(My.Resources.EncoderAspects_Header).Append(ControlChars.Tab).Append(GetTypeCombo().EditValue.ToString()).Append(ControlChars.Tab).AppendLine(GetDateTextEdit().Text)
 
 
 		For Each e In ee
-			sb.Append(e.DisplayName).Append(Convert.ToChar(9)).AppendLine(e.FormattedValue)
+			sb.Append(e.DisplayName).Append(ControlChars.Tab).AppendLine(e.FormattedValue)
 		Next
 
 		Clipboard.SetText(sb.ToString())
@@ -101,11 +98,11 @@ Partial Friend NotInheritable Class MainForm
 		If ee.Count <= 0 Then Return
 
 		' The header row holds the header text and the entered date, separated by a tab.
-		sb.Append(My.Resources.EncoderDecoded_Header).Append(Convert.ToChar(9)).AppendLine(GetSearchEdit().Text)
+		sb.Append(My.Resources.EncoderDecoded_Header).Append(ControlChars.Tab).AppendLine(GetSearchEdit().Text)
 
 
 		For Each e In ee
-			sb.Append(e.DisplayName).Append(Convert.ToChar(9)).AppendLine(e.Value)
+			sb.Append(e.DisplayName).Append(ControlChars.Tab).AppendLine(e.Value)
 		Next
 
 		Clipboard.SetText(sb.ToString())
@@ -119,9 +116,7 @@ Partial Friend NotInheritable Class MainForm
 		If GetGridView().GetFocusedValue() Is Nothing Then Exit Sub
 
 		Try
-			Dim cell As String = GetGridView().GetFocusedValue()
-
-			Dim value As String = cell
+			Dim value As String = GetGridView().GetFocusedValue()
 
 			If String.IsNullOrEmpty(value) Then
 			Else
@@ -140,9 +135,7 @@ Partial Friend NotInheritable Class MainForm
 		If GetDetailGridView().GetFocusedValue() Is Nothing Then Exit Sub
 
 		Try
-			Dim cell As String = GetDetailGridView().GetFocusedValue()
-
-			Dim value As String = cell
+			Dim value As String = GetDetailGridView().GetFocusedValue()
 
 			If String.IsNullOrEmpty(value) Then
 			Else
