@@ -9,13 +9,13 @@ Public Class CoreTests
 
     ' OnConvertClicked: validate, read the value, decode it into rows.
     Private Shared Function Decode(format As EntryFormat, text As String) As List(Of IDecoderEntry)
-        Dim test = New InputValidator(format)
-        Assert.True(test.TryValidate(text), test.GetErrorMessage())
-        Dim decoded As New RawValueSource(test)
+        Dim validator = New InputValidator(format)
+        Assert.True(validator.TryValidate(text), validator.GetErrorMessage())
+        Dim decoded As New RawValueSource(validator)
         Assert.NotNull(decoded.ParseEntryValue())
-        Dim linker = New TimestampDecoder(Zone, Pattern)
-        linker.AddValue(decoded)
-        Return linker.GetEntries().ToList()
+        Dim decoder = New TimestampDecoder(Zone, Pattern)
+        decoder.AddValue(decoded)
+        Return decoder.GetEntries().ToList()
     End Function
 
     ' OnParseDateClicked: encode the date into every format available in the chosen output form.

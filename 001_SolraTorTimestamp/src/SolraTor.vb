@@ -175,20 +175,20 @@ Partial Friend NotInheritable Class MainForm
 
 		Controller = CType(GetTypeCombo().SelectedItem, NameTargetPair)
 
-		Dim test = New InputValidator(Controller.GetTarget())
+		Dim validator = New InputValidator(Controller.GetTarget())
 
-		If Not test.TryValidate(GetDateTextEdit().Text) Then
+		If Not validator.TryValidate(GetDateTextEdit().Text) Then
 			' On failure the input is replaced by the validator's message and selected for
 			' retyping.
-			GetDateTextEdit().Text = test.GetNormalizedInput()
+			GetDateTextEdit().Text = validator.GetNormalizedInput()
 			GetDateTextEdit().SelectAll()
-			GetDateTextEdit().ErrorText = test.GetErrorMessage()
+			GetDateTextEdit().ErrorText = validator.GetErrorMessage()
 			Return
 		End If
 
-		GetDateTextEdit().Text = test.GetNormalizedInput()
+		GetDateTextEdit().Text = validator.GetNormalizedInput()
 
-		Dim decoded As New RawValueSource(test)
+		Dim decoded As New RawValueSource(validator)
 		' There is no return here, so the grid is still refilled after the error is flagged.
 		If decoded.ParseEntryValue() Is Nothing Then
 			GetDateTextEdit().SelectAll()
@@ -196,11 +196,11 @@ Partial Friend NotInheritable Class MainForm
 		End If
 
 		' GetUserName returns the pattern combo text that SaveOptions just stored.
-		Dim linker = New TimestampDecoder(_session, SingletonBase(Of AppSettings).Instance.GetUserName())
+		Dim decoder = New TimestampDecoder(_session, SingletonBase(Of AppSettings).Instance.GetUserName())
 
-		linker.AddValue(decoded)
+		decoder.AddValue(decoded)
 
-		GetGridControl().DataSource = linker.GetEntries()
+		GetGridControl().DataSource = decoder.GetEntries()
 
 	End Sub
 	Private Sub OnParseDateClicked()
@@ -217,9 +217,9 @@ Partial Friend NotInheritable Class MainForm
 			Return
 		End If
 
-		Dim test As NameTargetPair = CType(GetSortCombo().SelectedItem, NameTargetPair)
+		Dim target As NameTargetPair = CType(GetSortCombo().SelectedItem, NameTargetPair)
 
-		Dim encoder As New EntryBuilder(_session, test)
+		Dim encoder As New EntryBuilder(_session, target)
 
 		encoder.AddTimestamp(d)
 
