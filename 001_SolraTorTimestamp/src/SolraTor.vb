@@ -30,8 +30,6 @@ Partial Friend NotInheritable Class MainForm
 	''' pass, and setting Handled drops the character.
 	''' </summary>
 	Private Sub OnInputKeyPress(sender As Object, e As KeyPressEventArgs) Handles DateTextEdit.KeyPress
-		Dim edit = CType(sender, TextEdit)
-
 		If Not Char.IsControl(e.KeyChar) Then
 			' The format is read again on every key, so switching the type combo takes effect at
 			' once.
