@@ -10,9 +10,6 @@ Imports DevExpress.XtraGrid.Views.Grid
 Partial Friend NotInheritable Class MainForm
 	Inherits XtraForm
 
-#Region "Private Variables"
-#End Region
-
 #Region "Private Subs"
 	''' <summary>
 	''' The search button stays disabled while the input is empty, so a conversion never starts
@@ -33,8 +30,6 @@ Partial Friend NotInheritable Class MainForm
 	''' pass, and setting Handled drops the character.
 	''' </summary>
 	Private Sub OnInputKeyPress(sender As Object, e As KeyPressEventArgs) Handles DateTextEdit.KeyPress
-		Dim edit = CType(sender, TextEdit)
-
 		If Not Char.IsControl(e.KeyChar) Then
 			' The format is read again on every key, so switching the type combo takes effect at
 			' once.
@@ -82,11 +77,11 @@ Partial Friend NotInheritable Class MainForm
 
 		' The header row holds the header text, the selected format and the input, separated by
 		' tabs (character 9), so a paste fills spreadsheet columns.
-		sb.Append(My.Resources.EncoderAspects_Header).Append(Convert.ToChar(9)).Append(GetTypeCombo().EditValue.ToString()).Append(Convert.ToChar(9)).AppendLine(GetDateTextEdit().Text)
+		sb.Append(My.Resources.EncoderAspects_Header).Append(ControlChars.Tab).Append(GetTypeCombo().EditValue.ToString()).Append(ControlChars.Tab).AppendLine(GetDateTextEdit().Text)
 
 
 		For Each e In ee
-			sb.Append(e.DisplayName).Append(Convert.ToChar(9)).AppendLine(e.FormattedValue)
+			sb.Append(e.DisplayName).Append(ControlChars.Tab).AppendLine(e.FormattedValue)
 		Next
 
 		Clipboard.SetText(sb.ToString())
@@ -101,11 +96,11 @@ Partial Friend NotInheritable Class MainForm
 		If ee.Count <= 0 Then Return
 
 		' The header row holds the header text and the entered date, separated by a tab.
-		sb.Append(My.Resources.EncoderDecoded_Header).Append(Convert.ToChar(9)).AppendLine(GetSearchEdit().Text)
+		sb.Append(My.Resources.EncoderDecoded_Header).Append(ControlChars.Tab).AppendLine(GetSearchEdit().Text)
 
 
 		For Each e In ee
-			sb.Append(e.DisplayName).Append(Convert.ToChar(9)).AppendLine(e.Value)
+			sb.Append(e.DisplayName).Append(ControlChars.Tab).AppendLine(e.Value)
 		Next
 
 		Clipboard.SetText(sb.ToString())
@@ -119,9 +114,7 @@ Partial Friend NotInheritable Class MainForm
 		If GetGridView().GetFocusedValue() Is Nothing Then Exit Sub
 
 		Try
-			Dim cell As String = GetGridView().GetFocusedValue()
-
-			Dim value As String = cell
+			Dim value As String = GetGridView().GetFocusedValue()
 
 			If String.IsNullOrEmpty(value) Then
 			Else
@@ -140,9 +133,7 @@ Partial Friend NotInheritable Class MainForm
 		If GetDetailGridView().GetFocusedValue() Is Nothing Then Exit Sub
 
 		Try
-			Dim cell As String = GetDetailGridView().GetFocusedValue()
-
-			Dim value As String = cell
+			Dim value As String = GetDetailGridView().GetFocusedValue()
 
 			If String.IsNullOrEmpty(value) Then
 			Else
@@ -182,20 +173,20 @@ Partial Friend NotInheritable Class MainForm
 
 		Controller = CType(GetTypeCombo().SelectedItem, NameTargetPair)
 
-		Dim test = New InputValidator(Controller.GetTarget())
+		Dim validator = New InputValidator(Controller.GetTarget())
 
-		If Not test.TryValidate(GetDateTextEdit().Text) Then
+		If Not validator.TryValidate(GetDateTextEdit().Text) Then
 			' On failure the input is replaced by the validator's message and selected for
 			' retyping.
-			GetDateTextEdit().Text = test.GetNormalizedInput()
+			GetDateTextEdit().Text = validator.GetNormalizedInput()
 			GetDateTextEdit().SelectAll()
-			GetDateTextEdit().ErrorText = test.GetErrorMessage()
+			GetDateTextEdit().ErrorText = validator.GetErrorMessage()
 			Return
 		End If
 
-		GetDateTextEdit().Text = test.GetNormalizedInput()
+		GetDateTextEdit().Text = validator.GetNormalizedInput()
 
-		Dim decoded As New RawValueSource(test)
+		Dim decoded As New RawValueSource(validator)
 		' There is no return here, so the grid is still refilled after the error is flagged.
 		If decoded.ParseEntryValue() Is Nothing Then
 			GetDateTextEdit().SelectAll()
@@ -203,11 +194,11 @@ Partial Friend NotInheritable Class MainForm
 		End If
 
 		' GetUserName returns the pattern combo text that SaveOptions just stored.
-		Dim linker = New TimestampDecoder(_session, SingletonBase(Of AppSettings).Instance.GetUserName())
+		Dim decoder = New TimestampDecoder(_session, SingletonBase(Of AppSettings).Instance.GetUserName())
 
-		linker.AddValue(decoded)
+		decoder.AddValue(decoded)
 
-		GetGridControl().DataSource = linker.GetEntries()
+		GetGridControl().DataSource = decoder.GetEntries()
 
 	End Sub
 	Private Sub OnParseDateClicked()
@@ -224,9 +215,9 @@ Partial Friend NotInheritable Class MainForm
 			Return
 		End If
 
-		Dim test As NameTargetPair = CType(GetSortCombo().SelectedItem, NameTargetPair)
+		Dim target As NameTargetPair = CType(GetSortCombo().SelectedItem, NameTargetPair)
 
-		Dim encoder As New EntryBuilder(_session, test)
+		Dim encoder As New EntryBuilder(_session, target)
 
 		encoder.AddTimestamp(d)
 
