@@ -23,24 +23,24 @@ Friend NotInheritable Class AppSettings
     Private _endDate As String = DateTime.Now.AddYears(10).ToString("")
 
     ''' <summary>
-    ''' Page size.
+    ''' Index of the decoder's input format.
     ''' </summary>
-    Private _pageSize As Integer = 0
+    Private _decoderFormatIndex As Integer = 0
 
     ''' <summary>
-    ''' User name.
+    ''' Date pattern of the decoded values.
     ''' </summary>
-    Private _userName As String = ""
+    Private _datePattern As String = ""
 
     ''' <summary>
-    ''' Retry limit.
+    ''' Index of the encoder's output format.
     ''' </summary>
-    Private _retryLimit As Integer = 0
+    Private _encoderFormatIndex As Integer = 0
 
     ''' <summary>
-    ''' Server URL.
+    ''' Date format of the encoder's date.
     ''' </summary>
-    Private _serverUrl As String = ""
+    Private _dateFormat As String = ""
 
     ''' <summary>
     ''' Log folder path.
@@ -130,77 +130,77 @@ Friend NotInheritable Class AppSettings
     End Sub
 
     ''' <summary>
-    ''' Gets page size.
+    ''' Gets the index of the decoder's input format.
     ''' </summary>
-    ''' <returns>Page size.</returns>
-    Public Function GetPageSize() As Integer
-        Return _pageSize
+    ''' <returns>Index of the decoder's input format.</returns>
+    Public Function GetDecoderFormatIndex() As Integer
+        Return _decoderFormatIndex
     End Function
 
     ''' <summary>
-    ''' Sets page size.
+    ''' Sets the index of the decoder's input format.
     ''' </summary>
-    ''' <param name="pageSize">Page size.</param>
-    Public Sub SetPageSize(pageSize As Integer)
-        _pageSize = pageSize
-        ' Page size is stored under the TIMEOUT key. InitCache reads it back from that key, so the
+    ''' <param name="decoderFormatIndex">Index of the decoder's input format.</param>
+    Public Sub SetDecoderFormatIndex(decoderFormatIndex As Integer)
+        _decoderFormatIndex = decoderFormatIndex
+        ' The index is stored under the TIMEOUT key. InitCache reads it back from that key, so the
         ' two must stay paired.
-        _xmlConfig.SetValue(TIMEOUT, pageSize)
+        _xmlConfig.SetValue(TIMEOUT, decoderFormatIndex)
     End Sub
 
     ''' <summary>
-    ''' Gets user name.
+    ''' Gets the date pattern of the decoded values.
     ''' </summary>
-    ''' <returns>User name.</returns>
-    Public Function GetUserName() As String
-        Return _userName
+    ''' <returns>Date pattern of the decoded values.</returns>
+    Public Function GetDatePattern() As String
+        Return _datePattern
     End Function
 
     ''' <summary>
-    ''' Sets user name.
+    ''' Sets the date pattern of the decoded values.
     ''' </summary>
-    ''' <param name="userName">User name.</param>
-    Public Sub SetUserName(userName As String)
-        _userName = userName
-        ' User name is stored under BARCODE_TYPES, which is the key InitCache reads it from.
-        _xmlConfig.SetValue(BARCODE_TYPES, _userName)
+    ''' <param name="datePattern">Date pattern of the decoded values.</param>
+    Public Sub SetDatePattern(datePattern As String)
+        _datePattern = datePattern
+        ' The pattern is stored under BARCODE_TYPES, which is the key InitCache reads it from.
+        _xmlConfig.SetValue(BARCODE_TYPES, _datePattern)
     End Sub
 
     ''' <summary>
-    ''' Gets retry limit.
+    ''' Gets the index of the encoder's output format.
     ''' </summary>
-    ''' <returns>Retry limit.</returns>
-    Public Function GetRetryLimit() As Integer
-        Return _retryLimit
+    ''' <returns>Index of the encoder's output format.</returns>
+    Public Function GetEncoderFormatIndex() As Integer
+        Return _encoderFormatIndex
     End Function
 
     ''' <summary>
-    ''' Sets retry limit.
+    ''' Sets the index of the encoder's output format.
     ''' </summary>
-    ''' <param name="retryLimit">Retry limit.</param>
-    Public Sub SetRetryLimit(retryLimit As Integer)
-        _retryLimit = retryLimit
-        ' Retry limit is stored under SCAN_MODE, which is the key InitCache reads it from.
-        _xmlConfig.SetValue(SCAN_MODE, retryLimit)
+    ''' <param name="encoderFormatIndex">Index of the encoder's output format.</param>
+    Public Sub SetEncoderFormatIndex(encoderFormatIndex As Integer)
+        _encoderFormatIndex = encoderFormatIndex
+        ' The index is stored under SCAN_MODE, which is the key InitCache reads it from.
+        _xmlConfig.SetValue(SCAN_MODE, encoderFormatIndex)
     End Sub
 
     ''' <summary>
-    ''' Gets server URL.
+    ''' Gets the date format of the encoder's date.
     ''' </summary>
-    ''' <returns>Server URL.</returns>
-    Public Function GetServerUrl() As String
-        Return _serverUrl
+    ''' <returns>Date format of the encoder's date.</returns>
+    Public Function GetDateFormat() As String
+        Return _dateFormat
     End Function
 
     ''' <summary>
-    ''' Sets server URL.
+    ''' Sets the date format of the encoder's date.
     ''' </summary>
-    ''' <param name="serverUrl">Server URL.</param>
-    Public Sub SetServerUrl(serverUrl As String)
-        _serverUrl = serverUrl
-        ' Server URL is stored under DECODE_FILE_FOLDER_PATH, which is the key InitCache reads it
+    ''' <param name="dateFormat">Date format of the encoder's date.</param>
+    Public Sub SetDateFormat(dateFormat As String)
+        _dateFormat = dateFormat
+        ' The format is stored under DECODE_FILE_FOLDER_PATH, which is the key InitCache reads it
         ' from.
-        _xmlConfig.SetValue(DECODE_FILE_FOLDER_PATH, _serverUrl)
+        _xmlConfig.SetValue(DECODE_FILE_FOLDER_PATH, _dateFormat)
     End Sub
 
     ''' <summary>
@@ -279,14 +279,14 @@ Friend NotInheritable Class AppSettings
         _endDate = _xmlConfig.GetString("ExpiredDate", _endDate)
         _uninstallPassword = _xmlConfig.GetString(UNINSTALL_PASSWORD, _uninstallPassword)
         _theme = _xmlConfig.GetString(SKIN, _theme)
-        _userName = _xmlConfig.GetString(BARCODE_TYPES, _userName)
+        _datePattern = _xmlConfig.GetString(BARCODE_TYPES, _datePattern)
         _exportFolder = _xmlConfig.GetString(DEVICE_FILE_NAME, _exportFolder)
         _timeZoneId = _xmlConfig.GetString(TIME_ZONE_ID, _timeZoneId)
 
 
         ' GetInt32 falls back to the field's current value, 0 by default, when the key is absent.
-        _pageSize = _xmlConfig.GetInt32(TIMEOUT, _pageSize)
-        _retryLimit = _xmlConfig.GetInt32(SCAN_MODE, _retryLimit)
-        _serverUrl = _xmlConfig.GetString(DECODE_FILE_FOLDER_PATH, _serverUrl)
+        _decoderFormatIndex = _xmlConfig.GetInt32(TIMEOUT, _decoderFormatIndex)
+        _encoderFormatIndex = _xmlConfig.GetInt32(SCAN_MODE, _encoderFormatIndex)
+        _dateFormat = _xmlConfig.GetString(DECODE_FILE_FOLDER_PATH, _dateFormat)
     End Sub
 End Class

@@ -53,14 +53,14 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub FormatDateFromText(sender As Object, e As EventArgs) Handles FilterCombo.SelectedIndexChanged
-        ' The combo text is stored first, because the value read back from GetServerUrl is the
+        ' The combo text is stored first, because the value read back from GetDateFormat is the
         ' format string used for the date below, for SetCurrentDateText and for the encoder tab.
-        SingletonBase(Of AppSettings).Instance.SetServerUrl(GetFilterCombo().Text)
+        SingletonBase(Of AppSettings).Instance.SetDateFormat(GetFilterCombo().Text)
 
         Dim parsedDate As Date
         ' TryParse uses the current culture. Text that does not parse is left unchanged.
         If Date.TryParse(GetSearchEdit().Text, parsedDate) Then
-            GetSearchEdit().Text = parsedDate.ToString(SingletonBase(Of AppSettings).Instance.GetServerUrl())
+            GetSearchEdit().Text = parsedDate.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
         End If
     End Sub
 
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub SetCurrentDateText(sender As Object, e As ItemClickEventArgs) Handles DeleteItem.ItemClick
-        GetSearchEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetServerUrl())
+        GetSearchEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
     End Sub
 
     Private Sub ShowOptionsForm(sender As Object, e As ItemClickEventArgs) Handles RefreshItem.ItemClick
@@ -403,7 +403,7 @@ Partial Friend NotInheritable Class MainForm
                 ' The current date is filled in only when the field is empty, so text the user
                 ' already entered is kept when switching back to this page.
                 If String.IsNullOrEmpty(GetSearchEdit().Text) Then
-                    GetSearchEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetServerUrl())
+                    GetSearchEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
                 End If
 
                 GetSearchEdit().Select()

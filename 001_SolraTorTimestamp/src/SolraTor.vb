@@ -202,8 +202,8 @@ Partial Friend NotInheritable Class MainForm
 			GetDateTextEdit().ErrorText = My.Resources.ValueWithError
 		End If
 
-		' GetUserName returns the pattern combo text that SaveOptions just stored.
-		Dim linker = New TimestampDecoder(_session, SingletonBase(Of AppSettings).Instance.GetUserName())
+		' GetDatePattern returns the pattern combo text that SaveOptions just stored.
+		Dim linker = New TimestampDecoder(_session, SingletonBase(Of AppSettings).Instance.GetDatePattern())
 
 		linker.AddValue(decoded)
 
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class MainForm
 		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Big_Endian, EntryFormat.HexBigEndian))
 		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Text, EntryFormat.Text))
 
-		GetTypeCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetPageSize()
+		GetTypeCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetDecoderFormatIndex()
 
 
 		GetSortCombo().Properties.Items.Clear()
@@ -258,7 +258,7 @@ Partial Friend NotInheritable Class MainForm
 		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Little_Endian, EntryFormat.HexLittleEndian))
 		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Big_Endian, EntryFormat.HexBigEndian))
 		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Text, EntryFormat.Text))
-		GetSortCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetRetryLimit()
+		GetSortCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetEncoderFormatIndex()
 
 		'ComboBox Datetime Pattern
 		GetPeriodComboBox().Properties.Items.Clear()
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class MainForm
 		Next
 
 		' The pattern is restored as free text and need not be one of the listed patterns.
-		GetPeriodComboBox().Text = SingletonBase(Of AppSettings).Instance.GetUserName()
+		GetPeriodComboBox().Text = SingletonBase(Of AppSettings).Instance.GetDatePattern()
 
 		'Locale
 		GetFilterCombo().Properties.Items.Clear()
@@ -287,20 +287,20 @@ Partial Friend NotInheritable Class MainForm
 
 		' The locale is restored by display text, so a changed resource string leaves stored text
 		' that matches no item.
-		GetFilterCombo().Text = SingletonBase(Of AppSettings).Instance.GetServerUrl()
+		GetFilterCombo().Text = SingletonBase(Of AppSettings).Instance.GetDateFormat()
 		GetDeleteItem().Enabled = False
 		GetNavBar().OptionsBar.AllowQuickCustomization = False
 	End Sub
 
 	''' <summary>
-	''' This mirrors LoadOptions: UserName holds the pattern, PageSize the type index, ServerUrl the
-	''' locale text and RetryLimit the sort index.
+	''' This mirrors LoadOptions: DatePattern holds the pattern, DecoderFormatIndex the type index,
+	''' DateFormat the locale text and EncoderFormatIndex the sort index.
 	''' </summary>
 	Private Sub SaveOptions()
-		SingletonBase(Of AppSettings).Instance.SetUserName(GetPeriodComboBox().Text)
-		SingletonBase(Of AppSettings).Instance.SetPageSize(GetTypeCombo().SelectedIndex)
-		SingletonBase(Of AppSettings).Instance.SetServerUrl(GetFilterCombo().Text)
-		SingletonBase(Of AppSettings).Instance.SetRetryLimit(GetSortCombo().SelectedIndex)
+		SingletonBase(Of AppSettings).Instance.SetDatePattern(GetPeriodComboBox().Text)
+		SingletonBase(Of AppSettings).Instance.SetDecoderFormatIndex(GetTypeCombo().SelectedIndex)
+		SingletonBase(Of AppSettings).Instance.SetDateFormat(GetFilterCombo().Text)
+		SingletonBase(Of AppSettings).Instance.SetEncoderFormatIndex(GetSortCombo().SelectedIndex)
 	End Sub
 
 	Private Sub ConfigureDecoderGrid()
