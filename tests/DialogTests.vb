@@ -16,7 +16,7 @@ Public Class DialogTests
             form.Show()
             Dim product = form.InfoTreeList.Nodes.Single()
             Dim rows = product.Nodes.ToList()
-            Assert.Equal(AppInfo.GetTitle(), rows(0).GetValue(form.ValueColumn))
+            Assert.Equal(AppInfo.GetProjectUrl(), rows(0).GetValue(form.ValueColumn))
             Assert.Equal(Application.ProductVersion, rows(1).GetValue(form.ValueColumn))
             Assert.StartsWith(New Microsoft.VisualBasic.Devices.ComputerInfo().OSFullName.Trim() & "(", CStr(rows(2).GetValue(form.ValueColumn)))
             Assert.Equal(Environment.OSVersion.Version.ToString(), rows(2).Nodes.Single().GetValue(form.ValueColumn))

@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class AboutForm
 
         nodeTemp = Me.InfoTreeList.AppendNode(Nothing, nodeBasic)
         nodeTemp.SetValue(Me.NameColumn, LocalizedMessages.GetMessage45())
-        nodeTemp.SetValue(Me.ValueColumn, AppInfo.GetTitle())
+        nodeTemp.SetValue(Me.ValueColumn, AppInfo.GetProjectUrl())
 
         nodeTemp = Me.InfoTreeList.AppendNode(Nothing, nodeBasic)
         nodeTemp.SetValue(Me.NameColumn, LocalizedMessages.GetMessage02())

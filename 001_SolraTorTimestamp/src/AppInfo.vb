@@ -1,5 +1,5 @@
 Friend NotInheritable Class AppInfo
-    Private Shared s_title As String = StringTable.GetString(1150579067)
+    Private Shared s_projectUrl As String = StringTable.GetString(1150579067)
     ''' <summary>
     ''' Joins only the major and minor version parts; build and revision are left out.
     ''' </summary>
@@ -9,10 +9,10 @@ Friend NotInheritable Class AppInfo
     ''' version is left out.
     ''' </summary>
     Private Shared s_fullProductName As String = String.Concat(Application.ProductName, StringTable.GetString(1150579019), GetVersionText())
-    Private Shared s_footer As String = StringTable.GetString(1150579010)
+    Private Shared s_defaultTimeZoneId As String = StringTable.GetString(1150579010)
 
-    Friend Shared Function GetTitle() As String
-        Return s_title
+    Friend Shared Function GetProjectUrl() As String
+        Return s_projectUrl
     End Function
 
     Friend Shared Function GetVersionText() As String
@@ -23,7 +23,7 @@ Friend NotInheritable Class AppInfo
         Return s_fullProductName
     End Function
 
-    Friend Shared Function GetFooter() As String
-        Return s_footer
+    Friend Shared Function GetDefaultTimeZoneId() As String
+        Return s_defaultTimeZoneId
     End Function
 End Class

@@ -31,7 +31,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub LoadSessionIntoEditors(sender As Object, e As EventArgs) Handles AddButton2.Click, RemoveButton.Click
         ' The stored time zone id is taken from the new wrapper, so settings match _session from
         ' the first load.
-        _session = New TimeZoneWrapper(AppInfo.GetFooter())
+        _session = New TimeZoneWrapper(AppInfo.GetDefaultTimeZoneId())
         SingletonBase(Of AppSettings).Instance.SetTimeZoneId(_session.GetId())
         GetNameTextEdit().Text = _session.GetDisplayName()
         GetNameEdit().Text = _session.GetDisplayName()
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub OpenProjectLink(sender As Object, e As ItemClickEventArgs) Handles PrintItem.ItemClick
         Try
-            Process.Start(AppInfo.GetTitle())
+            Process.Start(AppInfo.GetProjectUrl())
         Catch
 
         End Try
