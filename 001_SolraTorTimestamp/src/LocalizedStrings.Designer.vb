@@ -38,7 +38,7 @@ Friend NotInheritable Class LocalizedStrings
     '''<summary>
     '''   Looks up a localized string.
     '''</summary>
-    Friend Shared Function GetLocalizedText() As String
+    Friend Shared Function GetProductCaption() As String
         Return GetResourceManager().GetString("Produktbalken", resourceCulture)
     End Function
 

@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class MainForm
 
             Using saveFile As New SaveFileDialog()
                 saveFile.Reset()
-                saveFile.Filter = ResourceStrings.GetStringTwo()
+                saveFile.Filter = ResourceStrings.GetExcelFilter()
                 saveFile.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetExportFolder()
                 saveFile.OverwritePrompt = True
 
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class MainForm
             End Using
 
         Catch ex As Exception
-            XtraMessageBox.Show(ex.Message, LocalizedStrings.GetLocalizedText(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            XtraMessageBox.Show(ex.Message, LocalizedStrings.GetProductCaption(), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class MainForm
 
             Using saveFile As New SaveFileDialog()
                 saveFile.Reset()
-                saveFile.Filter = ResourceStrings.GetStringOne()
+                saveFile.Filter = ResourceStrings.GetPdfFilter()
                 saveFile.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetExportFolder()
                 saveFile.OverwritePrompt = True
 
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class MainForm
             End Using
 
         Catch ex As Exception
-            XtraMessageBox.Show(ex.Message, LocalizedStrings.GetLocalizedText(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            XtraMessageBox.Show(ex.Message, LocalizedStrings.GetProductCaption(), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

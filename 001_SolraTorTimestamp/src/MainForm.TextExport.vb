@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class MainForm
             ' The Using block disposes the dialog even when the export throws.
             Using dialog As New System.Windows.Forms.SaveFileDialog()
                 dialog.Reset()
-                dialog.Filter = ResourceStrings.GetStringThree()
+                dialog.Filter = ResourceStrings.GetTextFilter()
                 ' Opens in the last remembered export folder so repeated saves land in the same
                 ' place.
                 dialog.InitialDirectory = RENLAVO.Utilities.Patterns.SingletonBase(Of AppSettings).Instance.GetExportFolder()
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class MainForm
         Catch ex As Exception
             ' Any exception from the page lookup, settings, dialog or export is shown to the user
             ' here and not rethrown, so the menu click never propagates an error.
-            DevExpress.XtraEditors.XtraMessageBox.Show(ex.Message, LocalizedStrings.GetLocalizedText(), System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Hand)
+            DevExpress.XtraEditors.XtraMessageBox.Show(ex.Message, LocalizedStrings.GetProductCaption(), System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Hand)
         End Try
     End Sub
 End Class

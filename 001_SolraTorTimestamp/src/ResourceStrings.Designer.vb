@@ -38,21 +38,21 @@ Friend NotInheritable Class ResourceStrings
     '''<summary>
     '''  Looks up a localized string.
     '''</summary>
-    Friend Shared Function GetStringOne() As String
+    Friend Shared Function GetPdfFilter() As String
         Return GetResourceManager().GetString("iBool", resourceCulture)
     End Function
 
     '''<summary>
     '''  Looks up a localized string.
     '''</summary>
-    Friend Shared Function GetStringTwo() As String
+    Friend Shared Function GetExcelFilter() As String
         Return GetResourceManager().GetString("iSByte", resourceCulture)
     End Function
 
     '''<summary>
     '''  Looks up a localized string.
     '''</summary>
-    Friend Shared Function GetStringThree() As String
+    Friend Shared Function GetTextFilter() As String
         Return GetResourceManager().GetString("iInt64", resourceCulture)
     End Function
 End Class
