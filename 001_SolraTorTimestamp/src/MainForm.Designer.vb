@@ -6,8 +6,8 @@ Partial Friend NotInheritable Class MainForm
 
     Private DetailLayoutSpaceItemA As DevExpress.XtraLayout.EmptySpaceItem
 
-    Private Controller As NameTargetPair
-    Private _session As TimeZoneWrapper
+    Private _inputFormat As NameTargetPair
+    Private _timeZone As TimeZoneWrapper
 
     Public Sub New()
         InitializeComponent()

@@ -29,12 +29,12 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub LoadSessionIntoEditors(sender As Object, e As EventArgs) Handles AddButton2.Click, RemoveButton.Click
-        ' The stored time zone id is taken from the new wrapper, so settings match _session from
+        ' The stored time zone id is taken from the new wrapper, so settings match _timeZone from
         ' the first load.
-        _session = New TimeZoneWrapper(AppInfo.GetDefaultTimeZoneId())
-        SingletonBase(Of AppSettings).Instance.SetTimeZoneId(_session.GetId())
-        GetNameTextEdit().Text = _session.GetDisplayName()
-        GetNameEdit().Text = _session.GetDisplayName()
+        _timeZone = New TimeZoneWrapper(AppInfo.GetDefaultTimeZoneId())
+        SingletonBase(Of AppSettings).Instance.SetTimeZoneId(_timeZone.GetId())
+        GetNameTextEdit().Text = _timeZone.GetDisplayName()
+        GetNameEdit().Text = _timeZone.GetDisplayName()
     End Sub
 
     Private Sub EditSessionDialog(sender As Object, e As EventArgs) Handles AddButton.Click, SecondButton.Click
@@ -45,9 +45,9 @@ Partial Friend NotInheritable Class MainForm
                 GetNameTextEdit().Text = dialog.GetSelectedDisplayName()
                 GetNameEdit().Text = dialog.GetSelectedDisplayName()
                 ' The setting and the new TimeZoneWrapper take the same selected id, so the stored
-                ' id and _session stay in step.
+                ' id and _timeZone stay in step.
                 SingletonBase(Of AppSettings).Instance.SetTimeZoneId(dialog.GetSelectedId())
-                _session = New TimeZoneWrapper(dialog.GetSelectedId())
+                _timeZone = New TimeZoneWrapper(dialog.GetSelectedId())
             End If
         End Using
     End Sub

@@ -38,9 +38,9 @@ Partial Friend NotInheritable Class MainForm
 		If Not Char.IsControl(e.KeyChar) Then
 			' The format is read again on every key, so switching the type combo takes effect at
 			' once.
-			Controller = CType(GetTypeCombo().SelectedItem, NameTargetPair)
+			_inputFormat = CType(GetTypeCombo().SelectedItem, NameTargetPair)
 
-			Select Case Controller.GetTarget()
+			Select Case _inputFormat.GetTarget()
 				Case EntryFormat.Text
 					' alles möglich bei Text
 				Case EntryFormat.Numeric
@@ -180,9 +180,9 @@ Partial Friend NotInheritable Class MainForm
 		' Options are saved first, so the current selections persist even when validation fails.
 		SaveOptions()
 
-		Controller = CType(GetTypeCombo().SelectedItem, NameTargetPair)
+		_inputFormat = CType(GetTypeCombo().SelectedItem, NameTargetPair)
 
-		Dim test = New InputValidator(Controller.GetTarget())
+		Dim test = New InputValidator(_inputFormat.GetTarget())
 
 		If Not test.TryValidate(GetDateTextEdit().Text) Then
 			' On failure the input is replaced by the validator's message and selected for
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class MainForm
 		End If
 
 		' GetDatePattern returns the pattern combo text that SaveOptions just stored.
-		Dim linker = New TimestampDecoder(_session, SingletonBase(Of AppSettings).Instance.GetDatePattern())
+		Dim linker = New TimestampDecoder(_timeZone, SingletonBase(Of AppSettings).Instance.GetDatePattern())
 
 		linker.AddValue(decoded)
 
@@ -226,18 +226,18 @@ Partial Friend NotInheritable Class MainForm
 
 		Dim test As NameTargetPair = CType(GetSortCombo().SelectedItem, NameTargetPair)
 
-		Dim encoder As New EntryBuilder(_session, test)
+		Dim encoder As New EntryBuilder(_timeZone, test)
 
 		encoder.AddTimestamp(d)
 
 		GetDetailGrid().DataSource = encoder.GetEntries()
 	End Sub
 	Private Sub LoadOptions()
-		' _session must exist before any convert or parse click, because both pass it on.
-		_session = New TimeZoneWrapper(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
+		' _timeZone must exist before any convert or parse click, because both pass it on.
+		_timeZone = New TimeZoneWrapper(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
 
-		GetNameTextEdit().Text = _session.GetDisplayName()
-		GetNameEdit().Text = _session.GetDisplayName()
+		GetNameTextEdit().Text = _timeZone.GetDisplayName()
+		GetNameEdit().Text = _timeZone.GetDisplayName()
 
 		'Datentyp
 		GetTypeCombo().Properties.Items.Clear()
