@@ -37,7 +37,7 @@ Public Class MainWindowTests
         form.CategoryComboBox.SelectedIndex = 0
         form.PeriodComboBox.Text = Pattern
         form.DateTextEdit.Text = text
-        form.SearchButton.PerformClick()
+        form.DecodeButton.PerformClick()
     End Sub
 
     Private Shared Function MenuItem(form As MainForm, item As DevExpress.XtraBars.BarItem) As ToolStripMenuItem
@@ -94,7 +94,7 @@ Public Class MainWindowTests
         Using form = Open()
             form.DateTextEdit.Text = "1"
             form.DateTextEdit.Text = String.Empty
-            Assert.False(form.SearchButton.Enabled)
+            Assert.False(form.DecodeButton.Enabled)
             Decode(form, "1700000000")
             Dim rows = CType(form.GridControl.DataSource, BindingList(Of IDecoderEntry))
             Assert.Contains(rows, Function(r) r.DisplayName = String.Format(DCRes.Global_TimestampUTC, TypeDescriptions.DescribeType(ValueKind.UnixSeconds)) AndAlso r.FormattedValue = "2023-11-14 22:13:20")
@@ -109,7 +109,7 @@ Public Class MainWindowTests
             Dim rows = form.GridControl.DataSource
             form.CategoryComboBox.SelectedIndex = 1
             form.DateTextEdit.Text = "12G4"
-            form.SearchButton.PerformClick()
+            form.DecodeButton.PerformClick()
             Assert.NotEqual(String.Empty, form.DateTextEdit.ErrorText)
             Assert.Same(rows, form.GridControl.DataSource)
         End Using
@@ -121,7 +121,7 @@ Public Class MainWindowTests
             form.TabPane.SelectedPage = form.DetailPage
             form.SortCombo.SelectedIndex = 0
             form.SearchEdit.Text = "2023-11-14 22:13:20"
-            form.FirstButton.PerformClick()
+            form.EncodeButton.PerformClick()
             Dim rows = CType(form.DetailGrid.DataSource, BindingList(Of IEncoderEntry))
             Assert.Equal("1700000000", rows.Single(Function(r) r.DisplayName.StartsWith(TypeDescriptions.GetTypeLabel(ValueKind.UnixSeconds))).Value)
         End Using
@@ -196,13 +196,13 @@ Public Class MainWindowTests
         Using form = Open()
             form.SearchEdit.Text = String.Empty
             form.TabPane.SelectedPage = form.DetailPage
-            Assert.Same(form.FirstButton, form.AcceptButton)
+            Assert.Same(form.EncodeButton, form.AcceptButton)
             Assert.True(form.DeleteItem.Enabled)
             Assert.False(form.ApplyFilterItem.Enabled)
             Assert.NotEqual(String.Empty, form.SearchEdit.Text)
 
             form.TabPane.SelectedPage = form.ListPage
-            Assert.Same(form.SearchButton, form.AcceptButton)
+            Assert.Same(form.DecodeButton, form.AcceptButton)
             Assert.False(form.DeleteItem.Enabled)
             Assert.True(form.CloseItem.Enabled)
         End Using
@@ -268,13 +268,13 @@ Public Class MainWindowTests
                                                 picker.TimeZoneTree.SetFocusedNode(first.Nodes.First())
                                                 picker.OkButton.PerformClick()
                                             End Sub)
-            form.AddButton.PerformClick()
+            form.DecoderTimeZoneButton.PerformClick()
             Assert.Equal(zone.Id, Settings.GetTimeZoneId())
             Assert.Equal(zone.DisplayName, form.NameTextEdit.Text)
             Assert.Equal(zone.DisplayName, form.NameEdit.Text)
 
             ' The default zone's id is a hidden string, which names no zone: the wrapper takes the local one.
-            form.AddButton2.PerformClick()
+            form.DecoderResetTimeZoneButton.PerformClick()
             Assert.Equal(TimeZoneInfo.Local.Id, Settings.GetTimeZoneId())
             Assert.Equal(TimeZoneInfo.Local.DisplayName, form.NameTextEdit.Text)
         End Using
@@ -291,7 +291,7 @@ Public Class MainWindowTests
             Assert.Equal(String.Empty, form.TitleTextEdit.Text)
             Assert.NotEqual(String.Empty, form.PeriodComboBox.ErrorText)
 
-            form.RunButton.PerformClick()
+            form.ResetPatternButton.PerformClick()
             Assert.Equal(StringTable.GetString(1150578101), form.PeriodComboBox.Text)
         End Using
     End Sub

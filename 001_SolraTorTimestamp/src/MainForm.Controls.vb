@@ -52,12 +52,12 @@ Partial Friend NotInheritable Class MainForm
         Return FilterCombo
     End Function
 
-    Private Function GetSearchButton() As DevExpress.XtraEditors.SimpleButton
-        Return SearchButton
+    Private Function GetDecodeButton() As DevExpress.XtraEditors.SimpleButton
+        Return DecodeButton
     End Function
 
-    Private Function GetFirstButton() As DevExpress.XtraEditors.SimpleButton
-        Return FirstButton
+    Private Function GetEncodeButton() As DevExpress.XtraEditors.SimpleButton
+        Return EncodeButton
     End Function
 
     Private Function GetBarManager() As DevExpress.XtraBars.BarManager

@@ -20,15 +20,15 @@ Partial Friend NotInheritable Class MainForm
         End Get
     End Property
 
-    Private Sub SetInitialText(sender As Object, e As EventArgs) Handles RunButton.Click
+    Private Sub ResetPattern(sender As Object, e As EventArgs) Handles ResetPatternButton.Click
         GetPeriodComboBox().Text = StringTable.GetString(1150578101)
     End Sub
 
-    Private Sub HandleRefreshClick(sender As Object, e As EventArgs) Handles FirstButton.Click
+    Private Sub HandleEncodeClick(sender As Object, e As EventArgs) Handles EncodeButton.Click
         OnParseDateClicked()
     End Sub
 
-    Private Sub LoadSessionIntoEditors(sender As Object, e As EventArgs) Handles AddButton2.Click, RemoveButton.Click
+    Private Sub ResetTimeZone(sender As Object, e As EventArgs) Handles DecoderResetTimeZoneButton.Click, EncoderResetTimeZoneButton.Click
         ' The stored time zone id is taken from the new wrapper, so settings match _timeZone from
         ' the first load.
         _timeZone = New TimeZoneWrapper(AppInfo.GetDefaultTimeZoneId())
@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class MainForm
         GetNameEdit().Text = _timeZone.GetDisplayName()
     End Sub
 
-    Private Sub EditSessionDialog(sender As Object, e As EventArgs) Handles AddButton.Click, SecondButton.Click
+    Private Sub PickTimeZone(sender As Object, e As EventArgs) Handles DecoderTimeZoneButton.Click, EncoderTimeZoneButton.Click
         Using dialog As New TimeZonePickerForm()
             ' The dialog opens with the currently stored id preselected.
             dialog.SetSelectedId(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
@@ -389,13 +389,13 @@ Partial Friend NotInheritable Class MainForm
         Select Case currentTabName
             Case StringTable.GetString(1150576165)
                 ' AcceptButton changes per page, so Enter runs that page's main button.
-                AcceptButton = GetSearchButton()
+                AcceptButton = GetDecodeButton()
                 GetDeleteItem().Enabled = False
                 GetApplyFilterItem().Enabled = True
                 GetCloseItem().Enabled = True
                 GetDateTextEdit().Select()
             Case StringTable.GetString(1150576369)
-                AcceptButton = GetFirstButton()
+                AcceptButton = GetEncodeButton()
                 GetDeleteItem().Enabled = True
                 GetApplyFilterItem().Enabled = False
                 GetCloseItem().Enabled = False

@@ -33,16 +33,16 @@ Partial Friend NotInheritable Class MainForm
         Me.ToolBar2 = New DevExpress.XtraBars.Bar()
         Me.FileBar = New DevExpress.XtraBars.Bar()
         Me.EditBar = New DevExpress.XtraBars.Bar()
-        Me.SearchButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.DecodeButton = New DevExpress.XtraEditors.SimpleButton()
         Me.MainLayout = New DevExpress.XtraLayout.LayoutControl()
-        Me.AddButton2 = New DevExpress.XtraEditors.SimpleButton()
-        Me.AddButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.DecoderResetTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.DecoderTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
         Me.TitleTextEdit = New DevExpress.XtraEditors.TextEdit()
         Me.CategoryComboBox = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.PeriodComboBox = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.NameTextEdit = New DevExpress.XtraEditors.TextEdit()
         Me.DateTextEdit = New DevExpress.XtraEditors.TextEdit()
-        Me.RunButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.ResetPatternButton = New DevExpress.XtraEditors.SimpleButton()
         Me.RootGroup2 = New DevExpress.XtraLayout.LayoutControlGroup()
         Me.SearchItem = New DevExpress.XtraLayout.LayoutControlItem()
         Me.SpacerItem = New DevExpress.XtraLayout.EmptySpaceItem()
@@ -101,11 +101,11 @@ Partial Friend NotInheritable Class MainForm
         Me.ListPage = New DevExpress.XtraBars.Navigation.TabNavigationPage()
         Me.DetailPage = New DevExpress.XtraBars.Navigation.TabNavigationPage()
         Me.FilterLayout = New DevExpress.XtraLayout.LayoutControl()
-        Me.RemoveButton = New DevExpress.XtraEditors.SimpleButton()
-        Me.FirstButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.EncoderResetTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.EncodeButton = New DevExpress.XtraEditors.SimpleButton()
         Me.FilterCombo = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.SearchEdit = New DevExpress.XtraEditors.TextEdit()
-        Me.SecondButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.EncoderTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
         Me.SortCombo = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.NameEdit = New DevExpress.XtraEditors.TextEdit()
         Me.DetailGrid = New DevExpress.XtraGrid.GridControl()
@@ -306,27 +306,27 @@ Partial Friend NotInheritable Class MainForm
         Me.EditBar.OptionsBar.DrawDragBorder = False
         Me.EditBar.OptionsBar.UseWholeRow = True
         Me.EditBar.Text = StringTable.GetString(1150581405)
-        'SearchButton
-        Me.SearchButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.SearchButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.SearchButton.Appearance.Options.UseFont = True
-        Me.SearchButton.Location = New System.Drawing.Point(840, 118)
-        Me.SearchButton.Name = StringTable.GetString(1150581388)
-        Me.SearchButton.Size = New System.Drawing.Size(96, 26)
-        Me.SearchButton.StyleController = Me.MainLayout
-        Me.SearchButton.TabIndex = 4
-        Me.SearchButton.Text = StringTable.GetString(1150582137)
+        'DecodeButton
+        Me.DecodeButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.DecodeButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DecodeButton.Appearance.Options.UseFont = True
+        Me.DecodeButton.Location = New System.Drawing.Point(840, 118)
+        Me.DecodeButton.Name = StringTable.GetString(1150581388)
+        Me.DecodeButton.Size = New System.Drawing.Size(96, 26)
+        Me.DecodeButton.StyleController = Me.MainLayout
+        Me.DecodeButton.TabIndex = 4
+        Me.DecodeButton.Text = StringTable.GetString(1150582137)
         'MainLayout
-        Me.MainLayout.Controls.Add(Me.AddButton2)
-        Me.MainLayout.Controls.Add(Me.AddButton)
+        Me.MainLayout.Controls.Add(Me.DecoderResetTimeZoneButton)
+        Me.MainLayout.Controls.Add(Me.DecoderTimeZoneButton)
         Me.MainLayout.Controls.Add(Me.TitleTextEdit)
         Me.MainLayout.Controls.Add(Me.CategoryComboBox)
         Me.MainLayout.Controls.Add(Me.PeriodComboBox)
-        Me.MainLayout.Controls.Add(Me.SearchButton)
+        Me.MainLayout.Controls.Add(Me.DecodeButton)
         Me.MainLayout.Controls.Add(Me.NameTextEdit)
         Me.MainLayout.Controls.Add(Me.DateTextEdit)
         Me.MainLayout.Controls.Add(Me.GridControl)
-        Me.MainLayout.Controls.Add(Me.RunButton)
+        Me.MainLayout.Controls.Add(Me.ResetPatternButton)
         Me.MainLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainLayout.Location = New System.Drawing.Point(0, 0)
         Me.MainLayout.Name = StringTable.GetString(1150582124)
@@ -335,26 +335,26 @@ Partial Friend NotInheritable Class MainForm
         Me.MainLayout.Size = New System.Drawing.Size(960, 477)
         Me.MainLayout.TabIndex = 4
         Me.MainLayout.Text = StringTable.GetString(1150579588)
-        'AddButton2
-        Me.AddButton2.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.AddButton2.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.AddButton2.Appearance.Options.UseFont = True
-        Me.AddButton2.Location = New System.Drawing.Point(716, 242)
-        Me.AddButton2.Name = StringTable.GetString(1150582092)
-        Me.AddButton2.Size = New System.Drawing.Size(116, 26)
-        Me.AddButton2.StyleController = Me.MainLayout
-        Me.AddButton2.TabIndex = 6
-        Me.AddButton2.Text = StringTable.GetString(1150582059)
-        'AddButton
-        Me.AddButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.AddButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.AddButton.Appearance.Options.UseFont = True
-        Me.AddButton.Location = New System.Drawing.Point(840, 242)
-        Me.AddButton.Name = StringTable.GetString(1150582039)
-        Me.AddButton.Size = New System.Drawing.Size(96, 26)
-        Me.AddButton.StyleController = Me.MainLayout
-        Me.AddButton.TabIndex = 7
-        Me.AddButton.Text = StringTable.GetString(1150582260)
+        'DecoderResetTimeZoneButton
+        Me.DecoderResetTimeZoneButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.DecoderResetTimeZoneButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DecoderResetTimeZoneButton.Appearance.Options.UseFont = True
+        Me.DecoderResetTimeZoneButton.Location = New System.Drawing.Point(716, 242)
+        Me.DecoderResetTimeZoneButton.Name = StringTable.GetString(1150582092)
+        Me.DecoderResetTimeZoneButton.Size = New System.Drawing.Size(116, 26)
+        Me.DecoderResetTimeZoneButton.StyleController = Me.MainLayout
+        Me.DecoderResetTimeZoneButton.TabIndex = 6
+        Me.DecoderResetTimeZoneButton.Text = StringTable.GetString(1150582059)
+        'DecoderTimeZoneButton
+        Me.DecoderTimeZoneButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.DecoderTimeZoneButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DecoderTimeZoneButton.Appearance.Options.UseFont = True
+        Me.DecoderTimeZoneButton.Location = New System.Drawing.Point(840, 242)
+        Me.DecoderTimeZoneButton.Name = StringTable.GetString(1150582039)
+        Me.DecoderTimeZoneButton.Size = New System.Drawing.Size(96, 26)
+        Me.DecoderTimeZoneButton.StyleController = Me.MainLayout
+        Me.DecoderTimeZoneButton.TabIndex = 7
+        Me.DecoderTimeZoneButton.Text = StringTable.GetString(1150582260)
         'TitleTextEdit
         Me.TitleTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.TitleTextEdit.EditValue = StringTable.GetString(1150582247)
@@ -415,13 +415,13 @@ Partial Friend NotInheritable Class MainForm
         Me.DateTextEdit.Size = New System.Drawing.Size(331, 24)
         Me.DateTextEdit.StyleController = Me.MainLayout
         Me.DateTextEdit.TabIndex = 3
-        'RunButton
-        Me.RunButton.Location = New System.Drawing.Point(840, 398)
-        Me.RunButton.Name = StringTable.GetString(1150581764)
-        Me.RunButton.Size = New System.Drawing.Size(96, 26)
-        Me.RunButton.StyleController = Me.MainLayout
-        Me.RunButton.TabIndex = 10
-        Me.RunButton.Text = StringTable.GetString(1150581984)
+        'ResetPatternButton
+        Me.ResetPatternButton.Location = New System.Drawing.Point(840, 398)
+        Me.ResetPatternButton.Name = StringTable.GetString(1150581764)
+        Me.ResetPatternButton.Size = New System.Drawing.Size(96, 26)
+        Me.ResetPatternButton.StyleController = Me.MainLayout
+        Me.ResetPatternButton.TabIndex = 10
+        Me.ResetPatternButton.Text = StringTable.GetString(1150581984)
         'RootGroup2
         Me.RootGroup2.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
         Me.RootGroup2.GroupBordersVisible = False
@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class MainForm
         Me.FilterSpacer.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.FilterSpacer.TextSize = New System.Drawing.Size(0, 0)
         'EditItem
-        Me.EditItem.Control = Me.AddButton
+        Me.EditItem.Control = Me.DecoderTimeZoneButton
         Me.EditItem.Location = New System.Drawing.Point(305, 37)
         Me.EditItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.EditItem.MinSize = New System.Drawing.Size(100, 30)
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class MainForm
         Me.EditItem.TextSize = New System.Drawing.Size(0, 0)
         Me.EditItem.TextVisible = False
         'SecondEditItem
-        Me.SecondEditItem.Control = Me.AddButton2
+        Me.SecondEditItem.Control = Me.DecoderResetTimeZoneButton
         Me.SecondEditItem.Location = New System.Drawing.Point(181, 37)
         Me.SecondEditItem.MaxSize = New System.Drawing.Size(120, 30)
         Me.SecondEditItem.MinSize = New System.Drawing.Size(120, 30)
@@ -566,7 +566,7 @@ Partial Friend NotInheritable Class MainForm
         Me.FooterSpacer.Size = New System.Drawing.Size(305, 30)
         Me.FooterSpacer.TextSize = New System.Drawing.Size(0, 0)
         'DetailItem
-        Me.DetailItem.Control = Me.RunButton
+        Me.DetailItem.Control = Me.ResetPatternButton
         Me.DetailItem.Location = New System.Drawing.Point(305, 69)
         Me.DetailItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.DetailItem.MinSize = New System.Drawing.Size(100, 30)
@@ -633,7 +633,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SummaryItem.Text = StringTable.GetString(1150579233)
         Me.SummaryItem.TextSize = New System.Drawing.Size(36, 13)
         'FooterItem
-        Me.FooterItem.Control = Me.SearchButton
+        Me.FooterItem.Control = Me.DecodeButton
         Me.FooterItem.Location = New System.Drawing.Point(305, 69)
         Me.FooterItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.FooterItem.MinSize = New System.Drawing.Size(100, 30)
@@ -849,11 +849,11 @@ Partial Friend NotInheritable Class MainForm
         Me.DetailPage.Name = StringTable.GetString(1150576369)
         Me.DetailPage.Size = New System.Drawing.Size(960, 477)
         'FilterLayout
-        Me.FilterLayout.Controls.Add(Me.RemoveButton)
-        Me.FilterLayout.Controls.Add(Me.FirstButton)
+        Me.FilterLayout.Controls.Add(Me.EncoderResetTimeZoneButton)
+        Me.FilterLayout.Controls.Add(Me.EncodeButton)
         Me.FilterLayout.Controls.Add(Me.FilterCombo)
         Me.FilterLayout.Controls.Add(Me.SearchEdit)
-        Me.FilterLayout.Controls.Add(Me.SecondButton)
+        Me.FilterLayout.Controls.Add(Me.EncoderTimeZoneButton)
         Me.FilterLayout.Controls.Add(Me.SortCombo)
         Me.FilterLayout.Controls.Add(Me.NameEdit)
         Me.FilterLayout.Controls.Add(Me.DetailGrid)
@@ -864,26 +864,26 @@ Partial Friend NotInheritable Class MainForm
         Me.FilterLayout.Size = New System.Drawing.Size(960, 477)
         Me.FilterLayout.TabIndex = 8
         Me.FilterLayout.Text = StringTable.GetString(1150579588)
-        'RemoveButton
-        Me.RemoveButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.RemoveButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.RemoveButton.Appearance.Options.UseFont = True
-        Me.RemoveButton.Location = New System.Drawing.Point(716, 242)
-        Me.RemoveButton.Name = StringTable.GetString(1150576305)
-        Me.RemoveButton.Size = New System.Drawing.Size(116, 26)
-        Me.RemoveButton.StyleController = Me.FilterLayout
-        Me.RemoveButton.TabIndex = 6
-        Me.RemoveButton.Text = StringTable.GetString(1150582059)
-        'FirstButton
-        Me.FirstButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.FirstButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.FirstButton.Appearance.Options.UseFont = True
-        Me.FirstButton.Location = New System.Drawing.Point(840, 118)
-        Me.FirstButton.Name = StringTable.GetString(1150576272)
-        Me.FirstButton.Size = New System.Drawing.Size(96, 26)
-        Me.FirstButton.StyleController = Me.FilterLayout
-        Me.FirstButton.TabIndex = 4
-        Me.FirstButton.Text = StringTable.GetString(1150577021)
+        'EncoderResetTimeZoneButton
+        Me.EncoderResetTimeZoneButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.EncoderResetTimeZoneButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EncoderResetTimeZoneButton.Appearance.Options.UseFont = True
+        Me.EncoderResetTimeZoneButton.Location = New System.Drawing.Point(716, 242)
+        Me.EncoderResetTimeZoneButton.Name = StringTable.GetString(1150576305)
+        Me.EncoderResetTimeZoneButton.Size = New System.Drawing.Size(116, 26)
+        Me.EncoderResetTimeZoneButton.StyleController = Me.FilterLayout
+        Me.EncoderResetTimeZoneButton.TabIndex = 6
+        Me.EncoderResetTimeZoneButton.Text = StringTable.GetString(1150582059)
+        'EncodeButton
+        Me.EncodeButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.EncodeButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EncodeButton.Appearance.Options.UseFont = True
+        Me.EncodeButton.Location = New System.Drawing.Point(840, 118)
+        Me.EncodeButton.Name = StringTable.GetString(1150576272)
+        Me.EncodeButton.Size = New System.Drawing.Size(96, 26)
+        Me.EncodeButton.StyleController = Me.FilterLayout
+        Me.EncodeButton.TabIndex = 4
+        Me.EncodeButton.Text = StringTable.GetString(1150577021)
         'FilterCombo
         Me.FilterCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.FilterCombo.EditValue = ""
@@ -908,16 +908,16 @@ Partial Friend NotInheritable Class MainForm
         Me.SearchEdit.Size = New System.Drawing.Size(331, 24)
         Me.SearchEdit.StyleController = Me.FilterLayout
         Me.SearchEdit.TabIndex = 3
-        'SecondButton
-        Me.SecondButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.SecondButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.SecondButton.Appearance.Options.UseFont = True
-        Me.SecondButton.Location = New System.Drawing.Point(840, 242)
-        Me.SecondButton.Name = StringTable.GetString(1150576926)
-        Me.SecondButton.Size = New System.Drawing.Size(96, 26)
-        Me.SecondButton.StyleController = Me.FilterLayout
-        Me.SecondButton.TabIndex = 2
-        Me.SecondButton.Text = StringTable.GetString(1150582260)
+        'EncoderTimeZoneButton
+        Me.EncoderTimeZoneButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.EncoderTimeZoneButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EncoderTimeZoneButton.Appearance.Options.UseFont = True
+        Me.EncoderTimeZoneButton.Location = New System.Drawing.Point(840, 242)
+        Me.EncoderTimeZoneButton.Name = StringTable.GetString(1150576926)
+        Me.EncoderTimeZoneButton.Size = New System.Drawing.Size(96, 26)
+        Me.EncoderTimeZoneButton.StyleController = Me.FilterLayout
+        Me.EncoderTimeZoneButton.TabIndex = 2
+        Me.EncoderTimeZoneButton.Text = StringTable.GetString(1150582260)
         'SortCombo
         Me.SortCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.SortCombo.EditValue = ""
@@ -1050,7 +1050,7 @@ Partial Friend NotInheritable Class MainForm
         Me.TextItem.Text = StringTable.GetString(1150581552)
         Me.TextItem.TextSize = New System.Drawing.Size(36, 13)
         'CheckItem
-        Me.CheckItem.Control = Me.SecondButton
+        Me.CheckItem.Control = Me.EncoderTimeZoneButton
         Me.CheckItem.Location = New System.Drawing.Point(305, 37)
         Me.CheckItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.CheckItem.MinSize = New System.Drawing.Size(100, 30)
@@ -1060,7 +1060,7 @@ Partial Friend NotInheritable Class MainForm
         Me.CheckItem.TextSize = New System.Drawing.Size(0, 0)
         Me.CheckItem.TextVisible = False
         'GridItem
-        Me.GridItem.Control = Me.RemoveButton
+        Me.GridItem.Control = Me.EncoderResetTimeZoneButton
         Me.GridItem.Location = New System.Drawing.Point(181, 37)
         Me.GridItem.MaxSize = New System.Drawing.Size(120, 30)
         Me.GridItem.MinSize = New System.Drawing.Size(120, 30)
@@ -1126,7 +1126,7 @@ Partial Friend NotInheritable Class MainForm
         Me.TypeItem.Text = StringTable.GetString(1150579233)
         Me.TypeItem.TextSize = New System.Drawing.Size(36, 13)
         'CodeItem
-        Me.CodeItem.Control = Me.FirstButton
+        Me.CodeItem.Control = Me.EncodeButton
         Me.CodeItem.Location = New System.Drawing.Point(305, 69)
         Me.CodeItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.CodeItem.MinSize = New System.Drawing.Size(100, 30)
@@ -1190,7 +1190,7 @@ Partial Friend NotInheritable Class MainForm
         Me.ContextMenu.Manager = Me.BarManager
         Me.ContextMenu.Name = StringTable.GetString(1150577940)
         'MainForm
-        Me.AcceptButton = Me.SearchButton
+        Me.AcceptButton = Me.DecodeButton
         Me.Appearance.Options.UseFont = True
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -1292,12 +1292,12 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents FileBar As DevExpress.XtraBars.Bar
     Friend WithEvents EditBar As DevExpress.XtraBars.Bar
     Friend WithEvents MainLayout As DevExpress.XtraLayout.LayoutControl
-    Friend WithEvents AddButton2 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents DecoderResetTimeZoneButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents TitleTextEdit As DevExpress.XtraEditors.TextEdit
     Friend WithEvents PeriodComboBox As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents NameTextEdit As DevExpress.XtraEditors.TextEdit
     Friend WithEvents DateTextEdit As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents RunButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents ResetPatternButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents RootGroup2 As DevExpress.XtraLayout.LayoutControlGroup
     Friend WithEvents SearchItem As DevExpress.XtraLayout.LayoutControlItem
     Friend WithEvents SpacerItem As DevExpress.XtraLayout.EmptySpaceItem
@@ -1352,11 +1352,11 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents ListPage As DevExpress.XtraBars.Navigation.TabNavigationPage
     Friend WithEvents DetailPage As DevExpress.XtraBars.Navigation.TabNavigationPage
     Friend WithEvents FilterLayout As DevExpress.XtraLayout.LayoutControl
-    Friend WithEvents RemoveButton As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents FirstButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents EncoderResetTimeZoneButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents EncodeButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents FilterCombo As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents SearchEdit As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents SecondButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents EncoderTimeZoneButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents SortCombo As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents NameEdit As DevExpress.XtraEditors.TextEdit
     Friend WithEvents ButtonGroup As DevExpress.XtraLayout.LayoutControlGroup

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents TopBar As DevExpress.XtraBars.Bar
     Friend WithEvents SecondBar As DevExpress.XtraBars.Bar
     Friend WithEvents ThirdBar As DevExpress.XtraBars.Bar
-    Friend WithEvents SearchButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents DecodeButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents SearchTextBox As DevExpress.XtraEditors.TextEdit
     Friend WithEvents TopDockControl As DevExpress.XtraBars.BarDockControl
     Friend WithEvents BarManager As DevExpress.XtraBars.BarManager
@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents ViewRefreshItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents NameTextBox As DevExpress.XtraEditors.TextEdit
     Friend WithEvents CodeTextBox As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents AddButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents DecoderTimeZoneButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents AddItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents TabPane As DevExpress.XtraBars.Navigation.TabPane
     Friend WithEvents FirstTabPage As DevExpress.XtraBars.Navigation.TabNavigationPage

@@ -15,18 +15,18 @@ Partial Friend NotInheritable Class MainForm
 
 #Region "Private Subs"
 	''' <summary>
-	''' The search button stays disabled while the input is empty, so a conversion never starts
+	''' The decode button stays disabled while the input is empty, so a conversion never starts
 	''' without text.
 	''' </summary>
 	Private Sub OnInputTextChanged(sender As Object, e As EventArgs) Handles DateTextEdit.TextChanged
 		GetDateTextEdit().ErrorText = String.Empty
 
 		If String.IsNullOrEmpty(GetDateTextEdit().Text) Then
-			GetSearchButton().Enabled = False
+			GetDecodeButton().Enabled = False
 			Return
 		End If
 
-		GetSearchButton().Enabled = True
+		GetDecodeButton().Enabled = True
 	End Sub
 	''' <summary>
 	''' Filters keystrokes by the selected input format. Control characters such as backspace always
@@ -65,11 +65,11 @@ Partial Friend NotInheritable Class MainForm
 		GetSearchEdit().ErrorText = String.Empty
 
 		If String.IsNullOrEmpty(GetSearchEdit().Text) Then
-			GetFirstButton().Enabled = False
+			GetEncodeButton().Enabled = False
 			Return
 		End If
 
-		GetFirstButton().Enabled = True
+		GetEncodeButton().Enabled = True
 	End Sub
 	Private Sub CopyDecoderEntries()
 		Dim ee As ComponentModel.BindingList(Of IDecoderEntry) = CType(GetGridControl().DataSource, ComponentModel.BindingList(Of IDecoderEntry))
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class MainForm
 #End Region
 
 #Region "Public Subs"
-	Private Sub OnConvertClicked() Handles SearchButton.Click
+	Private Sub OnConvertClicked() Handles DecodeButton.Click
 		' Options are saved first, so the current selections persist even when validation fails.
 		SaveOptions()
 
