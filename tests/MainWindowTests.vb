@@ -131,7 +131,7 @@ Public Class MainWindowTests
     Public Sub CopyAll_PutsTheHeaderAndEveryRowOnTheClipboard()
         Using form = Open()
             Decode(form, "1700000000")
-            Click(form, form.ExportItem)
+            Click(form, form.CopyAllItem)
             Dim lines = Clipboard.GetText().Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
             Assert.Equal(AppResources.EncoderAspects_Header & vbTab & AppResources.DataType_Numeric & vbTab & "1700000000", lines(0))
             Assert.Equal(form.GridView.RowCount + 1, lines.Length)
@@ -143,7 +143,7 @@ Public Class MainWindowTests
         Using form = Open()
             Decode(form, "1700000000")
             Clipboard.SetText("before")
-            Click(form, form.ExportButtonItem)
+            Click(form, form.CopyValueItem)
             Assert.Equal("before", Clipboard.GetText())
         End Using
     End Sub
@@ -153,7 +153,7 @@ Public Class MainWindowTests
         Using form = Open()
             Decode(form, "1700000000")
             Clipboard.SetText("before")
-            Click(form, form.PrintButtonItem)
+            Click(form, form.CopyRowsItem)
             ' The row's two visible cells, empty because their field names are hidden strings.
             Assert.Equal(vbTab, Clipboard.GetText())
         End Using
@@ -173,7 +173,7 @@ Public Class MainWindowTests
     Public Sub ExportToExcel_WritesAWorkbookWithARowPerReading()
         Using form = Open()
             Decode(form, "1700000000")
-            Dim path = Export(form, form.ClearItem, "grid.xls")
+            Dim path = Export(form, form.ExcelExportItem, "grid.xls")
             Using stream = File.OpenRead(path)
                 Assert.Equal(form.GridView.RowCount, New NPOI.HSSF.UserModel.HSSFWorkbook(stream).GetSheetAt(0).LastRowNum)
             End Using
@@ -185,7 +185,7 @@ Public Class MainWindowTests
     Public Sub ExportToPdf_WritesADocument()
         Using form = Open()
             Decode(form, "1700000000")
-            Dim path = Export(form, form.RefreshItem2, "grid.pdf")
+            Dim path = Export(form, form.PdfExportItem, "grid.pdf")
             Assert.True(PdfSharp.Pdf.IO.PdfReader.Open(path, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount >= 1)
             Directory.Delete(IO.Path.GetDirectoryName(path), True)
         End Using
@@ -197,14 +197,14 @@ Public Class MainWindowTests
             form.SearchEdit.Text = String.Empty
             form.TabPane.SelectedPage = form.DetailPage
             Assert.Same(form.EncodeButton, form.AcceptButton)
-            Assert.True(form.DeleteItem.Enabled)
+            Assert.True(form.CurrentDateItem.Enabled)
             Assert.False(form.ApplyFilterItem.Enabled)
             Assert.NotEqual(String.Empty, form.SearchEdit.Text)
 
             form.TabPane.SelectedPage = form.ListPage
             Assert.Same(form.DecodeButton, form.AcceptButton)
-            Assert.False(form.DeleteItem.Enabled)
-            Assert.True(form.CloseItem.Enabled)
+            Assert.False(form.CurrentDateItem.Enabled)
+            Assert.True(form.PresetFilterItem.Enabled)
         End Using
     End Sub
 
@@ -212,15 +212,15 @@ Public Class MainWindowTests
     Public Sub Menus_EnableTheirCommandsOnlyForAGridWithRows_AndClearFilterOnlyWithAFilter()
         Using form = Open()
             Popup(form, form.ExportMenu)
-            Assert.False(form.ExportItem.Enabled)
+            Assert.False(form.CopyAllItem.Enabled)
             Assert.False(form.ApplyFilterItem.Enabled)
             Popup(form, form.ActionMenu)
             Assert.False(form.ExportSubItem.Enabled)
 
             Decode(form, "1700000000")
             Popup(form, form.ExportMenu)
-            Assert.True(form.ExportItem.Enabled)
-            Assert.True(form.PrintButtonItem.Enabled)
+            Assert.True(form.CopyAllItem.Enabled)
+            Assert.True(form.CopyRowsItem.Enabled)
             Assert.False(form.ClearFilterItem.Enabled)
             Popup(form, form.ActionMenu)
             Assert.True(form.ExportSubItem.Enabled)
@@ -232,7 +232,7 @@ Public Class MainWindowTests
             ' The rows' menu: its copy commands follow the encoder page's empty grid.
             form.TabPane.SelectedPage = form.DetailPage
             form.ContextMenu.ShowPopup(form.BarManager, form.PointToScreen(Drawing.Point.Empty))
-            Assert.False(form.ExportItem.Enabled)
+            Assert.False(form.CopyAllItem.Enabled)
         End Using
     End Sub
 
@@ -244,7 +244,7 @@ Public Class MainWindowTests
             Assert.Equal(String.Format(StringTable.GetString(1150577745), Settings.GetStartDate(), Settings.GetEndDate()), form.GridView.ActiveFilterString)
             Click(form, form.ClearFilterItem)
             Assert.Equal(String.Empty, form.GridView.ActiveFilterString)
-            Click(form, form.CloseItem)
+            Click(form, form.PresetFilterItem)
             Assert.Equal(StringTable.GetString(1150577709), form.DetailGridView.ActiveFilterString)
 
             form.TabPane.SelectedPage = form.DetailPage
@@ -253,7 +253,7 @@ Public Class MainWindowTests
             Assert.Equal(String.Empty, form.DetailGridView.ActiveFilterString)
             form.FilterCombo.SelectedIndex = form.FilterCombo.Properties.Items.IndexOf(AppResources.CultureInfoDisplayName_German_Germany)
             form.SearchEdit.Text = String.Empty
-            Click(form, form.DeleteItem)
+            Click(form, form.CurrentDateItem)
             Assert.True(Date.TryParseExact(form.SearchEdit.Text, "dd.MM.yyyy HH:mm:ss", Nothing, Globalization.DateTimeStyles.None, Nothing))
         End Using
     End Sub
@@ -302,9 +302,9 @@ Public Class MainWindowTests
             WhenOpen(Of AboutForm)(Sub(about) about.OkButton.PerformClick())
             Click(form, form.OpenDialogItem)
             WhenOpen(Of DateRangeDialog)(Sub(range) range.Close())
-            Click(form, form.RefreshItem)
+            Click(form, form.DateRangeItem)
             WhenOpen(Of TimeZoneForm)(Sub(details) details.Close())
-            Click(form, form.ReportItem)
+            Click(form, form.TimeZoneDetailsItem)
             Assert.Empty(Application.OpenForms.OfType(Of Form)().Where(Function(f) f IsNot form))
         End Using
     End Sub
@@ -316,7 +316,7 @@ Public Class MainWindowTests
             form.CategoryComboBox.SelectedIndex = 2
             form.SortCombo.SelectedIndex = 3
             form.FilterCombo.Text = AppResources.CultureInfoDisplayName_Czech_CzechRepublic
-            Click(form, form.SaveItem)
+            Click(form, form.ExitItem)
             Assert.False(form.Visible)
         End Using
         Assert.Equal("dd.MM.yyyy", New XmlConfig().GetString("BarcodeTypes", Nothing))

@@ -84,28 +84,28 @@ Partial Friend NotInheritable Class MainForm
         Return ExportSubItem
     End Function
 
-    Private Function GetExportItem() As DevExpress.XtraBars.BarButtonItem
-        Return ExportItem
+    Private Function GetCopyAllItem() As DevExpress.XtraBars.BarButtonItem
+        Return CopyAllItem
     End Function
 
-    Private Function GetExportButtonItem() As DevExpress.XtraBars.BarButtonItem
-        Return ExportButtonItem
+    Private Function GetCopyValueItem() As DevExpress.XtraBars.BarButtonItem
+        Return CopyValueItem
     End Function
 
-    Private Function GetPrintButtonItem() As DevExpress.XtraBars.BarButtonItem
-        Return PrintButtonItem
+    Private Function GetCopyRowsItem() As DevExpress.XtraBars.BarButtonItem
+        Return CopyRowsItem
     End Function
 
     Private Function GetApplyFilterItem() As DevExpress.XtraBars.BarButtonItem
         Return ApplyFilterItem
     End Function
 
-    Private Function GetCloseItem() As DevExpress.XtraBars.BarButtonItem
-        Return CloseItem
+    Private Function GetPresetFilterItem() As DevExpress.XtraBars.BarButtonItem
+        Return PresetFilterItem
     End Function
 
-    Private Function GetDeleteItem() As DevExpress.XtraBars.BarButtonItem
-        Return DeleteItem
+    Private Function GetCurrentDateItem() As DevExpress.XtraBars.BarButtonItem
+        Return CurrentDateItem
     End Function
 
     Private Function GetTypeCombo() As DevExpress.XtraEditors.ComboBoxEdit

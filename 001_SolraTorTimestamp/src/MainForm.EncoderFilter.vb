@@ -59,7 +59,7 @@ Private Sub DetailGridView_Layout(sender As Object, e As EventArgs) Handles Deta
     Next
 End Sub
 
-Private Sub DetailExportItem_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles CloseItem.ItemClick
+Private Sub ApplyPresetFilter(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles PresetFilterItem.ItemClick
     ' Assigning ActiveFilterString replaces the whole active filter, so any filter the user built
     ' in the grid is discarded.
     DetailGridView.ActiveFilterString = StringTable.GetString(1150577709)

@@ -155,7 +155,7 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub CloseForm(sender As Object, e As ItemClickEventArgs) Handles SaveItem.ItemClick
+    Private Sub CloseForm(sender As Object, e As ItemClickEventArgs) Handles ExitItem.ItemClick
         Close()
     End Sub
 
@@ -173,16 +173,16 @@ Partial Friend NotInheritable Class MainForm
                 Case StringTable.GetString(1150576165)
                     If GetGridView().RowCount > 0 Then
                         GetApplyFilterItem().Enabled = True
-                        GetCloseItem().Enabled = True
-                        GetExportItem().Enabled = True
-                        GetExportButtonItem().Enabled = True
-                        GetPrintButtonItem().Enabled = True
+                        GetPresetFilterItem().Enabled = True
+                        GetCopyAllItem().Enabled = True
+                        GetCopyValueItem().Enabled = True
+                        GetCopyRowsItem().Enabled = True
                     Else
                         GetApplyFilterItem().Enabled = False
-                        GetCloseItem().Enabled = False
-                        GetExportItem().Enabled = False
-                        GetExportButtonItem().Enabled = False
-                        GetPrintButtonItem().Enabled = False
+                        GetPresetFilterItem().Enabled = False
+                        GetCopyAllItem().Enabled = False
+                        GetCopyValueItem().Enabled = False
+                        GetCopyRowsItem().Enabled = False
                     End If
 
                     ' The filter-clearing menu item is enabled only while this grid has an active
@@ -191,13 +191,13 @@ Partial Friend NotInheritable Class MainForm
 
                 Case StringTable.GetString(1150576369)
                     If GetDetailGridView().RowCount > 0 Then
-                        GetExportItem().Enabled = True
-                        GetExportButtonItem().Enabled = True
-                        GetPrintButtonItem().Enabled = True
+                        GetCopyAllItem().Enabled = True
+                        GetCopyValueItem().Enabled = True
+                        GetCopyRowsItem().Enabled = True
                     Else
-                        GetExportItem().Enabled = False
-                        GetExportButtonItem().Enabled = False
-                        GetPrintButtonItem().Enabled = False
+                        GetCopyAllItem().Enabled = False
+                        GetCopyValueItem().Enabled = False
+                        GetCopyRowsItem().Enabled = False
                     End If
 
                     ClearFilterItem.Enabled = Not String.IsNullOrEmpty(GetDetailGridView().ActiveFilterString)
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub RunPageCommands(sender As Object, e As ItemClickEventArgs) Handles ExportItem.ItemClick
+    Private Sub CopyPageEntries(sender As Object, e As ItemClickEventArgs) Handles CopyAllItem.ItemClick
         Try
             Select Case GetTabPane().SelectedPage.Name
                 Case StringTable.GetString(1150576165)
@@ -226,11 +226,11 @@ Partial Friend NotInheritable Class MainForm
         GetGridView().ActiveFilterString = String.Format(StringTable.GetString(1150577745), SingletonBase(Of AppSettings).Instance.GetStartDate(), SingletonBase(Of AppSettings).Instance.GetEndDate())
     End Sub
 
-    Private Sub SetCurrentDateText(sender As Object, e As ItemClickEventArgs) Handles DeleteItem.ItemClick
+    Private Sub SetCurrentDateText(sender As Object, e As ItemClickEventArgs) Handles CurrentDateItem.ItemClick
         GetSearchEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
     End Sub
 
-    Private Sub ShowOptionsForm(sender As Object, e As ItemClickEventArgs) Handles RefreshItem.ItemClick
+    Private Sub ShowDateRangeDialog(sender As Object, e As ItemClickEventArgs) Handles DateRangeItem.ItemClick
         Using dateRangeForm As New DateRangeDialog()
             dateRangeForm.ShowDialog()
         End Using
@@ -244,13 +244,13 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ShowLogForm(sender As Object, e As ItemClickEventArgs) Handles ReportItem.ItemClick
+    Private Sub ShowTimeZoneForm(sender As Object, e As ItemClickEventArgs) Handles TimeZoneDetailsItem.ItemClick
         Using timeZoneDialog As New TimeZoneForm()
             timeZoneDialog.ShowDialog()
         End Using
     End Sub
 
-    Private Sub RunPageAltCommands(sender As Object, e As ItemClickEventArgs) Handles ExportButtonItem.ItemClick
+    Private Sub CopyFocusedValue(sender As Object, e As ItemClickEventArgs) Handles CopyValueItem.ItemClick
         Try
             Select Case GetTabPane().SelectedPage.Name
                 Case StringTable.GetString(1150576165)
@@ -263,36 +263,36 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub RefreshGridView(sender As Object, e As ItemClickEventArgs) Handles PrintButtonItem.ItemClick
+    Private Sub CopySelectedRows(sender As Object, e As ItemClickEventArgs) Handles CopyRowsItem.ItemClick
         CopyActiveGrid()
     End Sub
 
-    Private Sub UpdateToolbarState(sender As Object, e As EventArgs) Handles ContextMenu.BeforePopup
+    Private Sub UpdateContextMenuItems(sender As Object, e As EventArgs) Handles ContextMenu.BeforePopup
         Try
-            ' The export submenu is always enabled. The commands inside it are enabled only when
-            ' the current page's grid has rows.
+            ' The export submenu is always enabled. The copy commands are enabled only when the
+            ' current page's grid has rows.
             GetExportSubItem().Enabled = True
 
             Select Case GetTabPane().SelectedPage.Name
                 Case StringTable.GetString(1150576165)
                     If GetGridView().RowCount > 0 Then
-                        GetExportItem().Enabled = True
-                        GetExportButtonItem().Enabled = True
-                        GetPrintButtonItem().Enabled = True
+                        GetCopyAllItem().Enabled = True
+                        GetCopyValueItem().Enabled = True
+                        GetCopyRowsItem().Enabled = True
                     Else
-                        GetExportItem().Enabled = False
-                        GetExportButtonItem().Enabled = False
-                        GetPrintButtonItem().Enabled = False
+                        GetCopyAllItem().Enabled = False
+                        GetCopyValueItem().Enabled = False
+                        GetCopyRowsItem().Enabled = False
                     End If
                 Case StringTable.GetString(1150576369)
                     If GetDetailGridView().RowCount > 0 Then
-                        GetExportItem().Enabled = True
-                        GetExportButtonItem().Enabled = True
-                        GetPrintButtonItem().Enabled = True
+                        GetCopyAllItem().Enabled = True
+                        GetCopyValueItem().Enabled = True
+                        GetCopyRowsItem().Enabled = True
                     Else
-                        GetExportItem().Enabled = False
-                        GetExportButtonItem().Enabled = False
-                        GetPrintButtonItem().Enabled = False
+                        GetCopyAllItem().Enabled = False
+                        GetCopyValueItem().Enabled = False
+                        GetCopyRowsItem().Enabled = False
                     End If
             End Select
         Catch
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub ExportGridToExcel(sender As Object, e As ItemClickEventArgs) Handles ClearItem.ItemClick
+    Private Sub ExportGridToExcel(sender As Object, e As ItemClickEventArgs) Handles ExcelExportItem.ItemClick
         ' If the selected page matches neither name, view stays Nothing and the export call fails
         ' inside the Try, so the message box below reports it.
         Dim view As GridView = Nothing
@@ -340,7 +340,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub ExportGridToPdf(sender As Object, e As ItemClickEventArgs) Handles RefreshItem2.ItemClick
+    Private Sub ExportGridToPdf(sender As Object, e As ItemClickEventArgs) Handles PdfExportItem.ItemClick
         Dim view As GridView = Nothing
 
         Try
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenProjectLink(sender As Object, e As ItemClickEventArgs) Handles PrintItem.ItemClick
+    Private Sub OpenProjectLink(sender As Object, e As ItemClickEventArgs) Handles ProjectLinkItem.ItemClick
         Try
             Process.Start(AppInfo.GetProjectUrl())
         Catch
@@ -390,15 +390,15 @@ Partial Friend NotInheritable Class MainForm
             Case StringTable.GetString(1150576165)
                 ' AcceptButton changes per page, so Enter runs that page's main button.
                 AcceptButton = GetDecodeButton()
-                GetDeleteItem().Enabled = False
+                GetCurrentDateItem().Enabled = False
                 GetApplyFilterItem().Enabled = True
-                GetCloseItem().Enabled = True
+                GetPresetFilterItem().Enabled = True
                 GetDateTextEdit().Select()
             Case StringTable.GetString(1150576369)
                 AcceptButton = GetEncodeButton()
-                GetDeleteItem().Enabled = True
+                GetCurrentDateItem().Enabled = True
                 GetApplyFilterItem().Enabled = False
-                GetCloseItem().Enabled = False
+                GetPresetFilterItem().Enabled = False
 
                 ' The current date is filled in only when the field is empty, so text the user
                 ' already entered is kept when switching back to this page.
@@ -407,10 +407,10 @@ Partial Friend NotInheritable Class MainForm
                 End If
 
                 GetSearchEdit().Select()
-            ' On this page only the delete item changes. AcceptButton and the other items keep
+            ' On this page only the current-date item changes. AcceptButton and the other items keep
             ' their previous values.
             Case StringTable.GetString(1150577993)
-                GetDeleteItem().Enabled = False
+                GetCurrentDateItem().Enabled = False
         End Select
     End Sub
 End Class

@@ -73,23 +73,23 @@ Partial Friend NotInheritable Class MainForm
         Me.ActionMenu = New DevExpress.XtraBars.BarSubItem()
         Me.ExportSubItem = New DevExpress.XtraBars.BarSubItem()
         Me.TextExportItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.ClearItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.RefreshItem2 = New DevExpress.XtraBars.BarButtonItem()
-        Me.SaveItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.ExcelExportItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.PdfExportItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.ExitItem = New DevExpress.XtraBars.BarButtonItem()
         Me.ExportMenu = New DevExpress.XtraBars.BarSubItem()
-        Me.DeleteItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.CurrentDateItem = New DevExpress.XtraBars.BarButtonItem()
         Me.ApplyFilterItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.CloseItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.PresetFilterItem = New DevExpress.XtraBars.BarButtonItem()
         Me.ClearFilterItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.ExportItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.ExportButtonItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.PrintButtonItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.RefreshItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.ReportItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.CopyAllItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.CopyValueItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.CopyRowsItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.DateRangeItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.TimeZoneDetailsItem = New DevExpress.XtraBars.BarButtonItem()
         Me.ActionsMenu = New DevExpress.XtraBars.BarSubItem()
         Me.SkinPaletteItem = New DevExpress.XtraBars.SkinPaletteDropDownButtonItem()
         Me.ToolsMenu = New DevExpress.XtraBars.BarSubItem()
-        Me.PrintItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.ProjectLinkItem = New DevExpress.XtraBars.BarButtonItem()
         Me.OpenDialogItem = New DevExpress.XtraBars.BarButtonItem()
         Me.MainBar = New DevExpress.XtraBars.Bar()
         Me.StatusItem = New DevExpress.XtraBars.BarStaticItem()
@@ -660,7 +660,7 @@ Partial Friend NotInheritable Class MainForm
         Me.BarManager.DockControls.Add(Me.TopDock)
         Me.BarManager.DockControls.Add(Me.BottomDock)
         Me.BarManager.Form = Me
-        Me.BarManager.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.ActionMenu, Me.SaveItem, Me.ExportMenu, Me.ToolsMenu, Me.DeleteItem, Me.OpenDialogItem, Me.ApplyFilterItem, Me.ExportItem, Me.PrintItem, Me.RefreshItem, Me.ActionsMenu, Me.SkinPaletteItem, Me.StatusItem, Me.ExportButtonItem, Me.PrintButtonItem, Me.ExportSubItem, Me.TextExportItem, Me.ClearItem, Me.RefreshItem2, Me.CloseItem, Me.ReportItem, Me.ClearFilterItem})
+        Me.BarManager.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.ActionMenu, Me.ExitItem, Me.ExportMenu, Me.ToolsMenu, Me.CurrentDateItem, Me.OpenDialogItem, Me.ApplyFilterItem, Me.CopyAllItem, Me.ProjectLinkItem, Me.DateRangeItem, Me.ActionsMenu, Me.SkinPaletteItem, Me.StatusItem, Me.CopyValueItem, Me.CopyRowsItem, Me.ExportSubItem, Me.TextExportItem, Me.ExcelExportItem, Me.PdfExportItem, Me.PresetFilterItem, Me.TimeZoneDetailsItem, Me.ClearFilterItem})
         Me.BarManager.MainMenu = Me.NavBar
         Me.BarManager.MaxItemId = 42
         Me.BarManager.StatusBar = Me.ToolBar
@@ -676,91 +676,91 @@ Partial Friend NotInheritable Class MainForm
         'ActionMenu
         Me.ActionMenu.Caption = StringTable.GetString(1150575038)
         Me.ActionMenu.Id = 5
-        Me.ActionMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ExportSubItem), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.SaveItem, "", True, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph)})
+        Me.ActionMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ExportSubItem), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.ExitItem, "", True, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph)})
         Me.ActionMenu.Name = StringTable.GetString(1150575026)
         'ExportSubItem
         Me.ExportSubItem.Caption = StringTable.GetString(1150575011)
         Me.ExportSubItem.Id = 35
         Me.ExportSubItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574997)), DevExpress.Utils.Svg.SvgImage)
-        Me.ExportSubItem.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.TextExportItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ClearItem), New DevExpress.XtraBars.LinkPersistInfo(Me.RefreshItem2, True)})
+        Me.ExportSubItem.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.TextExportItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExcelExportItem), New DevExpress.XtraBars.LinkPersistInfo(Me.PdfExportItem, True)})
         Me.ExportSubItem.Name = StringTable.GetString(1150574697)
         'TextExportItem
         Me.TextExportItem.Caption = StringTable.GetString(1150574675)
         Me.TextExportItem.Id = 36
         Me.TextExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574656)), DevExpress.Utils.Svg.SvgImage)
         Me.TextExportItem.Name = StringTable.GetString(1150574608)
-        'ClearItem
-        Me.ClearItem.Caption = StringTable.GetString(1150574838)
-        Me.ClearItem.Id = 37
-        Me.ClearItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574818)), DevExpress.Utils.Svg.SvgImage)
-        Me.ClearItem.Name = StringTable.GetString(1150574769)
-        'RefreshItem2
-        Me.RefreshItem2.Caption = StringTable.GetString(1150574742)
-        Me.RefreshItem2.Id = 38
-        Me.RefreshItem2.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574724)), DevExpress.Utils.Svg.SvgImage)
-        Me.RefreshItem2.Name = StringTable.GetString(1150575445)
-        'SaveItem
-        Me.SaveItem.Caption = StringTable.GetString(1150575420)
-        Me.SaveItem.Id = 6
-        Me.SaveItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575408)), DevExpress.Utils.Svg.SvgImage)
-        Me.SaveItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F4 Or System.Windows.Forms.Keys.Control)
-        Me.SaveItem.Name = StringTable.GetString(1150575367)
-        Me.SaveItem.ShowItemShortcut = DevExpress.Utils.DefaultBoolean.[True]
+        'ExcelExportItem
+        Me.ExcelExportItem.Caption = StringTable.GetString(1150574838)
+        Me.ExcelExportItem.Id = 37
+        Me.ExcelExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574818)), DevExpress.Utils.Svg.SvgImage)
+        Me.ExcelExportItem.Name = StringTable.GetString(1150574769)
+        'PdfExportItem
+        Me.PdfExportItem.Caption = StringTable.GetString(1150574742)
+        Me.PdfExportItem.Id = 38
+        Me.PdfExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574724)), DevExpress.Utils.Svg.SvgImage)
+        Me.PdfExportItem.Name = StringTable.GetString(1150575445)
+        'ExitItem
+        Me.ExitItem.Caption = StringTable.GetString(1150575420)
+        Me.ExitItem.Id = 6
+        Me.ExitItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575408)), DevExpress.Utils.Svg.SvgImage)
+        Me.ExitItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F4 Or System.Windows.Forms.Keys.Control)
+        Me.ExitItem.Name = StringTable.GetString(1150575367)
+        Me.ExitItem.ShowItemShortcut = DevExpress.Utils.DefaultBoolean.[True]
         'ExportMenu
         Me.ExportMenu.Caption = StringTable.GetString(1150575604)
         Me.ExportMenu.Id = 10
-        Me.ExportMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.DeleteItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ApplyFilterItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.CloseItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ClearFilterItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportButtonItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.PrintButtonItem), New DevExpress.XtraBars.LinkPersistInfo(Me.RefreshItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.ReportItem, True)})
+        Me.ExportMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.CurrentDateItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ApplyFilterItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.PresetFilterItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ClearFilterItem), New DevExpress.XtraBars.LinkPersistInfo(Me.CopyAllItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.CopyValueItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.CopyRowsItem), New DevExpress.XtraBars.LinkPersistInfo(Me.DateRangeItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.TimeZoneDetailsItem, True)})
         Me.ExportMenu.Name = StringTable.GetString(1150575591)
-        'DeleteItem
-        Me.DeleteItem.Caption = StringTable.GetString(1150575575)
-        Me.DeleteItem.Id = 13
-        Me.DeleteItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575551)), DevExpress.Utils.Svg.SvgImage)
-        Me.DeleteItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F8)
-        Me.DeleteItem.Name = StringTable.GetString(1150575493)
+        'CurrentDateItem
+        Me.CurrentDateItem.Caption = StringTable.GetString(1150575575)
+        Me.CurrentDateItem.Id = 13
+        Me.CurrentDateItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575551)), DevExpress.Utils.Svg.SvgImage)
+        Me.CurrentDateItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F8)
+        Me.CurrentDateItem.Name = StringTable.GetString(1150575493)
         'ApplyFilterItem
         Me.ApplyFilterItem.Caption = StringTable.GetString(1150575201)
         Me.ApplyFilterItem.Id = 16
         Me.ApplyFilterItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575178)), DevExpress.Utils.Svg.SvgImage)
         Me.ApplyFilterItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F9)
         Me.ApplyFilterItem.Name = StringTable.GetString(1150575126)
-        'CloseItem
-        Me.CloseItem.Caption = StringTable.GetString(1150575352)
-        Me.CloseItem.Id = 39
-        Me.CloseItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.R Or System.Windows.Forms.Keys.Control)
-        Me.CloseItem.Name = StringTable.GetString(1150575328)
+        'PresetFilterItem
+        Me.PresetFilterItem.Caption = StringTable.GetString(1150575352)
+        Me.PresetFilterItem.Id = 39
+        Me.PresetFilterItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.R Or System.Windows.Forms.Keys.Control)
+        Me.PresetFilterItem.Name = StringTable.GetString(1150575328)
         'ClearFilterItem
         Me.ClearFilterItem.Caption = StringTable.GetString(1150575297)
         Me.ClearFilterItem.Id = 41
         Me.ClearFilterItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575277)), DevExpress.Utils.Svg.SvgImage)
         Me.ClearFilterItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F5)
         Me.ClearFilterItem.Name = StringTable.GetString(1150575995)
-        'ExportItem
-        Me.ExportItem.Caption = StringTable.GetString(1150575967)
-        Me.ExportItem.Id = 17
-        Me.ExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575944)), DevExpress.Utils.Svg.SvgImage)
-        Me.ExportItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.A Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control)
-        Me.ExportItem.Name = StringTable.GetString(1150575892)
-        'ExportButtonItem
-        Me.ExportButtonItem.Caption = StringTable.GetString(1150576118)
-        Me.ExportButtonItem.Id = 26
-        Me.ExportButtonItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150576102)), DevExpress.Utils.Svg.SvgImage)
-        Me.ExportButtonItem.Name = StringTable.GetString(1150576056)
-        Me.ExportButtonItem.ShortcutKeyDisplayString = StringTable.GetString(1150576032)
-        'PrintButtonItem
-        Me.PrintButtonItem.Caption = StringTable.GetString(1150576019)
-        Me.PrintButtonItem.Id = 27
-        Me.PrintButtonItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.C Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control)
-        Me.PrintButtonItem.Name = StringTable.GetString(1150576004)
-        'RefreshItem
-        Me.RefreshItem.Caption = StringTable.GetString(1150575725)
-        Me.RefreshItem.Id = 20
-        Me.RefreshItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575697)), DevExpress.Utils.Svg.SvgImage)
-        Me.RefreshItem.Name = StringTable.GetString(1150575640)
-        'ReportItem
-        Me.ReportItem.Caption = StringTable.GetString(1150575861)
-        Me.ReportItem.Id = 40
-        Me.ReportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575844)), DevExpress.Utils.Svg.SvgImage)
-        Me.ReportItem.Name = StringTable.GetString(1150575799)
+        'CopyAllItem
+        Me.CopyAllItem.Caption = StringTable.GetString(1150575967)
+        Me.CopyAllItem.Id = 17
+        Me.CopyAllItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575944)), DevExpress.Utils.Svg.SvgImage)
+        Me.CopyAllItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.A Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control)
+        Me.CopyAllItem.Name = StringTable.GetString(1150575892)
+        'CopyValueItem
+        Me.CopyValueItem.Caption = StringTable.GetString(1150576118)
+        Me.CopyValueItem.Id = 26
+        Me.CopyValueItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150576102)), DevExpress.Utils.Svg.SvgImage)
+        Me.CopyValueItem.Name = StringTable.GetString(1150576056)
+        Me.CopyValueItem.ShortcutKeyDisplayString = StringTable.GetString(1150576032)
+        'CopyRowsItem
+        Me.CopyRowsItem.Caption = StringTable.GetString(1150576019)
+        Me.CopyRowsItem.Id = 27
+        Me.CopyRowsItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.C Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control)
+        Me.CopyRowsItem.Name = StringTable.GetString(1150576004)
+        'DateRangeItem
+        Me.DateRangeItem.Caption = StringTable.GetString(1150575725)
+        Me.DateRangeItem.Id = 20
+        Me.DateRangeItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575697)), DevExpress.Utils.Svg.SvgImage)
+        Me.DateRangeItem.Name = StringTable.GetString(1150575640)
+        'TimeZoneDetailsItem
+        Me.TimeZoneDetailsItem.Caption = StringTable.GetString(1150575861)
+        Me.TimeZoneDetailsItem.Id = 40
+        Me.TimeZoneDetailsItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575844)), DevExpress.Utils.Svg.SvgImage)
+        Me.TimeZoneDetailsItem.Name = StringTable.GetString(1150575799)
         'ActionsMenu
         Me.ActionsMenu.Caption = StringTable.GetString(1150575776)
         Me.ActionsMenu.Id = 21
@@ -772,13 +772,13 @@ Partial Friend NotInheritable Class MainForm
         'ToolsMenu
         Me.ToolsMenu.Caption = StringTable.GetString(1150576478)
         Me.ToolsMenu.Id = 11
-        Me.ToolsMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.PrintItem), New DevExpress.XtraBars.LinkPersistInfo(Me.OpenDialogItem, True)})
+        Me.ToolsMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ProjectLinkItem), New DevExpress.XtraBars.LinkPersistInfo(Me.OpenDialogItem, True)})
         Me.ToolsMenu.Name = StringTable.GetString(1150576466)
-        'PrintItem
-        Me.PrintItem.Caption = StringTable.GetString(1150580360)
-        Me.PrintItem.Id = 18
-        Me.PrintItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150576451)), DevExpress.Utils.Svg.SvgImage)
-        Me.PrintItem.Name = StringTable.GetString(1150576392)
+        'ProjectLinkItem
+        Me.ProjectLinkItem.Caption = StringTable.GetString(1150580360)
+        Me.ProjectLinkItem.Id = 18
+        Me.ProjectLinkItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150576451)), DevExpress.Utils.Svg.SvgImage)
+        Me.ProjectLinkItem.Name = StringTable.GetString(1150576392)
         'OpenDialogItem
         Me.OpenDialogItem.Caption = StringTable.GetString(1150576611)
         Me.OpenDialogItem.Id = 15
@@ -1186,7 +1186,7 @@ Partial Friend NotInheritable Class MainForm
         Me.ToolBar2.OptionsBar.UseWholeRow = True
         Me.ToolBar2.Text = StringTable.GetString(1150577955)
         'ContextMenu
-        Me.ContextMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ExportItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportButtonItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.PrintButtonItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportSubItem, True)})
+        Me.ContextMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.CopyAllItem), New DevExpress.XtraBars.LinkPersistInfo(Me.CopyValueItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.CopyRowsItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportSubItem, True)})
         Me.ContextMenu.Manager = Me.BarManager
         Me.ContextMenu.Name = StringTable.GetString(1150577940)
         'MainForm
@@ -1327,21 +1327,21 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents ActionMenu As DevExpress.XtraBars.BarSubItem
     Friend WithEvents ExportSubItem As DevExpress.XtraBars.BarSubItem
     Friend WithEvents TextExportItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents ClearItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents RefreshItem2 As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents SaveItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ExcelExportItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PdfExportItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ExitItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents ExportMenu As DevExpress.XtraBars.BarSubItem
-    Friend WithEvents DeleteItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents CurrentDateItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents ApplyFilterItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents CloseItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PresetFilterItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents ClearFilterItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents ExportItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents ExportButtonItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents PrintButtonItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents RefreshItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents ReportItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents CopyAllItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents CopyValueItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents CopyRowsItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents DateRangeItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents TimeZoneDetailsItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents ActionsMenu As DevExpress.XtraBars.BarSubItem
-    Friend WithEvents PrintItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProjectLinkItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents OpenDialogItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents MainBar As DevExpress.XtraBars.Bar
     Friend WithEvents StatusItem As DevExpress.XtraBars.BarStaticItem

@@ -288,7 +288,7 @@ Partial Friend NotInheritable Class MainForm
 		' The locale is restored by display text, so a changed resource string leaves stored text
 		' that matches no item.
 		GetFilterCombo().Text = SingletonBase(Of AppSettings).Instance.GetDateFormat()
-		GetDeleteItem().Enabled = False
+		GetCurrentDateItem().Enabled = False
 		GetNavBar().OptionsBar.AllowQuickCustomization = False
 	End Sub
 
