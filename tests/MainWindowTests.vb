@@ -35,8 +35,8 @@ Public Class MainWindowTests
     ''' <summary>Types a number into the decoder page and clicks its button.</summary>
     Private Shared Sub Decode(form As MainForm, text As String)
         form.CategoryComboBox.SelectedIndex = 0
-        form.PeriodComboBox.Text = Pattern
-        form.DateTextEdit.Text = text
+        form.PatternComboBox.Text = Pattern
+        form.ValueTextEdit.Text = text
         form.DecodeButton.PerformClick()
     End Sub
 
@@ -92,8 +92,8 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Decode_ANumber_FillsTheDecoderListWithItsReadings()
         Using form = Open()
-            form.DateTextEdit.Text = "1"
-            form.DateTextEdit.Text = String.Empty
+            form.ValueTextEdit.Text = "1"
+            form.ValueTextEdit.Text = String.Empty
             Assert.False(form.DecodeButton.Enabled)
             Decode(form, "1700000000")
             Dim rows = CType(form.GridControl.DataSource, BindingList(Of IDecoderEntry))
@@ -108,9 +108,9 @@ Public Class MainWindowTests
             Decode(form, "1700000000")
             Dim rows = form.GridControl.DataSource
             form.CategoryComboBox.SelectedIndex = 1
-            form.DateTextEdit.Text = "12G4"
+            form.ValueTextEdit.Text = "12G4"
             form.DecodeButton.PerformClick()
-            Assert.NotEqual(String.Empty, form.DateTextEdit.ErrorText)
+            Assert.NotEqual(String.Empty, form.ValueTextEdit.ErrorText)
             Assert.Same(rows, form.GridControl.DataSource)
         End Using
     End Sub
@@ -119,8 +119,8 @@ Public Class MainWindowTests
     Public Sub Encode_ADate_FillsTheEncoderListInTheChosenForm()
         Using form = Open()
             form.TabPane.SelectedPage = form.DetailPage
-            form.SortCombo.SelectedIndex = 0
-            form.SearchEdit.Text = "2023-11-14 22:13:20"
+            form.EncoderFormatCombo.SelectedIndex = 0
+            form.EncoderDateEdit.Text = "2023-11-14 22:13:20"
             form.EncodeButton.PerformClick()
             Dim rows = CType(form.DetailGrid.DataSource, BindingList(Of IEncoderEntry))
             Assert.Equal("1700000000", rows.Single(Function(r) r.DisplayName.StartsWith(TypeDescriptions.GetTypeLabel(ValueKind.UnixSeconds))).Value)
@@ -194,12 +194,12 @@ Public Class MainWindowTests
     <Fact>
     Public Sub TabSwitch_MovesTheAcceptButtonAndTheItemStates_AndFillsTheDate()
         Using form = Open()
-            form.SearchEdit.Text = String.Empty
+            form.EncoderDateEdit.Text = String.Empty
             form.TabPane.SelectedPage = form.DetailPage
             Assert.Same(form.EncodeButton, form.AcceptButton)
             Assert.True(form.CurrentDateItem.Enabled)
             Assert.False(form.ApplyFilterItem.Enabled)
-            Assert.NotEqual(String.Empty, form.SearchEdit.Text)
+            Assert.NotEqual(String.Empty, form.EncoderDateEdit.Text)
 
             form.TabPane.SelectedPage = form.ListPage
             Assert.Same(form.DecodeButton, form.AcceptButton)
@@ -251,10 +251,10 @@ Public Class MainWindowTests
             Popup(form, form.ExportMenu)
             Click(form, form.ClearFilterItem)
             Assert.Equal(String.Empty, form.DetailGridView.ActiveFilterString)
-            form.FilterCombo.SelectedIndex = form.FilterCombo.Properties.Items.IndexOf(AppResources.CultureInfoDisplayName_German_Germany)
-            form.SearchEdit.Text = String.Empty
+            form.DateFormatCombo.SelectedIndex = form.DateFormatCombo.Properties.Items.IndexOf(AppResources.CultureInfoDisplayName_German_Germany)
+            form.EncoderDateEdit.Text = String.Empty
             Click(form, form.CurrentDateItem)
-            Assert.True(Date.TryParseExact(form.SearchEdit.Text, "dd.MM.yyyy HH:mm:ss", Nothing, Globalization.DateTimeStyles.None, Nothing))
+            Assert.True(Date.TryParseExact(form.EncoderDateEdit.Text, "dd.MM.yyyy HH:mm:ss", Nothing, Globalization.DateTimeStyles.None, Nothing))
         End Using
     End Sub
 
@@ -283,16 +283,16 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Pattern_PreviewsTheDateOrMarksABadPattern_AndResetPutsTheDefault()
         Using form = Open()
-            form.PeriodComboBox.Text = "yyyy"
-            Assert.Equal(Date.Now.Year.ToString(), form.TitleTextEdit.Text)
-            Assert.Equal(String.Empty, form.PeriodComboBox.ErrorText)
+            form.PatternComboBox.Text = "yyyy"
+            Assert.Equal(Date.Now.Year.ToString(), form.PatternPreviewTextEdit.Text)
+            Assert.Equal(String.Empty, form.PatternComboBox.ErrorText)
 
-            form.PeriodComboBox.Text = "%"
-            Assert.Equal(String.Empty, form.TitleTextEdit.Text)
-            Assert.NotEqual(String.Empty, form.PeriodComboBox.ErrorText)
+            form.PatternComboBox.Text = "%"
+            Assert.Equal(String.Empty, form.PatternPreviewTextEdit.Text)
+            Assert.NotEqual(String.Empty, form.PatternComboBox.ErrorText)
 
             form.ResetPatternButton.PerformClick()
-            Assert.Equal(StringTable.GetString(1150578101), form.PeriodComboBox.Text)
+            Assert.Equal(StringTable.GetString(1150578101), form.PatternComboBox.Text)
         End Using
     End Sub
 
@@ -312,20 +312,20 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Settings_AreSavedOnCloseAndRestoredAtTheNextLoad()
         Using form = Open()
-            form.PeriodComboBox.Text = "dd.MM.yyyy"
+            form.PatternComboBox.Text = "dd.MM.yyyy"
             form.CategoryComboBox.SelectedIndex = 2
-            form.SortCombo.SelectedIndex = 3
-            form.FilterCombo.Text = AppResources.CultureInfoDisplayName_Czech_CzechRepublic
+            form.EncoderFormatCombo.SelectedIndex = 3
+            form.DateFormatCombo.Text = AppResources.CultureInfoDisplayName_Czech_CzechRepublic
             Click(form, form.ExitItem)
             Assert.False(form.Visible)
         End Using
         Assert.Equal("dd.MM.yyyy", New XmlConfig().GetString("BarcodeTypes", Nothing))
 
         Using form = Open()
-            Assert.Equal("dd.MM.yyyy", form.PeriodComboBox.Text)
+            Assert.Equal("dd.MM.yyyy", form.PatternComboBox.Text)
             Assert.Equal(2, form.CategoryComboBox.SelectedIndex)
-            Assert.Equal(3, form.SortCombo.SelectedIndex)
-            Assert.Equal(AppResources.CultureInfoDisplayName_Czech_CzechRepublic, form.FilterCombo.Text)
+            Assert.Equal(3, form.EncoderFormatCombo.SelectedIndex)
+            Assert.Equal(AppResources.CultureInfoDisplayName_Czech_CzechRepublic, form.DateFormatCombo.Text)
         End Using
     End Sub
 

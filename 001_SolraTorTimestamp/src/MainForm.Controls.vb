@@ -24,12 +24,12 @@ Partial Friend NotInheritable Class MainForm
         Return TabPane
     End Function
 
-    Private Function GetDateTextEdit() As DevExpress.XtraEditors.TextEdit
-        Return DateTextEdit
+    Private Function GetValueTextEdit() As DevExpress.XtraEditors.TextEdit
+        Return ValueTextEdit
     End Function
 
-    Private Function GetSearchEdit() As DevExpress.XtraEditors.TextEdit
-        Return SearchEdit
+    Private Function GetEncoderDateEdit() As DevExpress.XtraEditors.TextEdit
+        Return EncoderDateEdit
     End Function
 
     Private Function GetNameTextEdit() As DevExpress.XtraEditors.TextEdit
@@ -40,16 +40,16 @@ Partial Friend NotInheritable Class MainForm
         Return NameEdit
     End Function
 
-    Private Function GetSortCombo() As DevExpress.XtraEditors.ComboBoxEdit
-        Return SortCombo
+    Private Function GetEncoderFormatCombo() As DevExpress.XtraEditors.ComboBoxEdit
+        Return EncoderFormatCombo
     End Function
 
-    Private Function GetPeriodComboBox() As DevExpress.XtraEditors.ComboBoxEdit
-        Return PeriodComboBox
+    Private Function GetPatternComboBox() As DevExpress.XtraEditors.ComboBoxEdit
+        Return PatternComboBox
     End Function
 
-    Private Function GetFilterCombo() As DevExpress.XtraEditors.ComboBoxEdit
-        Return FilterCombo
+    Private Function GetDateFormatCombo() As DevExpress.XtraEditors.ComboBoxEdit
+        Return DateFormatCombo
     End Function
 
     Private Function GetDecodeButton() As DevExpress.XtraEditors.SimpleButton

@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class MainForm
     End Property
 
     Private Sub ResetPattern(sender As Object, e As EventArgs) Handles ResetPatternButton.Click
-        GetPeriodComboBox().Text = StringTable.GetString(1150578101)
+        GetPatternComboBox().Text = StringTable.GetString(1150578101)
     End Sub
 
     Private Sub HandleEncodeClick(sender As Object, e As EventArgs) Handles EncodeButton.Click
@@ -52,20 +52,20 @@ Partial Friend NotInheritable Class MainForm
         End Using
     End Sub
 
-    Private Sub FormatDateFromText(sender As Object, e As EventArgs) Handles FilterCombo.SelectedIndexChanged
+    Private Sub FormatDateFromText(sender As Object, e As EventArgs) Handles DateFormatCombo.SelectedIndexChanged
         ' The combo text is stored first, because the value read back from GetDateFormat is the
         ' format string used for the date below, for SetCurrentDateText and for the encoder tab.
-        SingletonBase(Of AppSettings).Instance.SetDateFormat(GetFilterCombo().Text)
+        SingletonBase(Of AppSettings).Instance.SetDateFormat(GetDateFormatCombo().Text)
 
         Dim parsedDate As Date
         ' TryParse uses the current culture. Text that does not parse is left unchanged.
-        If Date.TryParse(GetSearchEdit().Text, parsedDate) Then
-            GetSearchEdit().Text = parsedDate.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
+        If Date.TryParse(GetEncoderDateEdit().Text, parsedDate) Then
+            GetEncoderDateEdit().Text = parsedDate.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
         End If
     End Sub
 
     Private Sub ClearErrorText(sender As Object, e As EventArgs) Handles CategoryComboBox.SelectedIndexChanged
-        GetDateTextEdit().ErrorText = String.Empty
+        GetValueTextEdit().ErrorText = String.Empty
     End Sub
 
     Private Sub SaveThemeOnClose(sender As Object, e As CancelEventArgs) Handles Me.Closing
@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class MainForm
 
         ' Focus starts in the date editor, which is also where focus goes when the first page is
         ' selected again.
-        GetDateTextEdit().Select()
+        GetValueTextEdit().Select()
     End Sub
 
     Private Sub SizeFilterBuilderForm(sender As Object, e As DevExpress.XtraGrid.Views.Base.FilterControlEventArgs) Handles GridView.FilterEditorCreated, DetailGridView.FilterEditorCreated
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub SetCurrentDateText(sender As Object, e As ItemClickEventArgs) Handles CurrentDateItem.ItemClick
-        GetSearchEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
+        GetEncoderDateEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
     End Sub
 
     Private Sub ShowDateRangeDialog(sender As Object, e As ItemClickEventArgs) Handles DateRangeItem.ItemClick
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class MainForm
                 GetCurrentDateItem().Enabled = False
                 GetApplyFilterItem().Enabled = True
                 GetPresetFilterItem().Enabled = True
-                GetDateTextEdit().Select()
+                GetValueTextEdit().Select()
             Case StringTable.GetString(1150576369)
                 AcceptButton = GetEncodeButton()
                 GetCurrentDateItem().Enabled = True
@@ -402,11 +402,11 @@ Partial Friend NotInheritable Class MainForm
 
                 ' The current date is filled in only when the field is empty, so text the user
                 ' already entered is kept when switching back to this page.
-                If String.IsNullOrEmpty(GetSearchEdit().Text) Then
-                    GetSearchEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
+                If String.IsNullOrEmpty(GetEncoderDateEdit().Text) Then
+                    GetEncoderDateEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
                 End If
 
-                GetSearchEdit().Select()
+                GetEncoderDateEdit().Select()
             ' On this page only the current-date item changes. AcceptButton and the other items keep
             ' their previous values.
             Case StringTable.GetString(1150577993)

@@ -37,11 +37,11 @@ Partial Friend NotInheritable Class MainForm
         Me.MainLayout = New DevExpress.XtraLayout.LayoutControl()
         Me.DecoderResetTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
         Me.DecoderTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
-        Me.TitleTextEdit = New DevExpress.XtraEditors.TextEdit()
+        Me.PatternPreviewTextEdit = New DevExpress.XtraEditors.TextEdit()
         Me.CategoryComboBox = New DevExpress.XtraEditors.ComboBoxEdit()
-        Me.PeriodComboBox = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.PatternComboBox = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.NameTextEdit = New DevExpress.XtraEditors.TextEdit()
-        Me.DateTextEdit = New DevExpress.XtraEditors.TextEdit()
+        Me.ValueTextEdit = New DevExpress.XtraEditors.TextEdit()
         Me.ResetPatternButton = New DevExpress.XtraEditors.SimpleButton()
         Me.RootGroup2 = New DevExpress.XtraLayout.LayoutControlGroup()
         Me.SearchItem = New DevExpress.XtraLayout.LayoutControlItem()
@@ -103,10 +103,10 @@ Partial Friend NotInheritable Class MainForm
         Me.FilterLayout = New DevExpress.XtraLayout.LayoutControl()
         Me.EncoderResetTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
         Me.EncodeButton = New DevExpress.XtraEditors.SimpleButton()
-        Me.FilterCombo = New DevExpress.XtraEditors.ComboBoxEdit()
-        Me.SearchEdit = New DevExpress.XtraEditors.TextEdit()
+        Me.DateFormatCombo = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.EncoderDateEdit = New DevExpress.XtraEditors.TextEdit()
         Me.EncoderTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
-        Me.SortCombo = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.EncoderFormatCombo = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.NameEdit = New DevExpress.XtraEditors.TextEdit()
         Me.DetailGrid = New DevExpress.XtraGrid.GridControl()
         Me.DetailGridView = New DevExpress.XtraGrid.Views.Grid.GridView()
@@ -138,11 +138,11 @@ Partial Friend NotInheritable Class MainForm
         CType(Me.GridView, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.MainLayout, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.MainLayout.SuspendLayout()
-        CType(Me.TitleTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PatternPreviewTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.CategoryComboBox.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.PeriodComboBox.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PatternComboBox.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.NameTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.DateTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ValueTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RootGroup2, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.SearchItem, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.SpacerItem, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -175,9 +175,9 @@ Partial Friend NotInheritable Class MainForm
         Me.DetailPage.SuspendLayout()
         CType(Me.FilterLayout, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.FilterLayout.SuspendLayout()
-        CType(Me.FilterCombo.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.SearchEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.SortCombo.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DateFormatCombo.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EncoderDateEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EncoderFormatCombo.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.NameEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DetailGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DetailGridView, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -319,12 +319,12 @@ Partial Friend NotInheritable Class MainForm
         'MainLayout
         Me.MainLayout.Controls.Add(Me.DecoderResetTimeZoneButton)
         Me.MainLayout.Controls.Add(Me.DecoderTimeZoneButton)
-        Me.MainLayout.Controls.Add(Me.TitleTextEdit)
+        Me.MainLayout.Controls.Add(Me.PatternPreviewTextEdit)
         Me.MainLayout.Controls.Add(Me.CategoryComboBox)
-        Me.MainLayout.Controls.Add(Me.PeriodComboBox)
+        Me.MainLayout.Controls.Add(Me.PatternComboBox)
         Me.MainLayout.Controls.Add(Me.DecodeButton)
         Me.MainLayout.Controls.Add(Me.NameTextEdit)
-        Me.MainLayout.Controls.Add(Me.DateTextEdit)
+        Me.MainLayout.Controls.Add(Me.ValueTextEdit)
         Me.MainLayout.Controls.Add(Me.GridControl)
         Me.MainLayout.Controls.Add(Me.ResetPatternButton)
         Me.MainLayout.Dock = System.Windows.Forms.DockStyle.Fill
@@ -355,18 +355,18 @@ Partial Friend NotInheritable Class MainForm
         Me.DecoderTimeZoneButton.StyleController = Me.MainLayout
         Me.DecoderTimeZoneButton.TabIndex = 7
         Me.DecoderTimeZoneButton.Text = StringTable.GetString(1150582260)
-        'TitleTextEdit
-        Me.TitleTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.TitleTextEdit.EditValue = StringTable.GetString(1150582247)
-        Me.TitleTextEdit.Location = New System.Drawing.Point(605, 363)
-        Me.TitleTextEdit.Name = StringTable.GetString(1150582213)
-        Me.TitleTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.TitleTextEdit.Properties.Appearance.Options.UseFont = True
-        Me.TitleTextEdit.Properties.AutoHeight = False
-        Me.TitleTextEdit.Properties.ReadOnly = True
-        Me.TitleTextEdit.Size = New System.Drawing.Size(331, 24)
-        Me.TitleTextEdit.StyleController = Me.MainLayout
-        Me.TitleTextEdit.TabIndex = 9
+        'PatternPreviewTextEdit
+        Me.PatternPreviewTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.PatternPreviewTextEdit.EditValue = StringTable.GetString(1150582247)
+        Me.PatternPreviewTextEdit.Location = New System.Drawing.Point(605, 363)
+        Me.PatternPreviewTextEdit.Name = StringTable.GetString(1150582213)
+        Me.PatternPreviewTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PatternPreviewTextEdit.Properties.Appearance.Options.UseFont = True
+        Me.PatternPreviewTextEdit.Properties.AutoHeight = False
+        Me.PatternPreviewTextEdit.Properties.ReadOnly = True
+        Me.PatternPreviewTextEdit.Size = New System.Drawing.Size(331, 24)
+        Me.PatternPreviewTextEdit.StyleController = Me.MainLayout
+        Me.PatternPreviewTextEdit.TabIndex = 9
         'CategoryComboBox
         Me.CategoryComboBox.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.CategoryComboBox.EditValue = ""
@@ -380,18 +380,18 @@ Partial Friend NotInheritable Class MainForm
         Me.CategoryComboBox.Size = New System.Drawing.Size(331, 24)
         Me.CategoryComboBox.StyleController = Me.MainLayout
         Me.CategoryComboBox.TabIndex = 2
-        'PeriodComboBox
-        Me.PeriodComboBox.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.PeriodComboBox.EditValue = ""
-        Me.PeriodComboBox.Location = New System.Drawing.Point(605, 331)
-        Me.PeriodComboBox.Name = StringTable.GetString(1150581881)
-        Me.PeriodComboBox.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.PeriodComboBox.Properties.Appearance.Options.UseFont = True
-        Me.PeriodComboBox.Properties.AutoHeight = False
-        Me.PeriodComboBox.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
-        Me.PeriodComboBox.Size = New System.Drawing.Size(331, 24)
-        Me.PeriodComboBox.StyleController = Me.MainLayout
-        Me.PeriodComboBox.TabIndex = 8
+        'PatternComboBox
+        Me.PatternComboBox.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.PatternComboBox.EditValue = ""
+        Me.PatternComboBox.Location = New System.Drawing.Point(605, 331)
+        Me.PatternComboBox.Name = StringTable.GetString(1150581881)
+        Me.PatternComboBox.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PatternComboBox.Properties.Appearance.Options.UseFont = True
+        Me.PatternComboBox.Properties.AutoHeight = False
+        Me.PatternComboBox.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.PatternComboBox.Size = New System.Drawing.Size(331, 24)
+        Me.PatternComboBox.StyleController = Me.MainLayout
+        Me.PatternComboBox.TabIndex = 8
         'NameTextEdit
         Me.NameTextEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.NameTextEdit.EditValue = ""
@@ -404,17 +404,17 @@ Partial Friend NotInheritable Class MainForm
         Me.NameTextEdit.Size = New System.Drawing.Size(331, 24)
         Me.NameTextEdit.StyleController = Me.MainLayout
         Me.NameTextEdit.TabIndex = 5
-        'DateTextEdit
-        Me.DateTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.DateTextEdit.EditValue = ""
-        Me.DateTextEdit.Location = New System.Drawing.Point(605, 83)
-        Me.DateTextEdit.Name = StringTable.GetString(1150581797)
-        Me.DateTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DateTextEdit.Properties.Appearance.Options.UseFont = True
-        Me.DateTextEdit.Properties.AutoHeight = False
-        Me.DateTextEdit.Size = New System.Drawing.Size(331, 24)
-        Me.DateTextEdit.StyleController = Me.MainLayout
-        Me.DateTextEdit.TabIndex = 3
+        'ValueTextEdit
+        Me.ValueTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.ValueTextEdit.EditValue = ""
+        Me.ValueTextEdit.Location = New System.Drawing.Point(605, 83)
+        Me.ValueTextEdit.Name = StringTable.GetString(1150581797)
+        Me.ValueTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ValueTextEdit.Properties.Appearance.Options.UseFont = True
+        Me.ValueTextEdit.Properties.AutoHeight = False
+        Me.ValueTextEdit.Size = New System.Drawing.Size(331, 24)
+        Me.ValueTextEdit.StyleController = Me.MainLayout
+        Me.ValueTextEdit.TabIndex = 3
         'ResetPatternButton
         Me.ResetPatternButton.Location = New System.Drawing.Point(840, 398)
         Me.ResetPatternButton.Name = StringTable.GetString(1150581764)
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class MainForm
         Me.OptionsGroup.Text = StringTable.GetString(1150582717)
         'OptionsItem
         Me.OptionsItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.OptionsItem.Control = Me.PeriodComboBox
+        Me.OptionsItem.Control = Me.PatternComboBox
         Me.OptionsItem.Location = New System.Drawing.Point(0, 0)
         Me.OptionsItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.OptionsItem.MinSize = New System.Drawing.Size(124, 32)
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class MainForm
         Me.OptionsItem.TextSize = New System.Drawing.Size(36, 13)
         'ApplyItem
         Me.ApplyItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.ApplyItem.Control = Me.TitleTextEdit
+        Me.ApplyItem.Control = Me.PatternPreviewTextEdit
         Me.ApplyItem.Location = New System.Drawing.Point(0, 32)
         Me.ApplyItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.ApplyItem.MinSize = New System.Drawing.Size(124, 32)
@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class MainForm
         Me.LabelItem.TextSize = New System.Drawing.Size(36, 13)
         'SummaryItem
         Me.SummaryItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.SummaryItem.Control = Me.DateTextEdit
+        Me.SummaryItem.Control = Me.ValueTextEdit
         Me.SummaryItem.Location = New System.Drawing.Point(0, 32)
         Me.SummaryItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.SummaryItem.MinSize = New System.Drawing.Size(124, 32)
@@ -851,10 +851,10 @@ Partial Friend NotInheritable Class MainForm
         'FilterLayout
         Me.FilterLayout.Controls.Add(Me.EncoderResetTimeZoneButton)
         Me.FilterLayout.Controls.Add(Me.EncodeButton)
-        Me.FilterLayout.Controls.Add(Me.FilterCombo)
-        Me.FilterLayout.Controls.Add(Me.SearchEdit)
+        Me.FilterLayout.Controls.Add(Me.DateFormatCombo)
+        Me.FilterLayout.Controls.Add(Me.EncoderDateEdit)
         Me.FilterLayout.Controls.Add(Me.EncoderTimeZoneButton)
-        Me.FilterLayout.Controls.Add(Me.SortCombo)
+        Me.FilterLayout.Controls.Add(Me.EncoderFormatCombo)
         Me.FilterLayout.Controls.Add(Me.NameEdit)
         Me.FilterLayout.Controls.Add(Me.DetailGrid)
         Me.FilterLayout.Dock = System.Windows.Forms.DockStyle.Fill
@@ -884,30 +884,30 @@ Partial Friend NotInheritable Class MainForm
         Me.EncodeButton.StyleController = Me.FilterLayout
         Me.EncodeButton.TabIndex = 4
         Me.EncodeButton.Text = StringTable.GetString(1150577021)
-        'FilterCombo
-        Me.FilterCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
-        Me.FilterCombo.EditValue = ""
-        Me.FilterCombo.Location = New System.Drawing.Point(605, 51)
-        Me.FilterCombo.Name = StringTable.GetString(1150577008)
-        Me.FilterCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.FilterCombo.Properties.Appearance.Options.UseFont = True
-        Me.FilterCombo.Properties.AutoHeight = False
-        Me.FilterCombo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
-        Me.FilterCombo.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
-        Me.FilterCombo.Size = New System.Drawing.Size(331, 24)
-        Me.FilterCombo.StyleController = Me.FilterLayout
-        Me.FilterCombo.TabIndex = 6
-        'SearchEdit
-        Me.SearchEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
-        Me.SearchEdit.EditValue = ""
-        Me.SearchEdit.Location = New System.Drawing.Point(605, 83)
-        Me.SearchEdit.Name = StringTable.GetString(1150576959)
-        Me.SearchEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.SearchEdit.Properties.Appearance.Options.UseFont = True
-        Me.SearchEdit.Properties.AutoHeight = False
-        Me.SearchEdit.Size = New System.Drawing.Size(331, 24)
-        Me.SearchEdit.StyleController = Me.FilterLayout
-        Me.SearchEdit.TabIndex = 3
+        'DateFormatCombo
+        Me.DateFormatCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
+        Me.DateFormatCombo.EditValue = ""
+        Me.DateFormatCombo.Location = New System.Drawing.Point(605, 51)
+        Me.DateFormatCombo.Name = StringTable.GetString(1150577008)
+        Me.DateFormatCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DateFormatCombo.Properties.Appearance.Options.UseFont = True
+        Me.DateFormatCombo.Properties.AutoHeight = False
+        Me.DateFormatCombo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.DateFormatCombo.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
+        Me.DateFormatCombo.Size = New System.Drawing.Size(331, 24)
+        Me.DateFormatCombo.StyleController = Me.FilterLayout
+        Me.DateFormatCombo.TabIndex = 6
+        'EncoderDateEdit
+        Me.EncoderDateEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
+        Me.EncoderDateEdit.EditValue = ""
+        Me.EncoderDateEdit.Location = New System.Drawing.Point(605, 83)
+        Me.EncoderDateEdit.Name = StringTable.GetString(1150576959)
+        Me.EncoderDateEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EncoderDateEdit.Properties.Appearance.Options.UseFont = True
+        Me.EncoderDateEdit.Properties.AutoHeight = False
+        Me.EncoderDateEdit.Size = New System.Drawing.Size(331, 24)
+        Me.EncoderDateEdit.StyleController = Me.FilterLayout
+        Me.EncoderDateEdit.TabIndex = 3
         'EncoderTimeZoneButton
         Me.EncoderTimeZoneButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
         Me.EncoderTimeZoneButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -918,19 +918,19 @@ Partial Friend NotInheritable Class MainForm
         Me.EncoderTimeZoneButton.StyleController = Me.FilterLayout
         Me.EncoderTimeZoneButton.TabIndex = 2
         Me.EncoderTimeZoneButton.Text = StringTable.GetString(1150582260)
-        'SortCombo
-        Me.SortCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
-        Me.SortCombo.EditValue = ""
-        Me.SortCombo.Location = New System.Drawing.Point(605, 331)
-        Me.SortCombo.Name = StringTable.GetString(1150577147)
-        Me.SortCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.SortCombo.Properties.Appearance.Options.UseFont = True
-        Me.SortCombo.Properties.AutoHeight = False
-        Me.SortCombo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
-        Me.SortCombo.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
-        Me.SortCombo.Size = New System.Drawing.Size(331, 24)
-        Me.SortCombo.StyleController = Me.FilterLayout
-        Me.SortCombo.TabIndex = 3
+        'EncoderFormatCombo
+        Me.EncoderFormatCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
+        Me.EncoderFormatCombo.EditValue = ""
+        Me.EncoderFormatCombo.Location = New System.Drawing.Point(605, 331)
+        Me.EncoderFormatCombo.Name = StringTable.GetString(1150577147)
+        Me.EncoderFormatCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EncoderFormatCombo.Properties.Appearance.Options.UseFont = True
+        Me.EncoderFormatCombo.Properties.AutoHeight = False
+        Me.EncoderFormatCombo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.EncoderFormatCombo.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
+        Me.EncoderFormatCombo.Size = New System.Drawing.Size(331, 24)
+        Me.EncoderFormatCombo.StyleController = Me.FilterLayout
+        Me.EncoderFormatCombo.TabIndex = 3
         'NameEdit
         Me.NameEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.NameEdit.EditValue = ""
@@ -1015,7 +1015,7 @@ Partial Friend NotInheritable Class MainForm
         Me.RootGroup.Text = StringTable.GetString(1150577534)
         'ColumnItem
         Me.ColumnItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.ColumnItem.Control = Me.SortCombo
+        Me.ColumnItem.Control = Me.EncoderFormatCombo
         Me.ColumnItem.Location = New System.Drawing.Point(0, 0)
         Me.ColumnItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.ColumnItem.MinSize = New System.Drawing.Size(168, 32)
@@ -1103,7 +1103,7 @@ Partial Friend NotInheritable Class MainForm
         Me.BottomGroup.Text = StringTable.GetString(1150577228)
         'DateItem
         Me.DateItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.DateItem.Control = Me.FilterCombo
+        Me.DateItem.Control = Me.DateFormatCombo
         Me.DateItem.Location = New System.Drawing.Point(0, 0)
         Me.DateItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.DateItem.MinSize = New System.Drawing.Size(168, 32)
@@ -1115,7 +1115,7 @@ Partial Friend NotInheritable Class MainForm
         Me.DateItem.TextSize = New System.Drawing.Size(36, 13)
         'TypeItem
         Me.TypeItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.TypeItem.Control = Me.SearchEdit
+        Me.TypeItem.Control = Me.EncoderDateEdit
         Me.TypeItem.Location = New System.Drawing.Point(0, 32)
         Me.TypeItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.TypeItem.MinSize = New System.Drawing.Size(168, 32)
@@ -1209,11 +1209,11 @@ Partial Friend NotInheritable Class MainForm
         CType(Me.GridView, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.MainLayout, System.ComponentModel.ISupportInitialize).EndInit()
         Me.MainLayout.ResumeLayout(False)
-        CType(Me.TitleTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PatternPreviewTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.CategoryComboBox.Properties, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.PeriodComboBox.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PatternComboBox.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.NameTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.DateTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ValueTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.RootGroup2, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.SearchItem, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.SpacerItem, System.ComponentModel.ISupportInitialize).EndInit()
@@ -1246,9 +1246,9 @@ Partial Friend NotInheritable Class MainForm
         Me.DetailPage.ResumeLayout(False)
         CType(Me.FilterLayout, System.ComponentModel.ISupportInitialize).EndInit()
         Me.FilterLayout.ResumeLayout(False)
-        CType(Me.FilterCombo.Properties, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.SearchEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.SortCombo.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DateFormatCombo.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EncoderDateEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EncoderFormatCombo.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.NameEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DetailGrid, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DetailGridView, System.ComponentModel.ISupportInitialize).EndInit()
@@ -1293,10 +1293,10 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents EditBar As DevExpress.XtraBars.Bar
     Friend WithEvents MainLayout As DevExpress.XtraLayout.LayoutControl
     Friend WithEvents DecoderResetTimeZoneButton As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents TitleTextEdit As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents PeriodComboBox As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents PatternPreviewTextEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents PatternComboBox As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents NameTextEdit As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents DateTextEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents ValueTextEdit As DevExpress.XtraEditors.TextEdit
     Friend WithEvents ResetPatternButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents RootGroup2 As DevExpress.XtraLayout.LayoutControlGroup
     Friend WithEvents SearchItem As DevExpress.XtraLayout.LayoutControlItem
@@ -1354,10 +1354,10 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents FilterLayout As DevExpress.XtraLayout.LayoutControl
     Friend WithEvents EncoderResetTimeZoneButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents EncodeButton As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents FilterCombo As DevExpress.XtraEditors.ComboBoxEdit
-    Friend WithEvents SearchEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents DateFormatCombo As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents EncoderDateEdit As DevExpress.XtraEditors.TextEdit
     Friend WithEvents EncoderTimeZoneButton As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents SortCombo As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents EncoderFormatCombo As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents NameEdit As DevExpress.XtraEditors.TextEdit
     Friend WithEvents ButtonGroup As DevExpress.XtraLayout.LayoutControlGroup
     Friend WithEvents SortItem As DevExpress.XtraLayout.LayoutControlItem

@@ -70,17 +70,17 @@ Partial Friend NotInheritable Class MainForm
         End Using
     End Sub
 
-    Private Sub CategoryComboBox_TextChanged(sender As Object, e As EventArgs) Handles PeriodComboBox.TextChanged
+    Private Sub PatternComboBox_TextChanged(sender As Object, e As EventArgs) Handles PatternComboBox.TextChanged
         Try
             ' Clear any earlier error first, so that a valid format removes the error mark.
-            PeriodComboBox.ErrorText = String.Empty
+            PatternComboBox.ErrorText = String.Empty
             ' The combo text is used as a DateTime format string; "yyyy-MM-dd" shows a four-digit
             ' year with a two-digit month and day, and an invalid format throws.
-            TitleTextEdit.Text = DateTime.Now.ToString(PeriodComboBox.Text)
+            PatternPreviewTextEdit.Text = DateTime.Now.ToString(PatternComboBox.Text)
         Catch ex As Exception
-            ' Blank the name so an older date is not shown next to the error.
-            TitleTextEdit.Text = String.Empty
-            PeriodComboBox.ErrorText = StringTable.GetString(1150578055)
+            ' Blank the preview so an older date is not shown next to the error.
+            PatternPreviewTextEdit.Text = String.Empty
+            PatternComboBox.ErrorText = StringTable.GetString(1150578055)
         End Try
     End Sub
 End Class

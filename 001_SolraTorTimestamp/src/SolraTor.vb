@@ -18,10 +18,10 @@ Partial Friend NotInheritable Class MainForm
 	''' The decode button stays disabled while the input is empty, so a conversion never starts
 	''' without text.
 	''' </summary>
-	Private Sub OnInputTextChanged(sender As Object, e As EventArgs) Handles DateTextEdit.TextChanged
-		GetDateTextEdit().ErrorText = String.Empty
+	Private Sub OnInputTextChanged(sender As Object, e As EventArgs) Handles ValueTextEdit.TextChanged
+		GetValueTextEdit().ErrorText = String.Empty
 
-		If String.IsNullOrEmpty(GetDateTextEdit().Text) Then
+		If String.IsNullOrEmpty(GetValueTextEdit().Text) Then
 			GetDecodeButton().Enabled = False
 			Return
 		End If
@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class MainForm
 	''' Filters keystrokes by the selected input format. Control characters such as backspace always
 	''' pass, and setting Handled drops the character.
 	''' </summary>
-	Private Sub OnInputKeyPress(sender As Object, e As KeyPressEventArgs) Handles DateTextEdit.KeyPress
+	Private Sub OnInputKeyPress(sender As Object, e As KeyPressEventArgs) Handles ValueTextEdit.KeyPress
 		Dim edit = CType(sender, TextEdit)
 
 		If Not Char.IsControl(e.KeyChar) Then
@@ -61,10 +61,10 @@ Partial Friend NotInheritable Class MainForm
 			End Select
 		End If
 	End Sub
-	Private Sub OnHexInputTextChanged(sender As Object, e As EventArgs) Handles SearchEdit.TextChanged
-		GetSearchEdit().ErrorText = String.Empty
+	Private Sub OnHexInputTextChanged(sender As Object, e As EventArgs) Handles EncoderDateEdit.TextChanged
+		GetEncoderDateEdit().ErrorText = String.Empty
 
-		If String.IsNullOrEmpty(GetSearchEdit().Text) Then
+		If String.IsNullOrEmpty(GetEncoderDateEdit().Text) Then
 			GetEncodeButton().Enabled = False
 			Return
 		End If
@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class MainForm
 
 		' The header row holds the header text, the selected format and the input, separated by
 		' tabs (character 9), so a paste fills spreadsheet columns.
-		sb.Append(My.Resources.EncoderAspects_Header).Append(Convert.ToChar(9)).Append(GetTypeCombo().EditValue.ToString()).Append(Convert.ToChar(9)).AppendLine(GetDateTextEdit().Text)
+		sb.Append(My.Resources.EncoderAspects_Header).Append(Convert.ToChar(9)).Append(GetTypeCombo().EditValue.ToString()).Append(Convert.ToChar(9)).AppendLine(GetValueTextEdit().Text)
 
 
 		For Each e In ee
@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class MainForm
 		If ee.Count <= 0 Then Return
 
 		' The header row holds the header text and the entered date, separated by a tab.
-		sb.Append(My.Resources.EncoderDecoded_Header).Append(Convert.ToChar(9)).AppendLine(GetSearchEdit().Text)
+		sb.Append(My.Resources.EncoderDecoded_Header).Append(Convert.ToChar(9)).AppendLine(GetEncoderDateEdit().Text)
 
 
 		For Each e In ee
@@ -184,22 +184,22 @@ Partial Friend NotInheritable Class MainForm
 
 		Dim test = New InputValidator(_inputFormat.GetTarget())
 
-		If Not test.TryValidate(GetDateTextEdit().Text) Then
+		If Not test.TryValidate(GetValueTextEdit().Text) Then
 			' On failure the input is replaced by the validator's message and selected for
 			' retyping.
-			GetDateTextEdit().Text = test.GetNormalizedInput()
-			GetDateTextEdit().SelectAll()
-			GetDateTextEdit().ErrorText = test.GetErrorMessage()
+			GetValueTextEdit().Text = test.GetNormalizedInput()
+			GetValueTextEdit().SelectAll()
+			GetValueTextEdit().ErrorText = test.GetErrorMessage()
 			Return
 		End If
 
-		GetDateTextEdit().Text = test.GetNormalizedInput()
+		GetValueTextEdit().Text = test.GetNormalizedInput()
 
 		Dim decoded As New RawValueSource(test)
 		' There is no return here, so the grid is still refilled after the error is flagged.
 		If decoded.ParseEntryValue() Is Nothing Then
-			GetDateTextEdit().SelectAll()
-			GetDateTextEdit().ErrorText = My.Resources.ValueWithError
+			GetValueTextEdit().SelectAll()
+			GetValueTextEdit().ErrorText = My.Resources.ValueWithError
 		End If
 
 		' GetDatePattern returns the pattern combo text that SaveOptions just stored.
@@ -213,18 +213,18 @@ Partial Friend NotInheritable Class MainForm
 	Private Sub OnParseDateClicked()
 		SaveOptions()
 
-		GetSearchEdit().Text = GetSearchEdit().Text.Trim()
+		GetEncoderDateEdit().Text = GetEncoderDateEdit().Text.Trim()
 		Dim d As DateTime
 
 		' Parsing uses the current culture. On failure the previous encoder results stay in the
 		' grid.
-		If Not DateTime.TryParse(GetSearchEdit().Text, d) Then
-			GetSearchEdit().SelectAll()
-			GetSearchEdit().ErrorText = My.Resources.ValueWithError
+		If Not DateTime.TryParse(GetEncoderDateEdit().Text, d) Then
+			GetEncoderDateEdit().SelectAll()
+			GetEncoderDateEdit().ErrorText = My.Resources.ValueWithError
 			Return
 		End If
 
-		Dim test As NameTargetPair = CType(GetSortCombo().SelectedItem, NameTargetPair)
+		Dim test As NameTargetPair = CType(GetEncoderFormatCombo().SelectedItem, NameTargetPair)
 
 		Dim encoder As New EntryBuilder(_timeZone, test)
 
@@ -242,8 +242,8 @@ Partial Friend NotInheritable Class MainForm
 		'Datentyp
 		GetTypeCombo().Properties.Items.Clear()
 
-		' Indices are stored in place of items, so this order must match the sort combo and stay
-		' stable, or a saved index selects another format.
+		' Indices are stored in place of items, so this order must match the encoder format combo
+		' and stay stable, or a saved index selects another format.
 		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Numeric, EntryFormat.Numeric))
 		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Little_Endian, EntryFormat.HexLittleEndian))
 		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Big_Endian, EntryFormat.HexBigEndian))
@@ -252,55 +252,55 @@ Partial Friend NotInheritable Class MainForm
 		GetTypeCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetDecoderFormatIndex()
 
 
-		GetSortCombo().Properties.Items.Clear()
+		GetEncoderFormatCombo().Properties.Items.Clear()
 
-		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Numeric, EntryFormat.Numeric))
-		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Little_Endian, EntryFormat.HexLittleEndian))
-		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Big_Endian, EntryFormat.HexBigEndian))
-		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Text, EntryFormat.Text))
-		GetSortCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetEncoderFormatIndex()
+		GetEncoderFormatCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Numeric, EntryFormat.Numeric))
+		GetEncoderFormatCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Little_Endian, EntryFormat.HexLittleEndian))
+		GetEncoderFormatCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Big_Endian, EntryFormat.HexBigEndian))
+		GetEncoderFormatCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Text, EntryFormat.Text))
+		GetEncoderFormatCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetEncoderFormatIndex()
 
 		'ComboBox Datetime Pattern
-		GetPeriodComboBox().Properties.Items.Clear()
+		GetPatternComboBox().Properties.Items.Clear()
 
 		Dim allPatterns As String() = DateTimePatterns.GetAllDateTimePatterns()
 
 		For Each pattern In allPatterns
-			GetPeriodComboBox().Properties.Items.Add(pattern)
+			GetPatternComboBox().Properties.Items.Add(pattern)
 		Next
 
 		' The pattern is restored as free text and need not be one of the listed patterns.
-		GetPeriodComboBox().Text = SingletonBase(Of AppSettings).Instance.GetDatePattern()
+		GetPatternComboBox().Text = SingletonBase(Of AppSettings).Instance.GetDatePattern()
 
 		'Locale
-		GetFilterCombo().Properties.Items.Clear()
+		GetDateFormatCombo().Properties.Items.Clear()
 
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Arabic_Libyan)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Portuguese_Portugal)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Spanish_Spain)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_French_France)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_English_UnitedKingdom)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_English_UnitedStates)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_German_Italy)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_German_Germany)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Czech_CzechRepublic)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Arabic_Libyan)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Portuguese_Portugal)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Spanish_Spain)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_French_France)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_English_UnitedKingdom)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_English_UnitedStates)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_German_Italy)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_German_Germany)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Czech_CzechRepublic)
 
 		' The locale is restored by display text, so a changed resource string leaves stored text
 		' that matches no item.
-		GetFilterCombo().Text = SingletonBase(Of AppSettings).Instance.GetDateFormat()
+		GetDateFormatCombo().Text = SingletonBase(Of AppSettings).Instance.GetDateFormat()
 		GetCurrentDateItem().Enabled = False
 		GetNavBar().OptionsBar.AllowQuickCustomization = False
 	End Sub
 
 	''' <summary>
 	''' This mirrors LoadOptions: DatePattern holds the pattern, DecoderFormatIndex the type index,
-	''' DateFormat the locale text and EncoderFormatIndex the sort index.
+	''' DateFormat the locale text and EncoderFormatIndex the encoder combo's index.
 	''' </summary>
 	Private Sub SaveOptions()
-		SingletonBase(Of AppSettings).Instance.SetDatePattern(GetPeriodComboBox().Text)
+		SingletonBase(Of AppSettings).Instance.SetDatePattern(GetPatternComboBox().Text)
 		SingletonBase(Of AppSettings).Instance.SetDecoderFormatIndex(GetTypeCombo().SelectedIndex)
-		SingletonBase(Of AppSettings).Instance.SetDateFormat(GetFilterCombo().Text)
-		SingletonBase(Of AppSettings).Instance.SetEncoderFormatIndex(GetSortCombo().SelectedIndex)
+		SingletonBase(Of AppSettings).Instance.SetDateFormat(GetDateFormatCombo().Text)
+		SingletonBase(Of AppSettings).Instance.SetEncoderFormatIndex(GetEncoderFormatCombo().SelectedIndex)
 	End Sub
 
 	Private Sub ConfigureDecoderGrid()
