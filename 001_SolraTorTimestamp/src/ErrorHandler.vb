@@ -7,7 +7,7 @@ Friend NotInheritable Class ErrorHandler
             ' exit fails.
             Dim msg = ExceptionLogger.LogException(ex, section, errorCode, EventLogEntryType.[Error])
             ShowMessageDialog(ex, msg)
-            ClosedApplication()
+            ExitApplication()
         End If
     End Sub
 
@@ -78,7 +78,7 @@ Friend NotInheritable Class ErrorHandler
         End Try
     End Sub
 
-    Private Shared Sub ClosedApplication()
+    Private Shared Sub ExitApplication()
         Try
             Application.[Exit]()
         Catch

@@ -160,8 +160,8 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub ShowAboutForm(sender As Object, e As ItemClickEventArgs) Handles OpenDialogItem.ItemClick
-        Using updateDialog As New AboutForm()
-            updateDialog.ShowDialog()
+        Using aboutDialog As New AboutForm()
+            aboutDialog.ShowDialog()
         End Using
     End Sub
 
