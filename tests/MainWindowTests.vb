@@ -35,9 +35,9 @@ Public Class MainWindowTests
     ''' <summary>Types a number into the decoder page and clicks its button.</summary>
     Private Shared Sub Decode(form As MainForm, text As String)
         form.CategoryComboBox.SelectedIndex = 0
-        form.PeriodComboBox.Text = Pattern
-        form.DateTextEdit.Text = text
-        form.SearchButton.PerformClick()
+        form.PatternComboBox.Text = Pattern
+        form.ValueTextEdit.Text = text
+        form.DecodeButton.PerformClick()
     End Sub
 
     Private Shared Function MenuItem(form As MainForm, item As DevExpress.XtraBars.BarItem) As ToolStripMenuItem
@@ -92,9 +92,9 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Decode_ANumber_FillsTheDecoderListWithItsReadings()
         Using form = Open()
-            form.DateTextEdit.Text = "1"
-            form.DateTextEdit.Text = String.Empty
-            Assert.False(form.SearchButton.Enabled)
+            form.ValueTextEdit.Text = "1"
+            form.ValueTextEdit.Text = String.Empty
+            Assert.False(form.DecodeButton.Enabled)
             Decode(form, "1700000000")
             Dim rows = CType(form.GridControl.DataSource, BindingList(Of IDecoderEntry))
             Assert.Contains(rows, Function(r) r.DisplayName = String.Format(DCRes.Global_TimestampUTC, TypeDescriptions.DescribeType(ValueKind.UnixSeconds)) AndAlso r.FormattedValue = "2023-11-14 22:13:20")
@@ -108,9 +108,9 @@ Public Class MainWindowTests
             Decode(form, "1700000000")
             Dim rows = form.GridControl.DataSource
             form.CategoryComboBox.SelectedIndex = 1
-            form.DateTextEdit.Text = "12G4"
-            form.SearchButton.PerformClick()
-            Assert.NotEqual(String.Empty, form.DateTextEdit.ErrorText)
+            form.ValueTextEdit.Text = "12G4"
+            form.DecodeButton.PerformClick()
+            Assert.NotEqual(String.Empty, form.ValueTextEdit.ErrorText)
             Assert.Same(rows, form.GridControl.DataSource)
         End Using
     End Sub
@@ -119,9 +119,9 @@ Public Class MainWindowTests
     Public Sub Encode_ADate_FillsTheEncoderListInTheChosenForm()
         Using form = Open()
             form.TabPane.SelectedPage = form.DetailPage
-            form.SortCombo.SelectedIndex = 0
-            form.SearchEdit.Text = "2023-11-14 22:13:20"
-            form.FirstButton.PerformClick()
+            form.EncoderFormatCombo.SelectedIndex = 0
+            form.EncoderDateEdit.Text = "2023-11-14 22:13:20"
+            form.EncodeButton.PerformClick()
             Dim rows = CType(form.DetailGrid.DataSource, BindingList(Of IEncoderEntry))
             Assert.Equal("1700000000", rows.Single(Function(r) r.DisplayName.StartsWith(TypeDescriptions.GetTypeLabel(ValueKind.UnixSeconds))).Value)
         End Using
@@ -131,7 +131,7 @@ Public Class MainWindowTests
     Public Sub CopyAll_PutsTheHeaderAndEveryRowOnTheClipboard()
         Using form = Open()
             Decode(form, "1700000000")
-            Click(form, form.ExportItem)
+            Click(form, form.CopyAllItem)
             Dim lines = Clipboard.GetText().Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
             Assert.Equal(AppResources.EncoderAspects_Header & vbTab & AppResources.DataType_Numeric & vbTab & "1700000000", lines(0))
             Assert.Equal(form.GridView.RowCount + 1, lines.Length)
@@ -143,7 +143,7 @@ Public Class MainWindowTests
         Using form = Open()
             Decode(form, "1700000000")
             Clipboard.SetText("before")
-            Click(form, form.ExportButtonItem)
+            Click(form, form.CopyValueItem)
             Assert.Equal("before", Clipboard.GetText())
         End Using
     End Sub
@@ -153,7 +153,7 @@ Public Class MainWindowTests
         Using form = Open()
             Decode(form, "1700000000")
             Clipboard.SetText("before")
-            Click(form, form.PrintButtonItem)
+            Click(form, form.CopyRowsItem)
             ' The row's two visible cells, empty because their field names are hidden strings.
             Assert.Equal(vbTab, Clipboard.GetText())
         End Using
@@ -173,7 +173,7 @@ Public Class MainWindowTests
     Public Sub ExportToExcel_WritesAWorkbookWithARowPerReading()
         Using form = Open()
             Decode(form, "1700000000")
-            Dim path = Export(form, form.ClearItem, "grid.xls")
+            Dim path = Export(form, form.ExcelExportItem, "grid.xls")
             Using stream = File.OpenRead(path)
                 Assert.Equal(form.GridView.RowCount, New NPOI.HSSF.UserModel.HSSFWorkbook(stream).GetSheetAt(0).LastRowNum)
             End Using
@@ -185,7 +185,7 @@ Public Class MainWindowTests
     Public Sub ExportToPdf_WritesADocument()
         Using form = Open()
             Decode(form, "1700000000")
-            Dim path = Export(form, form.RefreshItem2, "grid.pdf")
+            Dim path = Export(form, form.PdfExportItem, "grid.pdf")
             Assert.True(PdfSharp.Pdf.IO.PdfReader.Open(path, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount >= 1)
             Directory.Delete(IO.Path.GetDirectoryName(path), True)
         End Using
@@ -194,17 +194,17 @@ Public Class MainWindowTests
     <Fact>
     Public Sub TabSwitch_MovesTheAcceptButtonAndTheItemStates_AndFillsTheDate()
         Using form = Open()
-            form.SearchEdit.Text = String.Empty
+            form.EncoderDateEdit.Text = String.Empty
             form.TabPane.SelectedPage = form.DetailPage
-            Assert.Same(form.FirstButton, form.AcceptButton)
-            Assert.True(form.DeleteItem.Enabled)
+            Assert.Same(form.EncodeButton, form.AcceptButton)
+            Assert.True(form.CurrentDateItem.Enabled)
             Assert.False(form.ApplyFilterItem.Enabled)
-            Assert.NotEqual(String.Empty, form.SearchEdit.Text)
+            Assert.NotEqual(String.Empty, form.EncoderDateEdit.Text)
 
             form.TabPane.SelectedPage = form.ListPage
-            Assert.Same(form.SearchButton, form.AcceptButton)
-            Assert.False(form.DeleteItem.Enabled)
-            Assert.True(form.CloseItem.Enabled)
+            Assert.Same(form.DecodeButton, form.AcceptButton)
+            Assert.False(form.CurrentDateItem.Enabled)
+            Assert.True(form.PresetFilterItem.Enabled)
         End Using
     End Sub
 
@@ -212,15 +212,15 @@ Public Class MainWindowTests
     Public Sub Menus_EnableTheirCommandsOnlyForAGridWithRows_AndClearFilterOnlyWithAFilter()
         Using form = Open()
             Popup(form, form.ExportMenu)
-            Assert.False(form.ExportItem.Enabled)
+            Assert.False(form.CopyAllItem.Enabled)
             Assert.False(form.ApplyFilterItem.Enabled)
             Popup(form, form.ActionMenu)
             Assert.False(form.ExportSubItem.Enabled)
 
             Decode(form, "1700000000")
             Popup(form, form.ExportMenu)
-            Assert.True(form.ExportItem.Enabled)
-            Assert.True(form.PrintButtonItem.Enabled)
+            Assert.True(form.CopyAllItem.Enabled)
+            Assert.True(form.CopyRowsItem.Enabled)
             Assert.False(form.ClearFilterItem.Enabled)
             Popup(form, form.ActionMenu)
             Assert.True(form.ExportSubItem.Enabled)
@@ -232,7 +232,7 @@ Public Class MainWindowTests
             ' The rows' menu: its copy commands follow the encoder page's empty grid.
             form.TabPane.SelectedPage = form.DetailPage
             form.ContextMenu.ShowPopup(form.BarManager, form.PointToScreen(Drawing.Point.Empty))
-            Assert.False(form.ExportItem.Enabled)
+            Assert.False(form.CopyAllItem.Enabled)
         End Using
     End Sub
 
@@ -244,17 +244,17 @@ Public Class MainWindowTests
             Assert.Equal(String.Format(StringTable.GetString(1150577745), Settings.GetStartDate(), Settings.GetEndDate()), form.GridView.ActiveFilterString)
             Click(form, form.ClearFilterItem)
             Assert.Equal(String.Empty, form.GridView.ActiveFilterString)
-            Click(form, form.CloseItem)
+            Click(form, form.PresetFilterItem)
             Assert.Equal(StringTable.GetString(1150577709), form.DetailGridView.ActiveFilterString)
 
             form.TabPane.SelectedPage = form.DetailPage
             Popup(form, form.ExportMenu)
             Click(form, form.ClearFilterItem)
             Assert.Equal(String.Empty, form.DetailGridView.ActiveFilterString)
-            form.FilterCombo.SelectedIndex = form.FilterCombo.Properties.Items.IndexOf(AppResources.CultureInfoDisplayName_German_Germany)
-            form.SearchEdit.Text = String.Empty
-            Click(form, form.DeleteItem)
-            Assert.True(Date.TryParseExact(form.SearchEdit.Text, "dd.MM.yyyy HH:mm:ss", Nothing, Globalization.DateTimeStyles.None, Nothing))
+            form.DateFormatCombo.SelectedIndex = form.DateFormatCombo.Properties.Items.IndexOf(AppResources.CultureInfoDisplayName_German_Germany)
+            form.EncoderDateEdit.Text = String.Empty
+            Click(form, form.CurrentDateItem)
+            Assert.True(Date.TryParseExact(form.EncoderDateEdit.Text, "dd.MM.yyyy HH:mm:ss", Nothing, Globalization.DateTimeStyles.None, Nothing))
         End Using
     End Sub
 
@@ -268,13 +268,13 @@ Public Class MainWindowTests
                                                 picker.TimeZoneTree.SetFocusedNode(first.Nodes.First())
                                                 picker.OkButton.PerformClick()
                                             End Sub)
-            form.AddButton.PerformClick()
+            form.DecoderTimeZoneButton.PerformClick()
             Assert.Equal(zone.Id, Settings.GetTimeZoneId())
             Assert.Equal(zone.DisplayName, form.NameTextEdit.Text)
             Assert.Equal(zone.DisplayName, form.NameEdit.Text)
 
             ' The default zone's id is a hidden string, which names no zone: the wrapper takes the local one.
-            form.AddButton2.PerformClick()
+            form.DecoderResetTimeZoneButton.PerformClick()
             Assert.Equal(TimeZoneInfo.Local.Id, Settings.GetTimeZoneId())
             Assert.Equal(TimeZoneInfo.Local.DisplayName, form.NameTextEdit.Text)
         End Using
@@ -283,16 +283,16 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Pattern_PreviewsTheDateOrMarksABadPattern_AndResetPutsTheDefault()
         Using form = Open()
-            form.PeriodComboBox.Text = "yyyy"
-            Assert.Equal(Date.Now.Year.ToString(), form.TitleTextEdit.Text)
-            Assert.Equal(String.Empty, form.PeriodComboBox.ErrorText)
+            form.PatternComboBox.Text = "yyyy"
+            Assert.Equal(Date.Now.Year.ToString(), form.PatternPreviewTextEdit.Text)
+            Assert.Equal(String.Empty, form.PatternComboBox.ErrorText)
 
-            form.PeriodComboBox.Text = "%"
-            Assert.Equal(String.Empty, form.TitleTextEdit.Text)
-            Assert.NotEqual(String.Empty, form.PeriodComboBox.ErrorText)
+            form.PatternComboBox.Text = "%"
+            Assert.Equal(String.Empty, form.PatternPreviewTextEdit.Text)
+            Assert.NotEqual(String.Empty, form.PatternComboBox.ErrorText)
 
-            form.RunButton.PerformClick()
-            Assert.Equal(StringTable.GetString(1150578101), form.PeriodComboBox.Text)
+            form.ResetPatternButton.PerformClick()
+            Assert.Equal(StringTable.GetString(1150578101), form.PatternComboBox.Text)
         End Using
     End Sub
 
@@ -302,9 +302,9 @@ Public Class MainWindowTests
             WhenOpen(Of AboutForm)(Sub(about) about.OkButton.PerformClick())
             Click(form, form.OpenDialogItem)
             WhenOpen(Of DateRangeDialog)(Sub(range) range.Close())
-            Click(form, form.RefreshItem)
+            Click(form, form.DateRangeItem)
             WhenOpen(Of TimeZoneForm)(Sub(details) details.Close())
-            Click(form, form.ReportItem)
+            Click(form, form.TimeZoneDetailsItem)
             Assert.Empty(Application.OpenForms.OfType(Of Form)().Where(Function(f) f IsNot form))
         End Using
     End Sub
@@ -312,20 +312,20 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Settings_AreSavedOnCloseAndRestoredAtTheNextLoad()
         Using form = Open()
-            form.PeriodComboBox.Text = "dd.MM.yyyy"
+            form.PatternComboBox.Text = "dd.MM.yyyy"
             form.CategoryComboBox.SelectedIndex = 2
-            form.SortCombo.SelectedIndex = 3
-            form.FilterCombo.Text = AppResources.CultureInfoDisplayName_Czech_CzechRepublic
-            Click(form, form.SaveItem)
+            form.EncoderFormatCombo.SelectedIndex = 3
+            form.DateFormatCombo.Text = AppResources.CultureInfoDisplayName_Czech_CzechRepublic
+            Click(form, form.ExitItem)
             Assert.False(form.Visible)
         End Using
         Assert.Equal("dd.MM.yyyy", New XmlConfig().GetString("BarcodeTypes", Nothing))
 
         Using form = Open()
-            Assert.Equal("dd.MM.yyyy", form.PeriodComboBox.Text)
+            Assert.Equal("dd.MM.yyyy", form.PatternComboBox.Text)
             Assert.Equal(2, form.CategoryComboBox.SelectedIndex)
-            Assert.Equal(3, form.SortCombo.SelectedIndex)
-            Assert.Equal(AppResources.CultureInfoDisplayName_Czech_CzechRepublic, form.FilterCombo.Text)
+            Assert.Equal(3, form.EncoderFormatCombo.SelectedIndex)
+            Assert.Equal(AppResources.CultureInfoDisplayName_Czech_CzechRepublic, form.DateFormatCombo.Text)
         End Using
     End Sub
 

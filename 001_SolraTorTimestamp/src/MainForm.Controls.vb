@@ -24,12 +24,12 @@ Partial Friend NotInheritable Class MainForm
         Return TabPane
     End Function
 
-    Private Function GetDateTextEdit() As DevExpress.XtraEditors.TextEdit
-        Return DateTextEdit
+    Private Function GetValueTextEdit() As DevExpress.XtraEditors.TextEdit
+        Return ValueTextEdit
     End Function
 
-    Private Function GetSearchEdit() As DevExpress.XtraEditors.TextEdit
-        Return SearchEdit
+    Private Function GetEncoderDateEdit() As DevExpress.XtraEditors.TextEdit
+        Return EncoderDateEdit
     End Function
 
     Private Function GetNameTextEdit() As DevExpress.XtraEditors.TextEdit
@@ -40,24 +40,24 @@ Partial Friend NotInheritable Class MainForm
         Return NameEdit
     End Function
 
-    Private Function GetSortCombo() As DevExpress.XtraEditors.ComboBoxEdit
-        Return SortCombo
+    Private Function GetEncoderFormatCombo() As DevExpress.XtraEditors.ComboBoxEdit
+        Return EncoderFormatCombo
     End Function
 
-    Private Function GetPeriodComboBox() As DevExpress.XtraEditors.ComboBoxEdit
-        Return PeriodComboBox
+    Private Function GetPatternComboBox() As DevExpress.XtraEditors.ComboBoxEdit
+        Return PatternComboBox
     End Function
 
-    Private Function GetFilterCombo() As DevExpress.XtraEditors.ComboBoxEdit
-        Return FilterCombo
+    Private Function GetDateFormatCombo() As DevExpress.XtraEditors.ComboBoxEdit
+        Return DateFormatCombo
     End Function
 
-    Private Function GetSearchButton() As DevExpress.XtraEditors.SimpleButton
-        Return SearchButton
+    Private Function GetDecodeButton() As DevExpress.XtraEditors.SimpleButton
+        Return DecodeButton
     End Function
 
-    Private Function GetFirstButton() As DevExpress.XtraEditors.SimpleButton
-        Return FirstButton
+    Private Function GetEncodeButton() As DevExpress.XtraEditors.SimpleButton
+        Return EncodeButton
     End Function
 
     Private Function GetBarManager() As DevExpress.XtraBars.BarManager
@@ -84,28 +84,28 @@ Partial Friend NotInheritable Class MainForm
         Return ExportSubItem
     End Function
 
-    Private Function GetExportItem() As DevExpress.XtraBars.BarButtonItem
-        Return ExportItem
+    Private Function GetCopyAllItem() As DevExpress.XtraBars.BarButtonItem
+        Return CopyAllItem
     End Function
 
-    Private Function GetExportButtonItem() As DevExpress.XtraBars.BarButtonItem
-        Return ExportButtonItem
+    Private Function GetCopyValueItem() As DevExpress.XtraBars.BarButtonItem
+        Return CopyValueItem
     End Function
 
-    Private Function GetPrintButtonItem() As DevExpress.XtraBars.BarButtonItem
-        Return PrintButtonItem
+    Private Function GetCopyRowsItem() As DevExpress.XtraBars.BarButtonItem
+        Return CopyRowsItem
     End Function
 
     Private Function GetApplyFilterItem() As DevExpress.XtraBars.BarButtonItem
         Return ApplyFilterItem
     End Function
 
-    Private Function GetCloseItem() As DevExpress.XtraBars.BarButtonItem
-        Return CloseItem
+    Private Function GetPresetFilterItem() As DevExpress.XtraBars.BarButtonItem
+        Return PresetFilterItem
     End Function
 
-    Private Function GetDeleteItem() As DevExpress.XtraBars.BarButtonItem
-        Return DeleteItem
+    Private Function GetCurrentDateItem() As DevExpress.XtraBars.BarButtonItem
+        Return CurrentDateItem
     End Function
 
     Private Function GetTypeCombo() As DevExpress.XtraEditors.ComboBoxEdit

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents TopBar As DevExpress.XtraBars.Bar
     Friend WithEvents SecondBar As DevExpress.XtraBars.Bar
     Friend WithEvents ThirdBar As DevExpress.XtraBars.Bar
-    Friend WithEvents SearchButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents DecodeButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents SearchTextBox As DevExpress.XtraEditors.TextEdit
     Friend WithEvents TopDockControl As DevExpress.XtraBars.BarDockControl
     Friend WithEvents BarManager As DevExpress.XtraBars.BarManager
@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents ViewRefreshItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents NameTextBox As DevExpress.XtraEditors.TextEdit
     Friend WithEvents CodeTextBox As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents AddButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents DecoderTimeZoneButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents AddItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents TabPane As DevExpress.XtraBars.Navigation.TabPane
     Friend WithEvents FirstTabPage As DevExpress.XtraBars.Navigation.TabNavigationPage
@@ -70,17 +70,17 @@ Partial Friend NotInheritable Class MainForm
         End Using
     End Sub
 
-    Private Sub CategoryComboBox_TextChanged(sender As Object, e As EventArgs) Handles PeriodComboBox.TextChanged
+    Private Sub PatternComboBox_TextChanged(sender As Object, e As EventArgs) Handles PatternComboBox.TextChanged
         Try
             ' Clear any earlier error first, so that a valid format removes the error mark.
-            PeriodComboBox.ErrorText = String.Empty
+            PatternComboBox.ErrorText = String.Empty
             ' The combo text is used as a DateTime format string; "yyyy-MM-dd" shows a four-digit
             ' year with a two-digit month and day, and an invalid format throws.
-            TitleTextEdit.Text = DateTime.Now.ToString(PeriodComboBox.Text)
+            PatternPreviewTextEdit.Text = DateTime.Now.ToString(PatternComboBox.Text)
         Catch ex As Exception
-            ' Blank the name so an older date is not shown next to the error.
-            TitleTextEdit.Text = String.Empty
-            PeriodComboBox.ErrorText = StringTable.GetString(1150578055)
+            ' Blank the preview so an older date is not shown next to the error.
+            PatternPreviewTextEdit.Text = String.Empty
+            PatternComboBox.ErrorText = StringTable.GetString(1150578055)
         End Try
     End Sub
 End Class

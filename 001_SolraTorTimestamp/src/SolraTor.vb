@@ -12,30 +12,30 @@ Partial Friend NotInheritable Class MainForm
 
 #Region "Private Subs"
 	''' <summary>
-	''' The search button stays disabled while the input is empty, so a conversion never starts
+	''' The decode button stays disabled while the input is empty, so a conversion never starts
 	''' without text.
 	''' </summary>
-	Private Sub OnInputTextChanged(sender As Object, e As EventArgs) Handles DateTextEdit.TextChanged
-		GetDateTextEdit().ErrorText = String.Empty
+	Private Sub OnInputTextChanged(sender As Object, e As EventArgs) Handles ValueTextEdit.TextChanged
+		GetValueTextEdit().ErrorText = String.Empty
 
-		If String.IsNullOrEmpty(GetDateTextEdit().Text) Then
-			GetSearchButton().Enabled = False
+		If String.IsNullOrEmpty(GetValueTextEdit().Text) Then
+			GetDecodeButton().Enabled = False
 			Return
 		End If
 
-		GetSearchButton().Enabled = True
+		GetDecodeButton().Enabled = True
 	End Sub
 	''' <summary>
 	''' Filters keystrokes by the selected input format. Control characters such as backspace always
 	''' pass, and setting Handled drops the character.
 	''' </summary>
-	Private Sub OnInputKeyPress(sender As Object, e As KeyPressEventArgs) Handles DateTextEdit.KeyPress
+	Private Sub OnInputKeyPress(sender As Object, e As KeyPressEventArgs) Handles ValueTextEdit.KeyPress
 		If Not Char.IsControl(e.KeyChar) Then
 			' The format is read again on every key, so switching the type combo takes effect at
 			' once.
-			Controller = CType(GetTypeCombo().SelectedItem, NameTargetPair)
+			_inputFormat = CType(GetTypeCombo().SelectedItem, NameTargetPair)
 
-			Select Case Controller.GetTarget()
+			Select Case _inputFormat.GetTarget()
 				Case EntryFormat.Text
 					' alles möglich bei Text
 				Case EntryFormat.Numeric
@@ -56,15 +56,15 @@ Partial Friend NotInheritable Class MainForm
 			End Select
 		End If
 	End Sub
-	Private Sub OnHexInputTextChanged(sender As Object, e As EventArgs) Handles SearchEdit.TextChanged
-		GetSearchEdit().ErrorText = String.Empty
+	Private Sub OnHexInputTextChanged(sender As Object, e As EventArgs) Handles EncoderDateEdit.TextChanged
+		GetEncoderDateEdit().ErrorText = String.Empty
 
-		If String.IsNullOrEmpty(GetSearchEdit().Text) Then
-			GetFirstButton().Enabled = False
+		If String.IsNullOrEmpty(GetEncoderDateEdit().Text) Then
+			GetEncodeButton().Enabled = False
 			Return
 		End If
 
-		GetFirstButton().Enabled = True
+		GetEncodeButton().Enabled = True
 	End Sub
 	Private Sub CopyDecoderEntries()
 		Dim ee As ComponentModel.BindingList(Of IDecoderEntry) = CType(GetGridControl().DataSource, ComponentModel.BindingList(Of IDecoderEntry))
@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class MainForm
 
 		' The header row holds the header text, the selected format and the input, separated by
 		' tabs (character 9), so a paste fills spreadsheet columns.
-		sb.Append(My.Resources.EncoderAspects_Header).Append(ControlChars.Tab).Append(GetTypeCombo().EditValue.ToString()).Append(ControlChars.Tab).AppendLine(GetDateTextEdit().Text)
+		sb.Append(My.Resources.EncoderAspects_Header).Append(ControlChars.Tab).Append(GetTypeCombo().EditValue.ToString()).Append(ControlChars.Tab).AppendLine(GetValueTextEdit().Text)
 
 
 		For Each e In ee
@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class MainForm
 		If ee.Count <= 0 Then Return
 
 		' The header row holds the header text and the entered date, separated by a tab.
-		sb.Append(My.Resources.EncoderDecoded_Header).Append(ControlChars.Tab).AppendLine(GetSearchEdit().Text)
+		sb.Append(My.Resources.EncoderDecoded_Header).Append(ControlChars.Tab).AppendLine(GetEncoderDateEdit().Text)
 
 
 		For Each e In ee
@@ -167,34 +167,34 @@ Partial Friend NotInheritable Class MainForm
 #End Region
 
 #Region "Public Subs"
-	Private Sub OnConvertClicked() Handles SearchButton.Click
+	Private Sub OnConvertClicked() Handles DecodeButton.Click
 		' Options are saved first, so the current selections persist even when validation fails.
 		SaveOptions()
 
-		Controller = CType(GetTypeCombo().SelectedItem, NameTargetPair)
+		_inputFormat = CType(GetTypeCombo().SelectedItem, NameTargetPair)
 
-		Dim validator = New InputValidator(Controller.GetTarget())
+		Dim validator = New InputValidator(_inputFormat.GetTarget())
 
-		If Not validator.TryValidate(GetDateTextEdit().Text) Then
+		If Not validator.TryValidate(GetValueTextEdit().Text) Then
 			' On failure the input is replaced by the validator's message and selected for
 			' retyping.
-			GetDateTextEdit().Text = validator.GetNormalizedInput()
-			GetDateTextEdit().SelectAll()
-			GetDateTextEdit().ErrorText = validator.GetErrorMessage()
+			GetValueTextEdit().Text = validator.GetNormalizedInput()
+			GetValueTextEdit().SelectAll()
+			GetValueTextEdit().ErrorText = validator.GetErrorMessage()
 			Return
 		End If
 
-		GetDateTextEdit().Text = validator.GetNormalizedInput()
+		GetValueTextEdit().Text = validator.GetNormalizedInput()
 
 		Dim decoded As New RawValueSource(validator)
 		' There is no return here, so the grid is still refilled after the error is flagged.
 		If decoded.ParseEntryValue() Is Nothing Then
-			GetDateTextEdit().SelectAll()
-			GetDateTextEdit().ErrorText = My.Resources.ValueWithError
+			GetValueTextEdit().SelectAll()
+			GetValueTextEdit().ErrorText = My.Resources.ValueWithError
 		End If
 
-		' GetUserName returns the pattern combo text that SaveOptions just stored.
-		Dim decoder = New TimestampDecoder(_session, SingletonBase(Of AppSettings).Instance.GetUserName())
+		' GetDatePattern returns the pattern combo text that SaveOptions just stored.
+		Dim decoder = New TimestampDecoder(_timeZone, SingletonBase(Of AppSettings).Instance.GetDatePattern())
 
 		decoder.AddValue(decoded)
 
@@ -204,94 +204,94 @@ Partial Friend NotInheritable Class MainForm
 	Private Sub OnParseDateClicked()
 		SaveOptions()
 
-		GetSearchEdit().Text = GetSearchEdit().Text.Trim()
+		GetEncoderDateEdit().Text = GetEncoderDateEdit().Text.Trim()
 		Dim d As DateTime
 
 		' Parsing uses the current culture. On failure the previous encoder results stay in the
 		' grid.
-		If Not DateTime.TryParse(GetSearchEdit().Text, d) Then
-			GetSearchEdit().SelectAll()
-			GetSearchEdit().ErrorText = My.Resources.ValueWithError
+		If Not DateTime.TryParse(GetEncoderDateEdit().Text, d) Then
+			GetEncoderDateEdit().SelectAll()
+			GetEncoderDateEdit().ErrorText = My.Resources.ValueWithError
 			Return
 		End If
 
-		Dim target As NameTargetPair = CType(GetSortCombo().SelectedItem, NameTargetPair)
+		Dim target As NameTargetPair = CType(GetEncoderFormatCombo().SelectedItem, NameTargetPair)
 
-		Dim encoder As New EntryBuilder(_session, target)
+		Dim encoder As New EntryBuilder(_timeZone, target)
 
 		encoder.AddTimestamp(d)
 
 		GetDetailGrid().DataSource = encoder.GetEntries()
 	End Sub
 	Private Sub LoadOptions()
-		' _session must exist before any convert or parse click, because both pass it on.
-		_session = New TimeZoneWrapper(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
+		' _timeZone must exist before any convert or parse click, because both pass it on.
+		_timeZone = New TimeZoneWrapper(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
 
-		GetNameTextEdit().Text = _session.GetDisplayName()
-		GetNameEdit().Text = _session.GetDisplayName()
+		GetNameTextEdit().Text = _timeZone.GetDisplayName()
+		GetNameEdit().Text = _timeZone.GetDisplayName()
 
 		'Datentyp
 		GetTypeCombo().Properties.Items.Clear()
 
-		' Indices are stored in place of items, so this order must match the sort combo and stay
-		' stable, or a saved index selects another format.
+		' Indices are stored in place of items, so this order must match the encoder format combo
+		' and stay stable, or a saved index selects another format.
 		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Numeric, EntryFormat.Numeric))
 		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Little_Endian, EntryFormat.HexLittleEndian))
 		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Big_Endian, EntryFormat.HexBigEndian))
 		GetTypeCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Text, EntryFormat.Text))
 
-		GetTypeCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetPageSize()
+		GetTypeCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetDecoderFormatIndex()
 
 
-		GetSortCombo().Properties.Items.Clear()
+		GetEncoderFormatCombo().Properties.Items.Clear()
 
-		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Numeric, EntryFormat.Numeric))
-		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Little_Endian, EntryFormat.HexLittleEndian))
-		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Big_Endian, EntryFormat.HexBigEndian))
-		GetSortCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Text, EntryFormat.Text))
-		GetSortCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetRetryLimit()
+		GetEncoderFormatCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Numeric, EntryFormat.Numeric))
+		GetEncoderFormatCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Little_Endian, EntryFormat.HexLittleEndian))
+		GetEncoderFormatCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Big_Endian, EntryFormat.HexBigEndian))
+		GetEncoderFormatCombo().Properties.Items.Add(New NameTargetPair(My.Resources.DataType_Text, EntryFormat.Text))
+		GetEncoderFormatCombo().SelectedIndex = SingletonBase(Of AppSettings).Instance.GetEncoderFormatIndex()
 
 		'ComboBox Datetime Pattern
-		GetPeriodComboBox().Properties.Items.Clear()
+		GetPatternComboBox().Properties.Items.Clear()
 
 		Dim allPatterns As String() = DateTimePatterns.GetAllDateTimePatterns()
 
 		For Each pattern In allPatterns
-			GetPeriodComboBox().Properties.Items.Add(pattern)
+			GetPatternComboBox().Properties.Items.Add(pattern)
 		Next
 
 		' The pattern is restored as free text and need not be one of the listed patterns.
-		GetPeriodComboBox().Text = SingletonBase(Of AppSettings).Instance.GetUserName()
+		GetPatternComboBox().Text = SingletonBase(Of AppSettings).Instance.GetDatePattern()
 
 		'Locale
-		GetFilterCombo().Properties.Items.Clear()
+		GetDateFormatCombo().Properties.Items.Clear()
 
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Arabic_Libyan)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Portuguese_Portugal)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Spanish_Spain)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_French_France)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_English_UnitedKingdom)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_English_UnitedStates)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_German_Italy)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_German_Germany)
-		GetFilterCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Czech_CzechRepublic)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Arabic_Libyan)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Portuguese_Portugal)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Spanish_Spain)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_French_France)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_English_UnitedKingdom)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_English_UnitedStates)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_German_Italy)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_German_Germany)
+		GetDateFormatCombo().Properties.Items.Add(My.Resources.CultureInfoDisplayName_Czech_CzechRepublic)
 
 		' The locale is restored by display text, so a changed resource string leaves stored text
 		' that matches no item.
-		GetFilterCombo().Text = SingletonBase(Of AppSettings).Instance.GetServerUrl()
-		GetDeleteItem().Enabled = False
+		GetDateFormatCombo().Text = SingletonBase(Of AppSettings).Instance.GetDateFormat()
+		GetCurrentDateItem().Enabled = False
 		GetNavBar().OptionsBar.AllowQuickCustomization = False
 	End Sub
 
 	''' <summary>
-	''' This mirrors LoadOptions: UserName holds the pattern, PageSize the type index, ServerUrl the
-	''' locale text and RetryLimit the sort index.
+	''' This mirrors LoadOptions: DatePattern holds the pattern, DecoderFormatIndex the type index,
+	''' DateFormat the locale text and EncoderFormatIndex the encoder combo's index.
 	''' </summary>
 	Private Sub SaveOptions()
-		SingletonBase(Of AppSettings).Instance.SetUserName(GetPeriodComboBox().Text)
-		SingletonBase(Of AppSettings).Instance.SetPageSize(GetTypeCombo().SelectedIndex)
-		SingletonBase(Of AppSettings).Instance.SetServerUrl(GetFilterCombo().Text)
-		SingletonBase(Of AppSettings).Instance.SetRetryLimit(GetSortCombo().SelectedIndex)
+		SingletonBase(Of AppSettings).Instance.SetDatePattern(GetPatternComboBox().Text)
+		SingletonBase(Of AppSettings).Instance.SetDecoderFormatIndex(GetTypeCombo().SelectedIndex)
+		SingletonBase(Of AppSettings).Instance.SetDateFormat(GetDateFormatCombo().Text)
+		SingletonBase(Of AppSettings).Instance.SetEncoderFormatIndex(GetEncoderFormatCombo().SelectedIndex)
 	End Sub
 
 	Private Sub ConfigureDecoderGrid()

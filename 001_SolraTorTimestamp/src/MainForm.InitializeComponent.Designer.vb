@@ -33,16 +33,16 @@ Partial Friend NotInheritable Class MainForm
         Me.ToolBar2 = New DevExpress.XtraBars.Bar()
         Me.FileBar = New DevExpress.XtraBars.Bar()
         Me.EditBar = New DevExpress.XtraBars.Bar()
-        Me.SearchButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.DecodeButton = New DevExpress.XtraEditors.SimpleButton()
         Me.MainLayout = New DevExpress.XtraLayout.LayoutControl()
-        Me.AddButton2 = New DevExpress.XtraEditors.SimpleButton()
-        Me.AddButton = New DevExpress.XtraEditors.SimpleButton()
-        Me.TitleTextEdit = New DevExpress.XtraEditors.TextEdit()
+        Me.DecoderResetTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.DecoderTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.PatternPreviewTextEdit = New DevExpress.XtraEditors.TextEdit()
         Me.CategoryComboBox = New DevExpress.XtraEditors.ComboBoxEdit()
-        Me.PeriodComboBox = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.PatternComboBox = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.NameTextEdit = New DevExpress.XtraEditors.TextEdit()
-        Me.DateTextEdit = New DevExpress.XtraEditors.TextEdit()
-        Me.RunButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.ValueTextEdit = New DevExpress.XtraEditors.TextEdit()
+        Me.ResetPatternButton = New DevExpress.XtraEditors.SimpleButton()
         Me.RootGroup2 = New DevExpress.XtraLayout.LayoutControlGroup()
         Me.SearchItem = New DevExpress.XtraLayout.LayoutControlItem()
         Me.SpacerItem = New DevExpress.XtraLayout.EmptySpaceItem()
@@ -73,23 +73,23 @@ Partial Friend NotInheritable Class MainForm
         Me.ActionMenu = New DevExpress.XtraBars.BarSubItem()
         Me.ExportSubItem = New DevExpress.XtraBars.BarSubItem()
         Me.TextExportItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.ClearItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.RefreshItem2 = New DevExpress.XtraBars.BarButtonItem()
-        Me.SaveItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.ExcelExportItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.PdfExportItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.ExitItem = New DevExpress.XtraBars.BarButtonItem()
         Me.ExportMenu = New DevExpress.XtraBars.BarSubItem()
-        Me.DeleteItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.CurrentDateItem = New DevExpress.XtraBars.BarButtonItem()
         Me.ApplyFilterItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.CloseItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.PresetFilterItem = New DevExpress.XtraBars.BarButtonItem()
         Me.ClearFilterItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.ExportItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.ExportButtonItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.PrintButtonItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.RefreshItem = New DevExpress.XtraBars.BarButtonItem()
-        Me.ReportItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.CopyAllItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.CopyValueItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.CopyRowsItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.DateRangeItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.TimeZoneDetailsItem = New DevExpress.XtraBars.BarButtonItem()
         Me.ActionsMenu = New DevExpress.XtraBars.BarSubItem()
         Me.SkinPaletteItem = New DevExpress.XtraBars.SkinPaletteDropDownButtonItem()
         Me.ToolsMenu = New DevExpress.XtraBars.BarSubItem()
-        Me.PrintItem = New DevExpress.XtraBars.BarButtonItem()
+        Me.ProjectLinkItem = New DevExpress.XtraBars.BarButtonItem()
         Me.OpenDialogItem = New DevExpress.XtraBars.BarButtonItem()
         Me.MainBar = New DevExpress.XtraBars.Bar()
         Me.StatusItem = New DevExpress.XtraBars.BarStaticItem()
@@ -101,12 +101,12 @@ Partial Friend NotInheritable Class MainForm
         Me.ListPage = New DevExpress.XtraBars.Navigation.TabNavigationPage()
         Me.DetailPage = New DevExpress.XtraBars.Navigation.TabNavigationPage()
         Me.FilterLayout = New DevExpress.XtraLayout.LayoutControl()
-        Me.RemoveButton = New DevExpress.XtraEditors.SimpleButton()
-        Me.FirstButton = New DevExpress.XtraEditors.SimpleButton()
-        Me.FilterCombo = New DevExpress.XtraEditors.ComboBoxEdit()
-        Me.SearchEdit = New DevExpress.XtraEditors.TextEdit()
-        Me.SecondButton = New DevExpress.XtraEditors.SimpleButton()
-        Me.SortCombo = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.EncoderResetTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.EncodeButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.DateFormatCombo = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.EncoderDateEdit = New DevExpress.XtraEditors.TextEdit()
+        Me.EncoderTimeZoneButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.EncoderFormatCombo = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.NameEdit = New DevExpress.XtraEditors.TextEdit()
         Me.DetailGrid = New DevExpress.XtraGrid.GridControl()
         Me.DetailGridView = New DevExpress.XtraGrid.Views.Grid.GridView()
@@ -138,11 +138,11 @@ Partial Friend NotInheritable Class MainForm
         CType(Me.GridView, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.MainLayout, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.MainLayout.SuspendLayout()
-        CType(Me.TitleTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PatternPreviewTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.CategoryComboBox.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.PeriodComboBox.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PatternComboBox.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.NameTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.DateTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ValueTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RootGroup2, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.SearchItem, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.SpacerItem, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -175,9 +175,9 @@ Partial Friend NotInheritable Class MainForm
         Me.DetailPage.SuspendLayout()
         CType(Me.FilterLayout, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.FilterLayout.SuspendLayout()
-        CType(Me.FilterCombo.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.SearchEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.SortCombo.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DateFormatCombo.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EncoderDateEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EncoderFormatCombo.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.NameEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DetailGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DetailGridView, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -306,27 +306,27 @@ Partial Friend NotInheritable Class MainForm
         Me.EditBar.OptionsBar.DrawDragBorder = False
         Me.EditBar.OptionsBar.UseWholeRow = True
         Me.EditBar.Text = StringTable.GetString(1150581405)
-        'SearchButton
-        Me.SearchButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.SearchButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.SearchButton.Appearance.Options.UseFont = True
-        Me.SearchButton.Location = New System.Drawing.Point(840, 118)
-        Me.SearchButton.Name = StringTable.GetString(1150581388)
-        Me.SearchButton.Size = New System.Drawing.Size(96, 26)
-        Me.SearchButton.StyleController = Me.MainLayout
-        Me.SearchButton.TabIndex = 4
-        Me.SearchButton.Text = StringTable.GetString(1150582137)
+        'DecodeButton
+        Me.DecodeButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.DecodeButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DecodeButton.Appearance.Options.UseFont = True
+        Me.DecodeButton.Location = New System.Drawing.Point(840, 118)
+        Me.DecodeButton.Name = StringTable.GetString(1150581388)
+        Me.DecodeButton.Size = New System.Drawing.Size(96, 26)
+        Me.DecodeButton.StyleController = Me.MainLayout
+        Me.DecodeButton.TabIndex = 4
+        Me.DecodeButton.Text = StringTable.GetString(1150582137)
         'MainLayout
-        Me.MainLayout.Controls.Add(Me.AddButton2)
-        Me.MainLayout.Controls.Add(Me.AddButton)
-        Me.MainLayout.Controls.Add(Me.TitleTextEdit)
+        Me.MainLayout.Controls.Add(Me.DecoderResetTimeZoneButton)
+        Me.MainLayout.Controls.Add(Me.DecoderTimeZoneButton)
+        Me.MainLayout.Controls.Add(Me.PatternPreviewTextEdit)
         Me.MainLayout.Controls.Add(Me.CategoryComboBox)
-        Me.MainLayout.Controls.Add(Me.PeriodComboBox)
-        Me.MainLayout.Controls.Add(Me.SearchButton)
+        Me.MainLayout.Controls.Add(Me.PatternComboBox)
+        Me.MainLayout.Controls.Add(Me.DecodeButton)
         Me.MainLayout.Controls.Add(Me.NameTextEdit)
-        Me.MainLayout.Controls.Add(Me.DateTextEdit)
+        Me.MainLayout.Controls.Add(Me.ValueTextEdit)
         Me.MainLayout.Controls.Add(Me.GridControl)
-        Me.MainLayout.Controls.Add(Me.RunButton)
+        Me.MainLayout.Controls.Add(Me.ResetPatternButton)
         Me.MainLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainLayout.Location = New System.Drawing.Point(0, 0)
         Me.MainLayout.Name = StringTable.GetString(1150582124)
@@ -335,38 +335,38 @@ Partial Friend NotInheritable Class MainForm
         Me.MainLayout.Size = New System.Drawing.Size(960, 477)
         Me.MainLayout.TabIndex = 4
         Me.MainLayout.Text = StringTable.GetString(1150579588)
-        'AddButton2
-        Me.AddButton2.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.AddButton2.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.AddButton2.Appearance.Options.UseFont = True
-        Me.AddButton2.Location = New System.Drawing.Point(716, 242)
-        Me.AddButton2.Name = StringTable.GetString(1150582092)
-        Me.AddButton2.Size = New System.Drawing.Size(116, 26)
-        Me.AddButton2.StyleController = Me.MainLayout
-        Me.AddButton2.TabIndex = 6
-        Me.AddButton2.Text = StringTable.GetString(1150582059)
-        'AddButton
-        Me.AddButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.AddButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.AddButton.Appearance.Options.UseFont = True
-        Me.AddButton.Location = New System.Drawing.Point(840, 242)
-        Me.AddButton.Name = StringTable.GetString(1150582039)
-        Me.AddButton.Size = New System.Drawing.Size(96, 26)
-        Me.AddButton.StyleController = Me.MainLayout
-        Me.AddButton.TabIndex = 7
-        Me.AddButton.Text = StringTable.GetString(1150582260)
-        'TitleTextEdit
-        Me.TitleTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.TitleTextEdit.EditValue = StringTable.GetString(1150582247)
-        Me.TitleTextEdit.Location = New System.Drawing.Point(605, 363)
-        Me.TitleTextEdit.Name = StringTable.GetString(1150582213)
-        Me.TitleTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.TitleTextEdit.Properties.Appearance.Options.UseFont = True
-        Me.TitleTextEdit.Properties.AutoHeight = False
-        Me.TitleTextEdit.Properties.ReadOnly = True
-        Me.TitleTextEdit.Size = New System.Drawing.Size(331, 24)
-        Me.TitleTextEdit.StyleController = Me.MainLayout
-        Me.TitleTextEdit.TabIndex = 9
+        'DecoderResetTimeZoneButton
+        Me.DecoderResetTimeZoneButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.DecoderResetTimeZoneButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DecoderResetTimeZoneButton.Appearance.Options.UseFont = True
+        Me.DecoderResetTimeZoneButton.Location = New System.Drawing.Point(716, 242)
+        Me.DecoderResetTimeZoneButton.Name = StringTable.GetString(1150582092)
+        Me.DecoderResetTimeZoneButton.Size = New System.Drawing.Size(116, 26)
+        Me.DecoderResetTimeZoneButton.StyleController = Me.MainLayout
+        Me.DecoderResetTimeZoneButton.TabIndex = 6
+        Me.DecoderResetTimeZoneButton.Text = StringTable.GetString(1150582059)
+        'DecoderTimeZoneButton
+        Me.DecoderTimeZoneButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.DecoderTimeZoneButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DecoderTimeZoneButton.Appearance.Options.UseFont = True
+        Me.DecoderTimeZoneButton.Location = New System.Drawing.Point(840, 242)
+        Me.DecoderTimeZoneButton.Name = StringTable.GetString(1150582039)
+        Me.DecoderTimeZoneButton.Size = New System.Drawing.Size(96, 26)
+        Me.DecoderTimeZoneButton.StyleController = Me.MainLayout
+        Me.DecoderTimeZoneButton.TabIndex = 7
+        Me.DecoderTimeZoneButton.Text = StringTable.GetString(1150582260)
+        'PatternPreviewTextEdit
+        Me.PatternPreviewTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.PatternPreviewTextEdit.EditValue = StringTable.GetString(1150582247)
+        Me.PatternPreviewTextEdit.Location = New System.Drawing.Point(605, 363)
+        Me.PatternPreviewTextEdit.Name = StringTable.GetString(1150582213)
+        Me.PatternPreviewTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PatternPreviewTextEdit.Properties.Appearance.Options.UseFont = True
+        Me.PatternPreviewTextEdit.Properties.AutoHeight = False
+        Me.PatternPreviewTextEdit.Properties.ReadOnly = True
+        Me.PatternPreviewTextEdit.Size = New System.Drawing.Size(331, 24)
+        Me.PatternPreviewTextEdit.StyleController = Me.MainLayout
+        Me.PatternPreviewTextEdit.TabIndex = 9
         'CategoryComboBox
         Me.CategoryComboBox.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.CategoryComboBox.EditValue = ""
@@ -380,18 +380,18 @@ Partial Friend NotInheritable Class MainForm
         Me.CategoryComboBox.Size = New System.Drawing.Size(331, 24)
         Me.CategoryComboBox.StyleController = Me.MainLayout
         Me.CategoryComboBox.TabIndex = 2
-        'PeriodComboBox
-        Me.PeriodComboBox.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.PeriodComboBox.EditValue = ""
-        Me.PeriodComboBox.Location = New System.Drawing.Point(605, 331)
-        Me.PeriodComboBox.Name = StringTable.GetString(1150581881)
-        Me.PeriodComboBox.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.PeriodComboBox.Properties.Appearance.Options.UseFont = True
-        Me.PeriodComboBox.Properties.AutoHeight = False
-        Me.PeriodComboBox.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
-        Me.PeriodComboBox.Size = New System.Drawing.Size(331, 24)
-        Me.PeriodComboBox.StyleController = Me.MainLayout
-        Me.PeriodComboBox.TabIndex = 8
+        'PatternComboBox
+        Me.PatternComboBox.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.PatternComboBox.EditValue = ""
+        Me.PatternComboBox.Location = New System.Drawing.Point(605, 331)
+        Me.PatternComboBox.Name = StringTable.GetString(1150581881)
+        Me.PatternComboBox.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PatternComboBox.Properties.Appearance.Options.UseFont = True
+        Me.PatternComboBox.Properties.AutoHeight = False
+        Me.PatternComboBox.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.PatternComboBox.Size = New System.Drawing.Size(331, 24)
+        Me.PatternComboBox.StyleController = Me.MainLayout
+        Me.PatternComboBox.TabIndex = 8
         'NameTextEdit
         Me.NameTextEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.NameTextEdit.EditValue = ""
@@ -404,24 +404,24 @@ Partial Friend NotInheritable Class MainForm
         Me.NameTextEdit.Size = New System.Drawing.Size(331, 24)
         Me.NameTextEdit.StyleController = Me.MainLayout
         Me.NameTextEdit.TabIndex = 5
-        'DateTextEdit
-        Me.DateTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.DateTextEdit.EditValue = ""
-        Me.DateTextEdit.Location = New System.Drawing.Point(605, 83)
-        Me.DateTextEdit.Name = StringTable.GetString(1150581797)
-        Me.DateTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DateTextEdit.Properties.Appearance.Options.UseFont = True
-        Me.DateTextEdit.Properties.AutoHeight = False
-        Me.DateTextEdit.Size = New System.Drawing.Size(331, 24)
-        Me.DateTextEdit.StyleController = Me.MainLayout
-        Me.DateTextEdit.TabIndex = 3
-        'RunButton
-        Me.RunButton.Location = New System.Drawing.Point(840, 398)
-        Me.RunButton.Name = StringTable.GetString(1150581764)
-        Me.RunButton.Size = New System.Drawing.Size(96, 26)
-        Me.RunButton.StyleController = Me.MainLayout
-        Me.RunButton.TabIndex = 10
-        Me.RunButton.Text = StringTable.GetString(1150581984)
+        'ValueTextEdit
+        Me.ValueTextEdit.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.ValueTextEdit.EditValue = ""
+        Me.ValueTextEdit.Location = New System.Drawing.Point(605, 83)
+        Me.ValueTextEdit.Name = StringTable.GetString(1150581797)
+        Me.ValueTextEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ValueTextEdit.Properties.Appearance.Options.UseFont = True
+        Me.ValueTextEdit.Properties.AutoHeight = False
+        Me.ValueTextEdit.Size = New System.Drawing.Size(331, 24)
+        Me.ValueTextEdit.StyleController = Me.MainLayout
+        Me.ValueTextEdit.TabIndex = 3
+        'ResetPatternButton
+        Me.ResetPatternButton.Location = New System.Drawing.Point(840, 398)
+        Me.ResetPatternButton.Name = StringTable.GetString(1150581764)
+        Me.ResetPatternButton.Size = New System.Drawing.Size(96, 26)
+        Me.ResetPatternButton.StyleController = Me.MainLayout
+        Me.ResetPatternButton.TabIndex = 10
+        Me.ResetPatternButton.Text = StringTable.GetString(1150581984)
         'RootGroup2
         Me.RootGroup2.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
         Me.RootGroup2.GroupBordersVisible = False
@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class MainForm
         Me.FilterSpacer.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.FilterSpacer.TextSize = New System.Drawing.Size(0, 0)
         'EditItem
-        Me.EditItem.Control = Me.AddButton
+        Me.EditItem.Control = Me.DecoderTimeZoneButton
         Me.EditItem.Location = New System.Drawing.Point(305, 37)
         Me.EditItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.EditItem.MinSize = New System.Drawing.Size(100, 30)
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class MainForm
         Me.EditItem.TextSize = New System.Drawing.Size(0, 0)
         Me.EditItem.TextVisible = False
         'SecondEditItem
-        Me.SecondEditItem.Control = Me.AddButton2
+        Me.SecondEditItem.Control = Me.DecoderResetTimeZoneButton
         Me.SecondEditItem.Location = New System.Drawing.Point(181, 37)
         Me.SecondEditItem.MaxSize = New System.Drawing.Size(120, 30)
         Me.SecondEditItem.MinSize = New System.Drawing.Size(120, 30)
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class MainForm
         Me.OptionsGroup.Text = StringTable.GetString(1150582717)
         'OptionsItem
         Me.OptionsItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.OptionsItem.Control = Me.PeriodComboBox
+        Me.OptionsItem.Control = Me.PatternComboBox
         Me.OptionsItem.Location = New System.Drawing.Point(0, 0)
         Me.OptionsItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.OptionsItem.MinSize = New System.Drawing.Size(124, 32)
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class MainForm
         Me.OptionsItem.TextSize = New System.Drawing.Size(36, 13)
         'ApplyItem
         Me.ApplyItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.ApplyItem.Control = Me.TitleTextEdit
+        Me.ApplyItem.Control = Me.PatternPreviewTextEdit
         Me.ApplyItem.Location = New System.Drawing.Point(0, 32)
         Me.ApplyItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.ApplyItem.MinSize = New System.Drawing.Size(124, 32)
@@ -566,7 +566,7 @@ Partial Friend NotInheritable Class MainForm
         Me.FooterSpacer.Size = New System.Drawing.Size(305, 30)
         Me.FooterSpacer.TextSize = New System.Drawing.Size(0, 0)
         'DetailItem
-        Me.DetailItem.Control = Me.RunButton
+        Me.DetailItem.Control = Me.ResetPatternButton
         Me.DetailItem.Location = New System.Drawing.Point(305, 69)
         Me.DetailItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.DetailItem.MinSize = New System.Drawing.Size(100, 30)
@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class MainForm
         Me.LabelItem.TextSize = New System.Drawing.Size(36, 13)
         'SummaryItem
         Me.SummaryItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.SummaryItem.Control = Me.DateTextEdit
+        Me.SummaryItem.Control = Me.ValueTextEdit
         Me.SummaryItem.Location = New System.Drawing.Point(0, 32)
         Me.SummaryItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.SummaryItem.MinSize = New System.Drawing.Size(124, 32)
@@ -633,7 +633,7 @@ Partial Friend NotInheritable Class MainForm
         Me.SummaryItem.Text = StringTable.GetString(1150579233)
         Me.SummaryItem.TextSize = New System.Drawing.Size(36, 13)
         'FooterItem
-        Me.FooterItem.Control = Me.SearchButton
+        Me.FooterItem.Control = Me.DecodeButton
         Me.FooterItem.Location = New System.Drawing.Point(305, 69)
         Me.FooterItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.FooterItem.MinSize = New System.Drawing.Size(100, 30)
@@ -660,7 +660,7 @@ Partial Friend NotInheritable Class MainForm
         Me.BarManager.DockControls.Add(Me.TopDock)
         Me.BarManager.DockControls.Add(Me.BottomDock)
         Me.BarManager.Form = Me
-        Me.BarManager.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.ActionMenu, Me.SaveItem, Me.ExportMenu, Me.ToolsMenu, Me.DeleteItem, Me.OpenDialogItem, Me.ApplyFilterItem, Me.ExportItem, Me.PrintItem, Me.RefreshItem, Me.ActionsMenu, Me.SkinPaletteItem, Me.StatusItem, Me.ExportButtonItem, Me.PrintButtonItem, Me.ExportSubItem, Me.TextExportItem, Me.ClearItem, Me.RefreshItem2, Me.CloseItem, Me.ReportItem, Me.ClearFilterItem})
+        Me.BarManager.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.ActionMenu, Me.ExitItem, Me.ExportMenu, Me.ToolsMenu, Me.CurrentDateItem, Me.OpenDialogItem, Me.ApplyFilterItem, Me.CopyAllItem, Me.ProjectLinkItem, Me.DateRangeItem, Me.ActionsMenu, Me.SkinPaletteItem, Me.StatusItem, Me.CopyValueItem, Me.CopyRowsItem, Me.ExportSubItem, Me.TextExportItem, Me.ExcelExportItem, Me.PdfExportItem, Me.PresetFilterItem, Me.TimeZoneDetailsItem, Me.ClearFilterItem})
         Me.BarManager.MainMenu = Me.NavBar
         Me.BarManager.MaxItemId = 42
         Me.BarManager.StatusBar = Me.ToolBar
@@ -676,91 +676,91 @@ Partial Friend NotInheritable Class MainForm
         'ActionMenu
         Me.ActionMenu.Caption = StringTable.GetString(1150575038)
         Me.ActionMenu.Id = 5
-        Me.ActionMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ExportSubItem), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.SaveItem, "", True, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph)})
+        Me.ActionMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ExportSubItem), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.ExitItem, "", True, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph)})
         Me.ActionMenu.Name = StringTable.GetString(1150575026)
         'ExportSubItem
         Me.ExportSubItem.Caption = StringTable.GetString(1150575011)
         Me.ExportSubItem.Id = 35
         Me.ExportSubItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574997)), DevExpress.Utils.Svg.SvgImage)
-        Me.ExportSubItem.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.TextExportItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ClearItem), New DevExpress.XtraBars.LinkPersistInfo(Me.RefreshItem2, True)})
+        Me.ExportSubItem.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.TextExportItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExcelExportItem), New DevExpress.XtraBars.LinkPersistInfo(Me.PdfExportItem, True)})
         Me.ExportSubItem.Name = StringTable.GetString(1150574697)
         'TextExportItem
         Me.TextExportItem.Caption = StringTable.GetString(1150574675)
         Me.TextExportItem.Id = 36
         Me.TextExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574656)), DevExpress.Utils.Svg.SvgImage)
         Me.TextExportItem.Name = StringTable.GetString(1150574608)
-        'ClearItem
-        Me.ClearItem.Caption = StringTable.GetString(1150574838)
-        Me.ClearItem.Id = 37
-        Me.ClearItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574818)), DevExpress.Utils.Svg.SvgImage)
-        Me.ClearItem.Name = StringTable.GetString(1150574769)
-        'RefreshItem2
-        Me.RefreshItem2.Caption = StringTable.GetString(1150574742)
-        Me.RefreshItem2.Id = 38
-        Me.RefreshItem2.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574724)), DevExpress.Utils.Svg.SvgImage)
-        Me.RefreshItem2.Name = StringTable.GetString(1150575445)
-        'SaveItem
-        Me.SaveItem.Caption = StringTable.GetString(1150575420)
-        Me.SaveItem.Id = 6
-        Me.SaveItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575408)), DevExpress.Utils.Svg.SvgImage)
-        Me.SaveItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F4 Or System.Windows.Forms.Keys.Control)
-        Me.SaveItem.Name = StringTable.GetString(1150575367)
-        Me.SaveItem.ShowItemShortcut = DevExpress.Utils.DefaultBoolean.[True]
+        'ExcelExportItem
+        Me.ExcelExportItem.Caption = StringTable.GetString(1150574838)
+        Me.ExcelExportItem.Id = 37
+        Me.ExcelExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574818)), DevExpress.Utils.Svg.SvgImage)
+        Me.ExcelExportItem.Name = StringTable.GetString(1150574769)
+        'PdfExportItem
+        Me.PdfExportItem.Caption = StringTable.GetString(1150574742)
+        Me.PdfExportItem.Id = 38
+        Me.PdfExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150574724)), DevExpress.Utils.Svg.SvgImage)
+        Me.PdfExportItem.Name = StringTable.GetString(1150575445)
+        'ExitItem
+        Me.ExitItem.Caption = StringTable.GetString(1150575420)
+        Me.ExitItem.Id = 6
+        Me.ExitItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575408)), DevExpress.Utils.Svg.SvgImage)
+        Me.ExitItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F4 Or System.Windows.Forms.Keys.Control)
+        Me.ExitItem.Name = StringTable.GetString(1150575367)
+        Me.ExitItem.ShowItemShortcut = DevExpress.Utils.DefaultBoolean.[True]
         'ExportMenu
         Me.ExportMenu.Caption = StringTable.GetString(1150575604)
         Me.ExportMenu.Id = 10
-        Me.ExportMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.DeleteItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ApplyFilterItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.CloseItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ClearFilterItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportButtonItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.PrintButtonItem), New DevExpress.XtraBars.LinkPersistInfo(Me.RefreshItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.ReportItem, True)})
+        Me.ExportMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.CurrentDateItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ApplyFilterItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.PresetFilterItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ClearFilterItem), New DevExpress.XtraBars.LinkPersistInfo(Me.CopyAllItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.CopyValueItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.CopyRowsItem), New DevExpress.XtraBars.LinkPersistInfo(Me.DateRangeItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.TimeZoneDetailsItem, True)})
         Me.ExportMenu.Name = StringTable.GetString(1150575591)
-        'DeleteItem
-        Me.DeleteItem.Caption = StringTable.GetString(1150575575)
-        Me.DeleteItem.Id = 13
-        Me.DeleteItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575551)), DevExpress.Utils.Svg.SvgImage)
-        Me.DeleteItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F8)
-        Me.DeleteItem.Name = StringTable.GetString(1150575493)
+        'CurrentDateItem
+        Me.CurrentDateItem.Caption = StringTable.GetString(1150575575)
+        Me.CurrentDateItem.Id = 13
+        Me.CurrentDateItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575551)), DevExpress.Utils.Svg.SvgImage)
+        Me.CurrentDateItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F8)
+        Me.CurrentDateItem.Name = StringTable.GetString(1150575493)
         'ApplyFilterItem
         Me.ApplyFilterItem.Caption = StringTable.GetString(1150575201)
         Me.ApplyFilterItem.Id = 16
         Me.ApplyFilterItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575178)), DevExpress.Utils.Svg.SvgImage)
         Me.ApplyFilterItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F9)
         Me.ApplyFilterItem.Name = StringTable.GetString(1150575126)
-        'CloseItem
-        Me.CloseItem.Caption = StringTable.GetString(1150575352)
-        Me.CloseItem.Id = 39
-        Me.CloseItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.R Or System.Windows.Forms.Keys.Control)
-        Me.CloseItem.Name = StringTable.GetString(1150575328)
+        'PresetFilterItem
+        Me.PresetFilterItem.Caption = StringTable.GetString(1150575352)
+        Me.PresetFilterItem.Id = 39
+        Me.PresetFilterItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.R Or System.Windows.Forms.Keys.Control)
+        Me.PresetFilterItem.Name = StringTable.GetString(1150575328)
         'ClearFilterItem
         Me.ClearFilterItem.Caption = StringTable.GetString(1150575297)
         Me.ClearFilterItem.Id = 41
         Me.ClearFilterItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575277)), DevExpress.Utils.Svg.SvgImage)
         Me.ClearFilterItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F5)
         Me.ClearFilterItem.Name = StringTable.GetString(1150575995)
-        'ExportItem
-        Me.ExportItem.Caption = StringTable.GetString(1150575967)
-        Me.ExportItem.Id = 17
-        Me.ExportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575944)), DevExpress.Utils.Svg.SvgImage)
-        Me.ExportItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.A Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control)
-        Me.ExportItem.Name = StringTable.GetString(1150575892)
-        'ExportButtonItem
-        Me.ExportButtonItem.Caption = StringTable.GetString(1150576118)
-        Me.ExportButtonItem.Id = 26
-        Me.ExportButtonItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150576102)), DevExpress.Utils.Svg.SvgImage)
-        Me.ExportButtonItem.Name = StringTable.GetString(1150576056)
-        Me.ExportButtonItem.ShortcutKeyDisplayString = StringTable.GetString(1150576032)
-        'PrintButtonItem
-        Me.PrintButtonItem.Caption = StringTable.GetString(1150576019)
-        Me.PrintButtonItem.Id = 27
-        Me.PrintButtonItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.C Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control)
-        Me.PrintButtonItem.Name = StringTable.GetString(1150576004)
-        'RefreshItem
-        Me.RefreshItem.Caption = StringTable.GetString(1150575725)
-        Me.RefreshItem.Id = 20
-        Me.RefreshItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575697)), DevExpress.Utils.Svg.SvgImage)
-        Me.RefreshItem.Name = StringTable.GetString(1150575640)
-        'ReportItem
-        Me.ReportItem.Caption = StringTable.GetString(1150575861)
-        Me.ReportItem.Id = 40
-        Me.ReportItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575844)), DevExpress.Utils.Svg.SvgImage)
-        Me.ReportItem.Name = StringTable.GetString(1150575799)
+        'CopyAllItem
+        Me.CopyAllItem.Caption = StringTable.GetString(1150575967)
+        Me.CopyAllItem.Id = 17
+        Me.CopyAllItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575944)), DevExpress.Utils.Svg.SvgImage)
+        Me.CopyAllItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.A Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control)
+        Me.CopyAllItem.Name = StringTable.GetString(1150575892)
+        'CopyValueItem
+        Me.CopyValueItem.Caption = StringTable.GetString(1150576118)
+        Me.CopyValueItem.Id = 26
+        Me.CopyValueItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150576102)), DevExpress.Utils.Svg.SvgImage)
+        Me.CopyValueItem.Name = StringTable.GetString(1150576056)
+        Me.CopyValueItem.ShortcutKeyDisplayString = StringTable.GetString(1150576032)
+        'CopyRowsItem
+        Me.CopyRowsItem.Caption = StringTable.GetString(1150576019)
+        Me.CopyRowsItem.Id = 27
+        Me.CopyRowsItem.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.C Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control)
+        Me.CopyRowsItem.Name = StringTable.GetString(1150576004)
+        'DateRangeItem
+        Me.DateRangeItem.Caption = StringTable.GetString(1150575725)
+        Me.DateRangeItem.Id = 20
+        Me.DateRangeItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575697)), DevExpress.Utils.Svg.SvgImage)
+        Me.DateRangeItem.Name = StringTable.GetString(1150575640)
+        'TimeZoneDetailsItem
+        Me.TimeZoneDetailsItem.Caption = StringTable.GetString(1150575861)
+        Me.TimeZoneDetailsItem.Id = 40
+        Me.TimeZoneDetailsItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150575844)), DevExpress.Utils.Svg.SvgImage)
+        Me.TimeZoneDetailsItem.Name = StringTable.GetString(1150575799)
         'ActionsMenu
         Me.ActionsMenu.Caption = StringTable.GetString(1150575776)
         Me.ActionsMenu.Id = 21
@@ -772,13 +772,13 @@ Partial Friend NotInheritable Class MainForm
         'ToolsMenu
         Me.ToolsMenu.Caption = StringTable.GetString(1150576478)
         Me.ToolsMenu.Id = 11
-        Me.ToolsMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.PrintItem), New DevExpress.XtraBars.LinkPersistInfo(Me.OpenDialogItem, True)})
+        Me.ToolsMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ProjectLinkItem), New DevExpress.XtraBars.LinkPersistInfo(Me.OpenDialogItem, True)})
         Me.ToolsMenu.Name = StringTable.GetString(1150576466)
-        'PrintItem
-        Me.PrintItem.Caption = StringTable.GetString(1150580360)
-        Me.PrintItem.Id = 18
-        Me.PrintItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150576451)), DevExpress.Utils.Svg.SvgImage)
-        Me.PrintItem.Name = StringTable.GetString(1150576392)
+        'ProjectLinkItem
+        Me.ProjectLinkItem.Caption = StringTable.GetString(1150580360)
+        Me.ProjectLinkItem.Id = 18
+        Me.ProjectLinkItem.ImageOptions.SvgImage = CType(resources.GetObject(StringTable.GetString(1150576451)), DevExpress.Utils.Svg.SvgImage)
+        Me.ProjectLinkItem.Name = StringTable.GetString(1150576392)
         'OpenDialogItem
         Me.OpenDialogItem.Caption = StringTable.GetString(1150576611)
         Me.OpenDialogItem.Id = 15
@@ -849,12 +849,12 @@ Partial Friend NotInheritable Class MainForm
         Me.DetailPage.Name = StringTable.GetString(1150576369)
         Me.DetailPage.Size = New System.Drawing.Size(960, 477)
         'FilterLayout
-        Me.FilterLayout.Controls.Add(Me.RemoveButton)
-        Me.FilterLayout.Controls.Add(Me.FirstButton)
-        Me.FilterLayout.Controls.Add(Me.FilterCombo)
-        Me.FilterLayout.Controls.Add(Me.SearchEdit)
-        Me.FilterLayout.Controls.Add(Me.SecondButton)
-        Me.FilterLayout.Controls.Add(Me.SortCombo)
+        Me.FilterLayout.Controls.Add(Me.EncoderResetTimeZoneButton)
+        Me.FilterLayout.Controls.Add(Me.EncodeButton)
+        Me.FilterLayout.Controls.Add(Me.DateFormatCombo)
+        Me.FilterLayout.Controls.Add(Me.EncoderDateEdit)
+        Me.FilterLayout.Controls.Add(Me.EncoderTimeZoneButton)
+        Me.FilterLayout.Controls.Add(Me.EncoderFormatCombo)
         Me.FilterLayout.Controls.Add(Me.NameEdit)
         Me.FilterLayout.Controls.Add(Me.DetailGrid)
         Me.FilterLayout.Dock = System.Windows.Forms.DockStyle.Fill
@@ -864,73 +864,73 @@ Partial Friend NotInheritable Class MainForm
         Me.FilterLayout.Size = New System.Drawing.Size(960, 477)
         Me.FilterLayout.TabIndex = 8
         Me.FilterLayout.Text = StringTable.GetString(1150579588)
-        'RemoveButton
-        Me.RemoveButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.RemoveButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.RemoveButton.Appearance.Options.UseFont = True
-        Me.RemoveButton.Location = New System.Drawing.Point(716, 242)
-        Me.RemoveButton.Name = StringTable.GetString(1150576305)
-        Me.RemoveButton.Size = New System.Drawing.Size(116, 26)
-        Me.RemoveButton.StyleController = Me.FilterLayout
-        Me.RemoveButton.TabIndex = 6
-        Me.RemoveButton.Text = StringTable.GetString(1150582059)
-        'FirstButton
-        Me.FirstButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.FirstButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.FirstButton.Appearance.Options.UseFont = True
-        Me.FirstButton.Location = New System.Drawing.Point(840, 118)
-        Me.FirstButton.Name = StringTable.GetString(1150576272)
-        Me.FirstButton.Size = New System.Drawing.Size(96, 26)
-        Me.FirstButton.StyleController = Me.FilterLayout
-        Me.FirstButton.TabIndex = 4
-        Me.FirstButton.Text = StringTable.GetString(1150577021)
-        'FilterCombo
-        Me.FilterCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
-        Me.FilterCombo.EditValue = ""
-        Me.FilterCombo.Location = New System.Drawing.Point(605, 51)
-        Me.FilterCombo.Name = StringTable.GetString(1150577008)
-        Me.FilterCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.FilterCombo.Properties.Appearance.Options.UseFont = True
-        Me.FilterCombo.Properties.AutoHeight = False
-        Me.FilterCombo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
-        Me.FilterCombo.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
-        Me.FilterCombo.Size = New System.Drawing.Size(331, 24)
-        Me.FilterCombo.StyleController = Me.FilterLayout
-        Me.FilterCombo.TabIndex = 6
-        'SearchEdit
-        Me.SearchEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
-        Me.SearchEdit.EditValue = ""
-        Me.SearchEdit.Location = New System.Drawing.Point(605, 83)
-        Me.SearchEdit.Name = StringTable.GetString(1150576959)
-        Me.SearchEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.SearchEdit.Properties.Appearance.Options.UseFont = True
-        Me.SearchEdit.Properties.AutoHeight = False
-        Me.SearchEdit.Size = New System.Drawing.Size(331, 24)
-        Me.SearchEdit.StyleController = Me.FilterLayout
-        Me.SearchEdit.TabIndex = 3
-        'SecondButton
-        Me.SecondButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.SecondButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.SecondButton.Appearance.Options.UseFont = True
-        Me.SecondButton.Location = New System.Drawing.Point(840, 242)
-        Me.SecondButton.Name = StringTable.GetString(1150576926)
-        Me.SecondButton.Size = New System.Drawing.Size(96, 26)
-        Me.SecondButton.StyleController = Me.FilterLayout
-        Me.SecondButton.TabIndex = 2
-        Me.SecondButton.Text = StringTable.GetString(1150582260)
-        'SortCombo
-        Me.SortCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
-        Me.SortCombo.EditValue = ""
-        Me.SortCombo.Location = New System.Drawing.Point(605, 331)
-        Me.SortCombo.Name = StringTable.GetString(1150577147)
-        Me.SortCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.SortCombo.Properties.Appearance.Options.UseFont = True
-        Me.SortCombo.Properties.AutoHeight = False
-        Me.SortCombo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
-        Me.SortCombo.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
-        Me.SortCombo.Size = New System.Drawing.Size(331, 24)
-        Me.SortCombo.StyleController = Me.FilterLayout
-        Me.SortCombo.TabIndex = 3
+        'EncoderResetTimeZoneButton
+        Me.EncoderResetTimeZoneButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.EncoderResetTimeZoneButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EncoderResetTimeZoneButton.Appearance.Options.UseFont = True
+        Me.EncoderResetTimeZoneButton.Location = New System.Drawing.Point(716, 242)
+        Me.EncoderResetTimeZoneButton.Name = StringTable.GetString(1150576305)
+        Me.EncoderResetTimeZoneButton.Size = New System.Drawing.Size(116, 26)
+        Me.EncoderResetTimeZoneButton.StyleController = Me.FilterLayout
+        Me.EncoderResetTimeZoneButton.TabIndex = 6
+        Me.EncoderResetTimeZoneButton.Text = StringTable.GetString(1150582059)
+        'EncodeButton
+        Me.EncodeButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.EncodeButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EncodeButton.Appearance.Options.UseFont = True
+        Me.EncodeButton.Location = New System.Drawing.Point(840, 118)
+        Me.EncodeButton.Name = StringTable.GetString(1150576272)
+        Me.EncodeButton.Size = New System.Drawing.Size(96, 26)
+        Me.EncodeButton.StyleController = Me.FilterLayout
+        Me.EncodeButton.TabIndex = 4
+        Me.EncodeButton.Text = StringTable.GetString(1150577021)
+        'DateFormatCombo
+        Me.DateFormatCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
+        Me.DateFormatCombo.EditValue = ""
+        Me.DateFormatCombo.Location = New System.Drawing.Point(605, 51)
+        Me.DateFormatCombo.Name = StringTable.GetString(1150577008)
+        Me.DateFormatCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DateFormatCombo.Properties.Appearance.Options.UseFont = True
+        Me.DateFormatCombo.Properties.AutoHeight = False
+        Me.DateFormatCombo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.DateFormatCombo.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
+        Me.DateFormatCombo.Size = New System.Drawing.Size(331, 24)
+        Me.DateFormatCombo.StyleController = Me.FilterLayout
+        Me.DateFormatCombo.TabIndex = 6
+        'EncoderDateEdit
+        Me.EncoderDateEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
+        Me.EncoderDateEdit.EditValue = ""
+        Me.EncoderDateEdit.Location = New System.Drawing.Point(605, 83)
+        Me.EncoderDateEdit.Name = StringTable.GetString(1150576959)
+        Me.EncoderDateEdit.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150580253), 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EncoderDateEdit.Properties.Appearance.Options.UseFont = True
+        Me.EncoderDateEdit.Properties.AutoHeight = False
+        Me.EncoderDateEdit.Size = New System.Drawing.Size(331, 24)
+        Me.EncoderDateEdit.StyleController = Me.FilterLayout
+        Me.EncoderDateEdit.TabIndex = 3
+        'EncoderTimeZoneButton
+        Me.EncoderTimeZoneButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.EncoderTimeZoneButton.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EncoderTimeZoneButton.Appearance.Options.UseFont = True
+        Me.EncoderTimeZoneButton.Location = New System.Drawing.Point(840, 242)
+        Me.EncoderTimeZoneButton.Name = StringTable.GetString(1150576926)
+        Me.EncoderTimeZoneButton.Size = New System.Drawing.Size(96, 26)
+        Me.EncoderTimeZoneButton.StyleController = Me.FilterLayout
+        Me.EncoderTimeZoneButton.TabIndex = 2
+        Me.EncoderTimeZoneButton.Text = StringTable.GetString(1150582260)
+        'EncoderFormatCombo
+        Me.EncoderFormatCombo.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
+        Me.EncoderFormatCombo.EditValue = ""
+        Me.EncoderFormatCombo.Location = New System.Drawing.Point(605, 331)
+        Me.EncoderFormatCombo.Name = StringTable.GetString(1150577147)
+        Me.EncoderFormatCombo.Properties.Appearance.Font = New System.Drawing.Font(StringTable.GetString(1150579311), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EncoderFormatCombo.Properties.Appearance.Options.UseFont = True
+        Me.EncoderFormatCombo.Properties.AutoHeight = False
+        Me.EncoderFormatCombo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.EncoderFormatCombo.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
+        Me.EncoderFormatCombo.Size = New System.Drawing.Size(331, 24)
+        Me.EncoderFormatCombo.StyleController = Me.FilterLayout
+        Me.EncoderFormatCombo.TabIndex = 3
         'NameEdit
         Me.NameEdit.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.NameEdit.EditValue = ""
@@ -1015,7 +1015,7 @@ Partial Friend NotInheritable Class MainForm
         Me.RootGroup.Text = StringTable.GetString(1150577534)
         'ColumnItem
         Me.ColumnItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.ColumnItem.Control = Me.SortCombo
+        Me.ColumnItem.Control = Me.EncoderFormatCombo
         Me.ColumnItem.Location = New System.Drawing.Point(0, 0)
         Me.ColumnItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.ColumnItem.MinSize = New System.Drawing.Size(168, 32)
@@ -1050,7 +1050,7 @@ Partial Friend NotInheritable Class MainForm
         Me.TextItem.Text = StringTable.GetString(1150581552)
         Me.TextItem.TextSize = New System.Drawing.Size(36, 13)
         'CheckItem
-        Me.CheckItem.Control = Me.SecondButton
+        Me.CheckItem.Control = Me.EncoderTimeZoneButton
         Me.CheckItem.Location = New System.Drawing.Point(305, 37)
         Me.CheckItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.CheckItem.MinSize = New System.Drawing.Size(100, 30)
@@ -1060,7 +1060,7 @@ Partial Friend NotInheritable Class MainForm
         Me.CheckItem.TextSize = New System.Drawing.Size(0, 0)
         Me.CheckItem.TextVisible = False
         'GridItem
-        Me.GridItem.Control = Me.RemoveButton
+        Me.GridItem.Control = Me.EncoderResetTimeZoneButton
         Me.GridItem.Location = New System.Drawing.Point(181, 37)
         Me.GridItem.MaxSize = New System.Drawing.Size(120, 30)
         Me.GridItem.MinSize = New System.Drawing.Size(120, 30)
@@ -1103,7 +1103,7 @@ Partial Friend NotInheritable Class MainForm
         Me.BottomGroup.Text = StringTable.GetString(1150577228)
         'DateItem
         Me.DateItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.DateItem.Control = Me.FilterCombo
+        Me.DateItem.Control = Me.DateFormatCombo
         Me.DateItem.Location = New System.Drawing.Point(0, 0)
         Me.DateItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.DateItem.MinSize = New System.Drawing.Size(168, 32)
@@ -1115,7 +1115,7 @@ Partial Friend NotInheritable Class MainForm
         Me.DateItem.TextSize = New System.Drawing.Size(36, 13)
         'TypeItem
         Me.TypeItem.ContentVertAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.TypeItem.Control = Me.SearchEdit
+        Me.TypeItem.Control = Me.EncoderDateEdit
         Me.TypeItem.Location = New System.Drawing.Point(0, 32)
         Me.TypeItem.MaxSize = New System.Drawing.Size(0, 32)
         Me.TypeItem.MinSize = New System.Drawing.Size(168, 32)
@@ -1126,7 +1126,7 @@ Partial Friend NotInheritable Class MainForm
         Me.TypeItem.Text = StringTable.GetString(1150579233)
         Me.TypeItem.TextSize = New System.Drawing.Size(36, 13)
         'CodeItem
-        Me.CodeItem.Control = Me.FirstButton
+        Me.CodeItem.Control = Me.EncodeButton
         Me.CodeItem.Location = New System.Drawing.Point(305, 69)
         Me.CodeItem.MaxSize = New System.Drawing.Size(100, 30)
         Me.CodeItem.MinSize = New System.Drawing.Size(100, 30)
@@ -1186,11 +1186,11 @@ Partial Friend NotInheritable Class MainForm
         Me.ToolBar2.OptionsBar.UseWholeRow = True
         Me.ToolBar2.Text = StringTable.GetString(1150577955)
         'ContextMenu
-        Me.ContextMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ExportItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportButtonItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.PrintButtonItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportSubItem, True)})
+        Me.ContextMenu.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.CopyAllItem), New DevExpress.XtraBars.LinkPersistInfo(Me.CopyValueItem, True), New DevExpress.XtraBars.LinkPersistInfo(Me.CopyRowsItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ExportSubItem, True)})
         Me.ContextMenu.Manager = Me.BarManager
         Me.ContextMenu.Name = StringTable.GetString(1150577940)
         'MainForm
-        Me.AcceptButton = Me.SearchButton
+        Me.AcceptButton = Me.DecodeButton
         Me.Appearance.Options.UseFont = True
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -1209,11 +1209,11 @@ Partial Friend NotInheritable Class MainForm
         CType(Me.GridView, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.MainLayout, System.ComponentModel.ISupportInitialize).EndInit()
         Me.MainLayout.ResumeLayout(False)
-        CType(Me.TitleTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PatternPreviewTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.CategoryComboBox.Properties, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.PeriodComboBox.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PatternComboBox.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.NameTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.DateTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ValueTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.RootGroup2, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.SearchItem, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.SpacerItem, System.ComponentModel.ISupportInitialize).EndInit()
@@ -1246,9 +1246,9 @@ Partial Friend NotInheritable Class MainForm
         Me.DetailPage.ResumeLayout(False)
         CType(Me.FilterLayout, System.ComponentModel.ISupportInitialize).EndInit()
         Me.FilterLayout.ResumeLayout(False)
-        CType(Me.FilterCombo.Properties, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.SearchEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.SortCombo.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DateFormatCombo.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EncoderDateEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EncoderFormatCombo.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.NameEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DetailGrid, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DetailGridView, System.ComponentModel.ISupportInitialize).EndInit()
@@ -1292,12 +1292,12 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents FileBar As DevExpress.XtraBars.Bar
     Friend WithEvents EditBar As DevExpress.XtraBars.Bar
     Friend WithEvents MainLayout As DevExpress.XtraLayout.LayoutControl
-    Friend WithEvents AddButton2 As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents TitleTextEdit As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents PeriodComboBox As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents DecoderResetTimeZoneButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents PatternPreviewTextEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents PatternComboBox As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents NameTextEdit As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents DateTextEdit As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents RunButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents ValueTextEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents ResetPatternButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents RootGroup2 As DevExpress.XtraLayout.LayoutControlGroup
     Friend WithEvents SearchItem As DevExpress.XtraLayout.LayoutControlItem
     Friend WithEvents SpacerItem As DevExpress.XtraLayout.EmptySpaceItem
@@ -1327,21 +1327,21 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents ActionMenu As DevExpress.XtraBars.BarSubItem
     Friend WithEvents ExportSubItem As DevExpress.XtraBars.BarSubItem
     Friend WithEvents TextExportItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents ClearItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents RefreshItem2 As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents SaveItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ExcelExportItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PdfExportItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ExitItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents ExportMenu As DevExpress.XtraBars.BarSubItem
-    Friend WithEvents DeleteItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents CurrentDateItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents ApplyFilterItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents CloseItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PresetFilterItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents ClearFilterItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents ExportItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents ExportButtonItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents PrintButtonItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents RefreshItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents ReportItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents CopyAllItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents CopyValueItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents CopyRowsItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents DateRangeItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents TimeZoneDetailsItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents ActionsMenu As DevExpress.XtraBars.BarSubItem
-    Friend WithEvents PrintItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ProjectLinkItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents OpenDialogItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents MainBar As DevExpress.XtraBars.Bar
     Friend WithEvents StatusItem As DevExpress.XtraBars.BarStaticItem
@@ -1352,12 +1352,12 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents ListPage As DevExpress.XtraBars.Navigation.TabNavigationPage
     Friend WithEvents DetailPage As DevExpress.XtraBars.Navigation.TabNavigationPage
     Friend WithEvents FilterLayout As DevExpress.XtraLayout.LayoutControl
-    Friend WithEvents RemoveButton As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents FirstButton As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents FilterCombo As DevExpress.XtraEditors.ComboBoxEdit
-    Friend WithEvents SearchEdit As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents SecondButton As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents SortCombo As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents EncoderResetTimeZoneButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents EncodeButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents DateFormatCombo As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents EncoderDateEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents EncoderTimeZoneButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents EncoderFormatCombo As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents NameEdit As DevExpress.XtraEditors.TextEdit
     Friend WithEvents ButtonGroup As DevExpress.XtraLayout.LayoutControlGroup
     Friend WithEvents SortItem As DevExpress.XtraLayout.LayoutControlItem

@@ -20,24 +20,24 @@ Partial Friend NotInheritable Class MainForm
         End Get
     End Property
 
-    Private Sub SetInitialText(sender As Object, e As EventArgs) Handles RunButton.Click
-        GetPeriodComboBox().Text = StringTable.GetString(1150578101)
+    Private Sub ResetPattern(sender As Object, e As EventArgs) Handles ResetPatternButton.Click
+        GetPatternComboBox().Text = StringTable.GetString(1150578101)
     End Sub
 
-    Private Sub HandleRefreshClick(sender As Object, e As EventArgs) Handles FirstButton.Click
+    Private Sub HandleEncodeClick(sender As Object, e As EventArgs) Handles EncodeButton.Click
         OnParseDateClicked()
     End Sub
 
-    Private Sub LoadSessionIntoEditors(sender As Object, e As EventArgs) Handles AddButton2.Click, RemoveButton.Click
-        ' The stored time zone id is taken from the new wrapper, so settings match _session from
+    Private Sub ResetTimeZone(sender As Object, e As EventArgs) Handles DecoderResetTimeZoneButton.Click, EncoderResetTimeZoneButton.Click
+        ' The stored time zone id is taken from the new wrapper, so settings match _timeZone from
         ' the first load.
-        _session = New TimeZoneWrapper(AppInfo.GetFooter())
-        SingletonBase(Of AppSettings).Instance.SetTimeZoneId(_session.GetId())
-        GetNameTextEdit().Text = _session.GetDisplayName()
-        GetNameEdit().Text = _session.GetDisplayName()
+        _timeZone = New TimeZoneWrapper(AppInfo.GetDefaultTimeZoneId())
+        SingletonBase(Of AppSettings).Instance.SetTimeZoneId(_timeZone.GetId())
+        GetNameTextEdit().Text = _timeZone.GetDisplayName()
+        GetNameEdit().Text = _timeZone.GetDisplayName()
     End Sub
 
-    Private Sub EditSessionDialog(sender As Object, e As EventArgs) Handles AddButton.Click, SecondButton.Click
+    Private Sub PickTimeZone(sender As Object, e As EventArgs) Handles DecoderTimeZoneButton.Click, EncoderTimeZoneButton.Click
         Using dialog As New TimeZonePickerForm()
             ' The dialog opens with the currently stored id preselected.
             dialog.SetSelectedId(SingletonBase(Of AppSettings).Instance.GetTimeZoneId())
@@ -45,27 +45,27 @@ Partial Friend NotInheritable Class MainForm
                 GetNameTextEdit().Text = dialog.GetSelectedDisplayName()
                 GetNameEdit().Text = dialog.GetSelectedDisplayName()
                 ' The setting and the new TimeZoneWrapper take the same selected id, so the stored
-                ' id and _session stay in step.
+                ' id and _timeZone stay in step.
                 SingletonBase(Of AppSettings).Instance.SetTimeZoneId(dialog.GetSelectedId())
-                _session = New TimeZoneWrapper(dialog.GetSelectedId())
+                _timeZone = New TimeZoneWrapper(dialog.GetSelectedId())
             End If
         End Using
     End Sub
 
-    Private Sub FormatDateFromText(sender As Object, e As EventArgs) Handles FilterCombo.SelectedIndexChanged
-        ' The combo text is stored first, because the value read back from GetServerUrl is the
+    Private Sub FormatDateFromText(sender As Object, e As EventArgs) Handles DateFormatCombo.SelectedIndexChanged
+        ' The combo text is stored first, because the value read back from GetDateFormat is the
         ' format string used for the date below, for SetCurrentDateText and for the encoder tab.
-        SingletonBase(Of AppSettings).Instance.SetServerUrl(GetFilterCombo().Text)
+        SingletonBase(Of AppSettings).Instance.SetDateFormat(GetDateFormatCombo().Text)
 
         Dim parsedDate As Date
         ' TryParse uses the current culture. Text that does not parse is left unchanged.
-        If Date.TryParse(GetSearchEdit().Text, parsedDate) Then
-            GetSearchEdit().Text = parsedDate.ToString(SingletonBase(Of AppSettings).Instance.GetServerUrl())
+        If Date.TryParse(GetEncoderDateEdit().Text, parsedDate) Then
+            GetEncoderDateEdit().Text = parsedDate.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
         End If
     End Sub
 
     Private Sub ClearErrorText(sender As Object, e As EventArgs) Handles CategoryComboBox.SelectedIndexChanged
-        GetDateTextEdit().ErrorText = String.Empty
+        GetValueTextEdit().ErrorText = String.Empty
     End Sub
 
     Private Sub SaveThemeOnClose(sender As Object, e As CancelEventArgs) Handles Me.Closing
@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class MainForm
 
         ' Focus starts in the date editor, which is also where focus goes when the first page is
         ' selected again.
-        GetDateTextEdit().Select()
+        GetValueTextEdit().Select()
     End Sub
 
     Private Sub SizeFilterBuilderForm(sender As Object, e As DevExpress.XtraGrid.Views.Base.FilterControlEventArgs) Handles GridView.FilterEditorCreated, DetailGridView.FilterEditorCreated
@@ -155,13 +155,13 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub CloseForm(sender As Object, e As ItemClickEventArgs) Handles SaveItem.ItemClick
+    Private Sub CloseForm(sender As Object, e As ItemClickEventArgs) Handles ExitItem.ItemClick
         Close()
     End Sub
 
     Private Sub ShowAboutForm(sender As Object, e As ItemClickEventArgs) Handles OpenDialogItem.ItemClick
-        Using updateDialog As New AboutForm()
-            updateDialog.ShowDialog()
+        Using aboutDialog As New AboutForm()
+            aboutDialog.ShowDialog()
         End Using
     End Sub
 
@@ -173,16 +173,16 @@ Partial Friend NotInheritable Class MainForm
                 Case StringTable.GetString(1150576165)
                     If GetGridView().RowCount > 0 Then
                         GetApplyFilterItem().Enabled = True
-                        GetCloseItem().Enabled = True
-                        GetExportItem().Enabled = True
-                        GetExportButtonItem().Enabled = True
-                        GetPrintButtonItem().Enabled = True
+                        GetPresetFilterItem().Enabled = True
+                        GetCopyAllItem().Enabled = True
+                        GetCopyValueItem().Enabled = True
+                        GetCopyRowsItem().Enabled = True
                     Else
                         GetApplyFilterItem().Enabled = False
-                        GetCloseItem().Enabled = False
-                        GetExportItem().Enabled = False
-                        GetExportButtonItem().Enabled = False
-                        GetPrintButtonItem().Enabled = False
+                        GetPresetFilterItem().Enabled = False
+                        GetCopyAllItem().Enabled = False
+                        GetCopyValueItem().Enabled = False
+                        GetCopyRowsItem().Enabled = False
                     End If
 
                     ' The filter-clearing menu item is enabled only while this grid has an active
@@ -191,13 +191,13 @@ Partial Friend NotInheritable Class MainForm
 
                 Case StringTable.GetString(1150576369)
                     If GetDetailGridView().RowCount > 0 Then
-                        GetExportItem().Enabled = True
-                        GetExportButtonItem().Enabled = True
-                        GetPrintButtonItem().Enabled = True
+                        GetCopyAllItem().Enabled = True
+                        GetCopyValueItem().Enabled = True
+                        GetCopyRowsItem().Enabled = True
                     Else
-                        GetExportItem().Enabled = False
-                        GetExportButtonItem().Enabled = False
-                        GetPrintButtonItem().Enabled = False
+                        GetCopyAllItem().Enabled = False
+                        GetCopyValueItem().Enabled = False
+                        GetCopyRowsItem().Enabled = False
                     End If
 
                     ClearFilterItem.Enabled = Not String.IsNullOrEmpty(GetDetailGridView().ActiveFilterString)
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub RunPageCommands(sender As Object, e As ItemClickEventArgs) Handles ExportItem.ItemClick
+    Private Sub CopyPageEntries(sender As Object, e As ItemClickEventArgs) Handles CopyAllItem.ItemClick
         Try
             Select Case GetTabPane().SelectedPage.Name
                 Case StringTable.GetString(1150576165)
@@ -226,11 +226,11 @@ Partial Friend NotInheritable Class MainForm
         GetGridView().ActiveFilterString = String.Format(StringTable.GetString(1150577745), SingletonBase(Of AppSettings).Instance.GetStartDate(), SingletonBase(Of AppSettings).Instance.GetEndDate())
     End Sub
 
-    Private Sub SetCurrentDateText(sender As Object, e As ItemClickEventArgs) Handles DeleteItem.ItemClick
-        GetSearchEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetServerUrl())
+    Private Sub SetCurrentDateText(sender As Object, e As ItemClickEventArgs) Handles CurrentDateItem.ItemClick
+        GetEncoderDateEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
     End Sub
 
-    Private Sub ShowOptionsForm(sender As Object, e As ItemClickEventArgs) Handles RefreshItem.ItemClick
+    Private Sub ShowDateRangeDialog(sender As Object, e As ItemClickEventArgs) Handles DateRangeItem.ItemClick
         Using dateRangeForm As New DateRangeDialog()
             dateRangeForm.ShowDialog()
         End Using
@@ -244,13 +244,13 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ShowLogForm(sender As Object, e As ItemClickEventArgs) Handles ReportItem.ItemClick
+    Private Sub ShowTimeZoneForm(sender As Object, e As ItemClickEventArgs) Handles TimeZoneDetailsItem.ItemClick
         Using timeZoneDialog As New TimeZoneForm()
             timeZoneDialog.ShowDialog()
         End Using
     End Sub
 
-    Private Sub RunPageAltCommands(sender As Object, e As ItemClickEventArgs) Handles ExportButtonItem.ItemClick
+    Private Sub CopyFocusedValue(sender As Object, e As ItemClickEventArgs) Handles CopyValueItem.ItemClick
         Try
             Select Case GetTabPane().SelectedPage.Name
                 Case StringTable.GetString(1150576165)
@@ -263,36 +263,36 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub RefreshGridView(sender As Object, e As ItemClickEventArgs) Handles PrintButtonItem.ItemClick
+    Private Sub CopySelectedRows(sender As Object, e As ItemClickEventArgs) Handles CopyRowsItem.ItemClick
         CopyActiveGrid()
     End Sub
 
-    Private Sub UpdateToolbarState(sender As Object, e As EventArgs) Handles ContextMenu.BeforePopup
+    Private Sub UpdateContextMenuItems(sender As Object, e As EventArgs) Handles ContextMenu.BeforePopup
         Try
-            ' The export submenu is always enabled. The commands inside it are enabled only when
-            ' the current page's grid has rows.
+            ' The export submenu is always enabled. The copy commands are enabled only when the
+            ' current page's grid has rows.
             GetExportSubItem().Enabled = True
 
             Select Case GetTabPane().SelectedPage.Name
                 Case StringTable.GetString(1150576165)
                     If GetGridView().RowCount > 0 Then
-                        GetExportItem().Enabled = True
-                        GetExportButtonItem().Enabled = True
-                        GetPrintButtonItem().Enabled = True
+                        GetCopyAllItem().Enabled = True
+                        GetCopyValueItem().Enabled = True
+                        GetCopyRowsItem().Enabled = True
                     Else
-                        GetExportItem().Enabled = False
-                        GetExportButtonItem().Enabled = False
-                        GetPrintButtonItem().Enabled = False
+                        GetCopyAllItem().Enabled = False
+                        GetCopyValueItem().Enabled = False
+                        GetCopyRowsItem().Enabled = False
                     End If
                 Case StringTable.GetString(1150576369)
                     If GetDetailGridView().RowCount > 0 Then
-                        GetExportItem().Enabled = True
-                        GetExportButtonItem().Enabled = True
-                        GetPrintButtonItem().Enabled = True
+                        GetCopyAllItem().Enabled = True
+                        GetCopyValueItem().Enabled = True
+                        GetCopyRowsItem().Enabled = True
                     Else
-                        GetExportItem().Enabled = False
-                        GetExportButtonItem().Enabled = False
-                        GetPrintButtonItem().Enabled = False
+                        GetCopyAllItem().Enabled = False
+                        GetCopyValueItem().Enabled = False
+                        GetCopyRowsItem().Enabled = False
                     End If
             End Select
         Catch
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub ExportGridToExcel(sender As Object, e As ItemClickEventArgs) Handles ClearItem.ItemClick
+    Private Sub ExportGridToExcel(sender As Object, e As ItemClickEventArgs) Handles ExcelExportItem.ItemClick
         ' If the selected page matches neither name, view stays Nothing and the export call fails
         ' inside the Try, so the message box below reports it.
         Dim view As GridView = Nothing
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class MainForm
 
             Using saveFile As New SaveFileDialog()
                 saveFile.Reset()
-                saveFile.Filter = ResourceStrings.GetStringTwo()
+                saveFile.Filter = ResourceStrings.GetExcelFilter()
                 saveFile.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetExportFolder()
                 saveFile.OverwritePrompt = True
 
@@ -336,11 +336,11 @@ Partial Friend NotInheritable Class MainForm
             End Using
 
         Catch ex As Exception
-            XtraMessageBox.Show(ex.Message, LocalizedStrings.GetLocalizedText(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            XtraMessageBox.Show(ex.Message, LocalizedStrings.GetProductCaption(), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
-    Private Sub ExportGridToPdf(sender As Object, e As ItemClickEventArgs) Handles RefreshItem2.ItemClick
+    Private Sub ExportGridToPdf(sender As Object, e As ItemClickEventArgs) Handles PdfExportItem.ItemClick
         Dim view As GridView = Nothing
 
         Try
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class MainForm
 
             Using saveFile As New SaveFileDialog()
                 saveFile.Reset()
-                saveFile.Filter = ResourceStrings.GetStringOne()
+                saveFile.Filter = ResourceStrings.GetPdfFilter()
                 saveFile.InitialDirectory = SingletonBase(Of AppSettings).Instance.GetExportFolder()
                 saveFile.OverwritePrompt = True
 
@@ -372,13 +372,13 @@ Partial Friend NotInheritable Class MainForm
             End Using
 
         Catch ex As Exception
-            XtraMessageBox.Show(ex.Message, LocalizedStrings.GetLocalizedText(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            XtraMessageBox.Show(ex.Message, LocalizedStrings.GetProductCaption(), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
-    Private Sub OpenProjectLink(sender As Object, e As ItemClickEventArgs) Handles PrintItem.ItemClick
+    Private Sub OpenProjectLink(sender As Object, e As ItemClickEventArgs) Handles ProjectLinkItem.ItemClick
         Try
-            Process.Start(AppInfo.GetTitle())
+            Process.Start(AppInfo.GetProjectUrl())
         Catch
 
         End Try
@@ -389,28 +389,28 @@ Partial Friend NotInheritable Class MainForm
         Select Case currentTabName
             Case StringTable.GetString(1150576165)
                 ' AcceptButton changes per page, so Enter runs that page's main button.
-                AcceptButton = GetSearchButton()
-                GetDeleteItem().Enabled = False
+                AcceptButton = GetDecodeButton()
+                GetCurrentDateItem().Enabled = False
                 GetApplyFilterItem().Enabled = True
-                GetCloseItem().Enabled = True
-                GetDateTextEdit().Select()
+                GetPresetFilterItem().Enabled = True
+                GetValueTextEdit().Select()
             Case StringTable.GetString(1150576369)
-                AcceptButton = GetFirstButton()
-                GetDeleteItem().Enabled = True
+                AcceptButton = GetEncodeButton()
+                GetCurrentDateItem().Enabled = True
                 GetApplyFilterItem().Enabled = False
-                GetCloseItem().Enabled = False
+                GetPresetFilterItem().Enabled = False
 
                 ' The current date is filled in only when the field is empty, so text the user
                 ' already entered is kept when switching back to this page.
-                If String.IsNullOrEmpty(GetSearchEdit().Text) Then
-                    GetSearchEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetServerUrl())
+                If String.IsNullOrEmpty(GetEncoderDateEdit().Text) Then
+                    GetEncoderDateEdit().Text = Date.Now.ToString(SingletonBase(Of AppSettings).Instance.GetDateFormat())
                 End If
 
-                GetSearchEdit().Select()
-            ' On this page only the delete item changes. AcceptButton and the other items keep
+                GetEncoderDateEdit().Select()
+            ' On this page only the current-date item changes. AcceptButton and the other items keep
             ' their previous values.
             Case StringTable.GetString(1150577993)
-                GetDeleteItem().Enabled = False
+                GetCurrentDateItem().Enabled = False
         End Select
     End Sub
 End Class
